@@ -1,0 +1,62 @@
+Partial Class frmDBConverter
+    Inherits System.Windows.Forms.Form
+#Region "Do not modify the procedure InitializeComponent the contents with the Code Editor"
+    Public WithEvents txtFieldLengthAccess As System.Windows.Forms.Label
+    Public WithEvents Label23 As System.Windows.Forms.Label
+    Public WithEvents lblColumnAccess As System.Windows.Forms.Label
+    Public WithEvents lstAccessTable As System.Windows.Forms.ListBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Public WithEvents Label10 As System.Windows.Forms.Label
+    Public WithEvents cmdConnectSrcDB As System.Windows.Forms.Button
+    Friend WithEvents gridData As System.Windows.Forms.DataGrid
+    Public WithEvents lblRecordCountAccess As System.Windows.Forms.Label
+    Public WithEvents cmdDisconnectSrcDB As System.Windows.Forms.Button
+    Public WithEvents Frame3 As System.Windows.Forms.GroupBox
+    Public WithEvents Label9 As System.Windows.Forms.Label
+    Public WithEvents txtFieldTypeAccess As System.Windows.Forms.Label
+    Public WithEvents Label8 As System.Windows.Forms.Label
+    Public WithEvents txtDestDBName As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Public WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents mnuHelpSelection_0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpSelection_6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSaveReport As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuFileExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents picDataTransfer As System.Windows.Forms.PictureBox
+    Public WithEvents Frame1 As System.Windows.Forms.GroupBox
+    Public WithEvents cmdExecuteAccess As System.Windows.Forms.Button
+    Public WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Public WithEvents txtSQLAccess As System.Windows.Forms.TextBox
+    Public WithEvents txtSrcDBName As System.Windows.Forms.TextBox
+    Public WithEvents Label12 As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmbAccessTables As System.Windows.Forms.ComboBox
+    Public WithEvents optDataDelete As System.Windows.Forms.RadioButton
+    Public WithEvents optDataProtec As System.Windows.Forms.RadioButton
+    Friend WithEvents picDataConnectionPlugged As System.Windows.Forms.PictureBox
+    Public WithEvents Timer1 As System.Windows.Forms.Timer
+    Public WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents txtStatus As System.Windows.Forms.TextBox
+    Public WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmbMySQLTables As System.Windows.Forms.ComboBox
+    Public WithEvents lstMySQLTable As System.Windows.Forms.ListBox
+    Public WithEvents rdoDBtyp_2 As System.Windows.Forms.RadioButton
+    Public WithEvents rdoDBtyp_0 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Public WithEvents rdoDBtyp_1 As System.Windows.Forms.RadioButton
+    Public WithEvents btnStart As System.Windows.Forms.Button
+    Friend WithEvents chkCreateIndexMySQL As System.Windows.Forms.CheckBox
+    Public WithEvents rdoDbAction_1 As System.Windows.Forms.RadioButton
+    Public WithEvents rdoDbAction_2 As System.Windows.Forms.RadioButton
+    Public WithEvents rdoDbAction_3 As System.Windows.Forms.RadioButton
+    Public WithEvents rdoDbAction_4 As System.Windows.Forms.RadioButton
+    Public WithEvents rdoDbAction_0 As System.Windows.Forms.RadioButton
+    Friend WithEvents gridDataMySQL As System.Windows.Forms.DataGrid
+    Public WithEvents txtSQLMysql As System.Windows.Forms.TextBox
+    Public WithEvents btnShowReport As System.Windows.Forms.Button
+#End Region
+End Class

@@ -1,0 +1,60 @@
+Partial Class frmDBConverter
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents txtDsnDestination As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents txtPasswordDestination As System.Windows.Forms.TextBox
+    Friend WithEvents txtServerNameDestination As System.Windows.Forms.TextBox
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents txtUsernameDestination As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatabaseDestination As System.Windows.Forms.TextBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+    Friend WithEvents txtDriverDestination As System.Windows.Forms.TextBox
+    Public WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents txtDriverSource As System.Windows.Forms.TextBox
+    Public WithEvents Label26 As System.Windows.Forms.Label
+    Public WithEvents btnSave As System.Windows.Forms.Button
+    Public WithEvents btnConnectStringDest As System.Windows.Forms.Button
+    Public WithEvents btnConnectStringSrc As System.Windows.Forms.Button
+    Friend WithEvents lblConnectStringDest As System.Windows.Forms.Label
+    Friend WithEvents lblConnectStringSrc As System.Windows.Forms.Label
+    Friend WithEvents txtNewDBnameDestination As System.Windows.Forms.TextBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents chkAllTablesSrc As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAllTablesDest As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSrcClickToRun As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDestClickToRun As System.Windows.Forms.CheckBox
+    Public WithEvents btnODBC64bitConfig As System.Windows.Forms.Button
+    Public WithEvents btnODBC32bitConfig As System.Windows.Forms.Button
+    Public WithEvents optSrcSystemDSN As System.Windows.Forms.RadioButton
+    Public WithEvents optSrcBenutzerDSN As System.Windows.Forms.RadioButton
+    Public WithEvents optDestSystemDSN As System.Windows.Forms.RadioButton
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Public WithEvents optDestBenutzerDSN As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnPasswordShowDestination As System.Windows.Forms.Button
+    Friend WithEvents btnPasswordShowSource As System.Windows.Forms.Button
+
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents grbDBschema As System.Windows.Forms.GroupBox
+    Public WithEvents rdoCreateDBschema As System.Windows.Forms.RadioButton
+    Public WithEvents rdoNotCreateDBschema As System.Windows.Forms.RadioButton
+    Friend WithEvents chkSimulateConversion As System.Windows.Forms.CheckBox
+    Friend WithEvents mnuLicence As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShop As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLicenceFileEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblLicenceMsg As Label
+    Friend WithEvents btAboutBox As btAbout.btAboutBox
+    Friend WithEvents mnuCheck4Updates As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSetAutoUpdateCheck As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents lblLanguage As System.Windows.Forms.Label
+    Public WithEvents btnApplyLanguage As System.Windows.Forms.Button
+    Friend WithEvents cmbLanguage As System.Windows.Forms.ComboBox
+    Friend WithEvents mnuCreateNoInstallPackage As System.Windows.Forms.ToolStripMenuItem
+End Class
