@@ -1,0 +1,49 @@
+Imports btLMClient
+
+''' <summary>
+''' The INI and debug helpers of btLMClient's mdlLMC, through btINIhelper and btLogging.
+''' </summary>
+Public Class LMClientHelpersTests
+
+    <Fact>
+    Public Sub PutKeyInSYSDirect_WritesAValueThatSucheKeyInSYSDirectReadsBack()
+        Dim ini As String = Path.GetTempFileName()
+        File.Delete(ini)
+        mdlLMC.PutKeyInSYSDirect("Licence", "ExecLimit", "999", ini)
+        mdlLMC.PutKeyInSYSDirect("Licence", "Key", "", ini)
+        mdlLMC.PutKeyInSYSDirect("Licence", "ExecLimit", "5", ini)
+
+        Dim values(LICGEN1.MaxNoOfAttr) As String
+        mdlLMC.SucheKeyInSYSDirect("Licence", "ExecLimit", values, ini)
+        Assert.Equal("5", values(1))
+        mdlLMC.SucheKeyInSYSDirect("Licence", "Missing", values, ini)
+        Assert.Equal("", values(1))
+        mdlLMC.SucheKeyInSYSDirect("Other", "ExecLimit", values, ini)
+        Assert.Equal("<Section not found!>", values(1))
+        Assert.Equal(3, File.ReadAllLines(ini).Length)
+    End Sub
+
+    <Fact>
+    Public Sub StoreDebugInfo_WritesOnlyWhenDebugOutputIsOn_AndLeavesOutBlankInfoLines()
+        Dim log As String = Path.GetTempFileName()
+        File.Delete(log)
+        LICGEN1.DebugOutputFile = log
+        Try
+            LICGEN1.DebugOutputOn = False
+            mdlLMC.StoreDebugInfo("nothing")
+            Assert.False(File.Exists(log))
+
+            LICGEN1.DebugOutputOn = True
+            mdlLMC.StoreDebugInfo("Sub: GenLicence", "first", "  ", "third")
+            Dim lines() As String = File.ReadAllLines(log)
+            Assert.Equal(5, lines.Length)
+            Assert.StartsWith("======================== Start Debug Output", lines(0))
+            Assert.Equal("Sub: GenLicence", lines(1))
+            Assert.Equal("Infozeile 1: first", lines(2))
+            Assert.Equal("Infozeile 3: third", lines(3))
+        Finally
+            LICGEN1.DebugOutputOn = False
+        End Try
+    End Sub
+
+End Class
