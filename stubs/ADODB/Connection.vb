@@ -16,6 +16,7 @@ Public Class Connection
     ' Takes the ADO (OLE DB) keys the program writes, "Data Source" naming the DSN, or a plain
     ' ODBC string, which passes through.
     Public Sub Open(ConnectionString As String)
+        Close()
         Me.ConnectionString = ConnectionString
         Dim ado As New Common.DbConnectionStringBuilder With {.ConnectionString = ConnectionString}
         Dim odbcString As New OdbcConnectionStringBuilder
@@ -50,10 +51,13 @@ Public Class Connection
     End Function
 
     ' adSchemaTables through ODBC's SQLTables, which System.Data.Odbc runs for its own (broken
-    ' under Mono) GetSchema; Restrictions are catalog, schema, table name and table type.
+    ' under Mono) GetSchema; Restrictions are catalog, schema, table name and table type. Without
+    ' a catalog the connection's database is taken, as MySQL's ODBC driver does and the program
+    ' expects (MariaDB's would list every database).
     Public Function OpenSchema(Schema As SchemaEnum, Optional Restrictions As Object = Nothing, Optional SchemaID As Object = Nothing) As Recordset
         Dim args(3) As Object
         If TypeOf Restrictions Is Object() Then Array.Copy(Restrictions, args, 4)
+        If args(0) Is Nothing Then args(0) = Odbc.Database
         If args(3) IsNot Nothing Then args(3) = UCase(args(3))
         Dim cmd As New OdbcCommand("", Odbc)
         Dim sqlTables = [Enum].ToObject(GetType(OdbcCommand).Assembly.GetType("System.Data.Odbc.ODBC32+SQL_API"), 54)
