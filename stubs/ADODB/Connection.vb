@@ -22,7 +22,7 @@ Public Class Connection
         Dim odbcString As New OdbcConnectionStringBuilder
         For Each key As String In ado.Keys
             Select Case key.ToLowerInvariant()
-                Case "provider", "persist security info"
+                Case "provider", "persist security info" ' OLE DB's own
                 Case "data source" : odbcString("DSN") = ado(key)
                 Case "user id" : odbcString("UID") = ado(key)
                 Case "password" : odbcString("PWD") = ado(key)
@@ -52,8 +52,8 @@ Public Class Connection
 
     ' adSchemaTables through ODBC's SQLTables, which System.Data.Odbc runs for its own (broken
     ' under Mono) GetSchema; Restrictions are catalog, schema, table name and table type. Without
-    ' a catalog the connection's database is taken, as MySQL's ODBC driver does and the program
-    ' expects (MariaDB's would list every database).
+    ' a catalog the connection's database is taken: the program lists what comes back as the open
+    ' database's tables, and MariaDB's driver would list every database's.
     Public Function OpenSchema(Schema As SchemaEnum, Optional Restrictions As Object = Nothing, Optional SchemaID As Object = Nothing) As Recordset
         Dim args(3) As Object
         If TypeOf Restrictions Is Object() Then Array.Copy(Restrictions, args, 4)
