@@ -157,9 +157,9 @@ Module mdlMainSubs
 	End Sub
 
 	Public Sub CloseMySQLConnection()
-		If Not cnnMySQL Is Nothing Then
-			If cnnMySQL.State = 1 Then cnnMySQL.Close()
-			cnnMySQL = Nothing
+		If Not cnn2 Is Nothing Then
+			If cnn2.State = 1 Then cnn2.Close()
+			cnn2 = Nothing
 		End If
 	End Sub
 

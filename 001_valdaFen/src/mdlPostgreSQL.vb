@@ -284,7 +284,7 @@ Module mdlPostgreSQL
     Public Sub LoadData_PostgreSQL(ByRef cnn As ADODB.Connection, ByVal cmbSrcDBtype As ComboBox, _
                         ByVal cmbSrcTables As ComboBox, ByVal lstSrcTable As ListBox, _
                         ByRef lblRecordCount As Label, ByRef lblColumn As Label, _
-                        ByRef gridData As DataGrid, ByRef FileName, ByVal SchemaName As String)
+                        ByRef gridData As DataGrid, ByRef FileName As Object, ByVal SchemaName As String)
         Dim MyCurrentCulture As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, System.Globalization.cls_CultureInfoDisplayItem)
         Dim rs2 As ADODB.Recordset = New ADODB.RecordsetClass
         Dim bResult As Boolean = False
@@ -295,7 +295,7 @@ Module mdlPostgreSQL
             Dim sSql As String = "SELECT * FROM " & SchemaName & "." & AddTableBrackets(cmbSrcDBtype.Text, cmbSrcTables.Text) & ";"
             StoreDebugInfo("SUB:  LoadData_PostgreSQL - SQL: ", sSql)
 
-            bResult = RecordsetOpen(cnn, rs2, sSql, , )
+            bResult = RecordsetOpen(cnn, rs2, sSql, 1)
 
             ' Simulation only logs the message with the query; the preview still loads.
             If SimulateConversion = True Then

@@ -708,7 +708,7 @@ ExitSub:
         FindNullable = NullType
     End Function
 
-    Private Function MariaDBName(ByVal AllowSpecialChars As Boolean, ByVal AllowSpaces As Boolean, ByVal tmp) As Object
+    Private Function MariaDBName(ByVal AllowSpecialChars As Boolean, ByVal AllowSpaces As Boolean, ByVal tmp As Object) As Object
 
         If AllowSpaces = False Then
             tmp = Replace(tmp, " ", "_")

@@ -238,7 +238,7 @@ SubReturn:
                                         count1 = count1 + 1
 
                                     Else
-                                        If .Fields(count1).Type() = adLongVarBinary Then
+                                        If .Fields(count1).Type() = DataTypeEnum.adLongVarBinary Then
                                             'if column is of type BLOB/Memo in MySQL then select the first byte only as empty field
                                             ValueToInsert = CStr(0)
                                         Else
@@ -547,7 +547,7 @@ SubReturn:
         Return rtn
     End Function
 
-    Private Function MySQLName(ByVal AllowSpecialChars As Boolean, ByVal AllowSpaces As Boolean, ByVal tmp) As Object
+    Private Function MySQLName(ByVal AllowSpecialChars As Boolean, ByVal AllowSpaces As Boolean, ByVal tmp As Object) As Object
 
         'Removes blanks etc. from the field name
         'Vervangt gevaarlijke tekens in tabelnamen en kolomnamen.

@@ -952,7 +952,7 @@ Module mdlTransferData_Oracle
     ''' before wrapping, so a second pass returns the name unchanged: Kunden gives "Kunden", and
     ''' "Kunden" gives "Kunden" again.
     ''' </summary>
-    Private Function OracleName(ByVal AllowSpecialChars As Boolean, ByVal AllowSpaces As Boolean, ByVal tmp) As Object
+    Private Function OracleName(ByVal AllowSpecialChars As Boolean, ByVal AllowSpaces As Boolean, ByVal tmp As Object) As Object
         'replace special chars with underscoores 95
 
         If AllowSpaces = False Then tmp = Replace(tmp, Chr(32), "_")

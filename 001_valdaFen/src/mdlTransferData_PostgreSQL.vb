@@ -708,7 +708,7 @@ Module mdlTransferData_PostgreSQL
 
     End Function
 
-    Private Function PostgreSQLName(AllowSpecialChars As Boolean, AllowSpaces As Boolean, tmp) As Object
+    Private Function PostgreSQLName(AllowSpecialChars As Boolean, AllowSpaces As Boolean, tmp As Object) As Object
         If AllowSpaces = False Then
             tmp = Replace(tmp, Chr(32), Chr(95))
         End If

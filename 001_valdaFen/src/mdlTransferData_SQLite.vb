@@ -657,7 +657,7 @@ Module mdlTransferData_SQLite
         FindNullable = tmp
     End Function
 
-    Private Function SQLiteName(AllowSpecialChars As Boolean, AllowSpaces As Boolean, tmp) As Object
+    Private Function SQLiteName(AllowSpecialChars As Boolean, AllowSpaces As Boolean, tmp As Object) As Object
         If Not AllowSpaces Then
             tmp = Replace(tmp, " ", "_")
         End If

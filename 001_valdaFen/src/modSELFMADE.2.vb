@@ -101,10 +101,11 @@ Module modSELFMADE
 
         Dim HomePath As String = String.Empty
 
-        ' The startup path is upper-cased, so "\bin" also matches. Only the first "\BIN" counts:
-        ' "C:\PROG\BIN\RELEASE" gives "C:\PROG". Without it, InStr gives 0, the length is -1 and
+        ' "\BIN" is searched in the upper-cased startup path, so "\bin" also matches, but the path
+        ' is cut from Application.StartupPath and keeps its case. Only the first "\BIN" counts:
+        ' "C:\Prog\bin\Release" gives "C:\Prog". Without it, InStr gives 0, the length is -1 and
         ' Left throws.
-        HomePath = Left(GetStartupPath(), InStr(GetStartupPath(), Path.DirectorySeparatorChar & "BIN") - 1)
+        HomePath = Left(Application.StartupPath, InStr(GetStartupPath(), Path.DirectorySeparatorChar & "BIN") - 1)
 
         Return HomePath
     End Function
