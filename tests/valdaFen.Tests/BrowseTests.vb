@@ -1,0 +1,69 @@
+''' <summary>
+''' Browsing a table (columns, types, lengths, counts, rows) and running a typed statement, on both
+''' sides, through the handlers.
+''' </summary>
+Public Class BrowseTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseMainForm()
+    End Sub
+
+    Private Shared Sub MakeTable(ByVal dsn As String, ByVal boolType As String, ByVal timestampType As String)
+        ExecuteOn(dsn, "DROP TABLE IF EXISTS browse_kinds", "DROP TABLE IF EXISTS browse_empty",
+                  "CREATE TABLE browse_kinds (name VARCHAR(40), note TEXT, qty INTEGER, price DECIMAL(10,2), made " & timestampType & ", ok " & boolType & ")",
+                  "INSERT INTO browse_kinds VALUES ('apple', 'red', 3, 1.25, '2024-01-15 13:05:00', " & If(boolType = "BOOLEAN", "TRUE", "1") & ")",
+                  "INSERT INTO browse_kinds VALUES ('pear', NULL, 7, 2.50, NULL, " & If(boolType = "BOOLEAN", "FALSE", "0") & ")",
+                  "CREATE TABLE browse_empty (id INTEGER)")
+    End Sub
+
+    Private Shared Function RowsShown(ByVal grid As DataGrid) As DataTable
+        Return DirectCast(grid.DataSource, DataTable)
+    End Function
+
+    <Theory>
+    <InlineData("PostgreSQL", PostgreSQLDsn, "BOOLEAN", "TIMESTAMP", "202|203|3|131|135|11")>
+    <InlineData("MariaDB", MariaDBDsn, "BOOLEAN", "DATETIME", "202|203|3|131|135|17")>
+    <InlineData("MySQL", MariaDBDsn, "BOOLEAN", "DATETIME", "202|203|3|131|135|17")>
+    <InlineData("SQLite", SQLiteDsn, "BOOLEAN", "TIMESTAMP", "202|203|3|202|135|11")>
+    Public Sub ChoosingASourceTable_ShowsItsColumnsTypesCountsAndRows(ByVal dbType As String, ByVal dsn As String, ByVal boolType As String, ByVal timestampType As String, ByVal typeCodes As String)
+        MakeTable(dsn, boolType, timestampType)
+        Dim frm As frmDBConverter = StartMainForm()
+        ConnectSource(frm, dbType, dsn)
+
+        frm.cmbAccessTables.Text = "browse_kinds"
+        Assert.Equal({"name", "note", "qty", "price", "made", "ok"}, frm.lstAccessTable.Items.Cast(Of String))
+        Assert.Equal(typeCodes, String.Join("|", TypeAccess.Skip(1)))
+        Assert.Equal("2", frm.lblRecordCountAccess.Text)
+        Assert.Equal("6", frm.lblColumnAccess.Text)
+        Assert.Equal("apple", RowsShown(frm.gridData).Rows(0)("name"))
+        Assert.Equal("name", frm.lstAccessTable.Text)
+        Assert.Equal("Text", frm.txtFieldTypeAccess.Text)
+        Assert.Equal("40", frm.txtFieldLengthAccess.Text)
+        frm.lstAccessTable.SelectedIndex = 2
+        Assert.Equal("Long Integer", frm.txtFieldTypeAccess.Text)
+
+        frm.cmbAccessTables.Text = "browse_empty"
+        Assert.Equal({"id"}, frm.lstAccessTable.Items.Cast(Of String))
+        Assert.Equal("0", frm.lblRecordCountAccess.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ATypedStatement_ShowsJustItsRows_AndAWrongOneTheProgramsMessage()
+        MakeTable(MariaDBDsn, "BOOLEAN", "DATETIME")
+        Dim frm As frmDBConverter = StartMainForm()
+        ConnectDestination(frm, "MariaDB", MariaDBDsn)
+
+        frm.cmbMySQLTables.Text = "browse_kinds"
+        Assert.Equal("Text", frm.txtFieldTypeMySQL.Text)
+        frm.txtSQLMysql.Text = "SELECT name, qty FROM browse_kinds WHERE qty > 5"
+        frm.cmdExecuteMySQL.PerformClick()
+        Assert.Equal("pear|7", String.Join("|", RowsShown(frm.gridDataMySQL).Rows(0).ItemArray))
+        Assert.Equal("1", frm.lblRecordCountMySQL.Text)
+
+        frm.txtSQLMysql.Text = "SELECT nothing FROM browse_kinds"
+        Dim boxes As List(Of String) = MessageBoxesOf(Sub() frm.cmdExecuteMySQL.PerformClick())
+        Assert.StartsWith("Fehler beim Lesen der Quelldaten", boxes.Single)
+    End Sub
+
+End Class
