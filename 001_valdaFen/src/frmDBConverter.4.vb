@@ -37,6 +37,8 @@ Partial Public Class frmDBConverter
         sbZeit.Text = Format(Now, "HH:mm")
 
         RestoreLastSessionData()
+        SetSourceConnected(False)
+        SetDestinationConnected(False)
         rs.FindAllControls(Me)
     End Sub
 
@@ -252,7 +254,10 @@ Partial Public Class frmDBConverter
         For Each ctl As Control In New Control() {cmbAccessTables, lstAccessTable, Frame3, Label2, txtSQLAccess, cmdExecuteAccess, cmdDisconnectSrcDB, optDataProtec, optDataDelete}
             ctl.Enabled = connected
         Next
+        ' Connect and disconnect share one spot: only the one that applies shows.
         cmdConnectSrcDB.Enabled = Not connected
+        cmdConnectSrcDB.Visible = Not connected
+        cmdDisconnectSrcDB.Visible = connected
         cmbSrcDBtype.Enabled = Not connected
         ShowConnectionState()
     End Sub
@@ -262,6 +267,8 @@ Partial Public Class frmDBConverter
             ctl.Enabled = connected
         Next
         cmdConnectDestDB.Enabled = Not connected
+        cmdConnectDestDB.Visible = Not connected
+        cmdDisconnectDestDB.Visible = connected
         cmbDestDBtype.Enabled = Not connected
         ShowConnectionState()
     End Sub
