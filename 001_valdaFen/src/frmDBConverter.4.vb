@@ -27,6 +27,7 @@ Partial Public Class frmDBConverter
 
         cmbSrcDBtype.Items.AddRange(DatabaseTypes)
         cmbDestDBtype.Items.AddRange(DatabaseTypes)
+        FillDriverLists()
         cmbCultureDBtypeSource.Items.AddRange(DatabaseTypes)
         cmbCultureDBtypeTarget.Items.AddRange(DatabaseTypes)
         LoadCutureSettings()

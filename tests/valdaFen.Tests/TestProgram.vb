@@ -11,11 +11,11 @@ Friend Module TestProgram
 
     ''' <summary>
     ''' The main window as the program starts it, on a fresh copy of the program's valdaFen.ini in
-    ''' HOMEPath and without a Licence.INI.
+    ''' HOMEPath (else on the one the last window left) and without a Licence.INI.
     ''' </summary>
-    Public Function StartMainForm() As frmDBConverter
+    Public Function StartMainForm(Optional ByVal freshIni As Boolean = True) As frmDBConverter
         Dim home As String = GetHOMEPath()
-        File.Copy(Path.Combine(Application.StartupPath, "valdaFen.ini"), Path.Combine(home, "valdaFen.ini"), True)
+        If freshIni Then File.Copy(Path.Combine(Application.StartupPath, "valdaFen.ini"), Path.Combine(home, "valdaFen.ini"), True)
         File.Delete(Path.Combine(home, "Licence.INI"))
         Dim frm As frmDBConverter = Global.valdaFen.My.MyProject.Forms.frmDBConverter
         frm.Show()
