@@ -18,12 +18,14 @@ Partial Public Class frmDBConverter
         optrstCursorLocation1.Checked = ReadIniSetting("General", "rstCursorLocation") = "Server"
         DatabaseProvider = ReadIniSetting("General", "DatabaseProvider")
         NewDatabaseVersion = ReadIniSetting("General", "NewDatabaseVersion")
+        mnuSetAutoUpdateCheck.Checked = ReadIniSetting("General", "AutoUpdateCheck") = "True"
 
         CheckVersion(Me)
         lblLicenceMsg.Visible = Not LicCheck
 
         LoadLanguageData(cmbLanguage)
         InitialLanguage = cmbLanguage.Text
+        cls_FormLanguageSwitchSingleton.Instance.ApplyLanguage(Me, DirectCast(cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem).CultureInfo)
 
         cmbSrcDBtype.Items.AddRange(DatabaseTypes)
         cmbDestDBtype.Items.AddRange(DatabaseTypes)
@@ -38,6 +40,7 @@ Partial Public Class frmDBConverter
 
         RestoreLastSessionData()
         rs.FindAllControls(Me)
+        Call New cls_Check4Update().AutoUpdateCheck(mnuSetAutoUpdateCheck.Checked)
     End Sub
 
     Private Sub frmDBConverter_Closed(sender As Object, e As EventArgs) Handles Me.Closed

@@ -11,11 +11,11 @@ Friend Module TestProgram
 
     ''' <summary>
     ''' The main window as the program starts it, on a fresh copy of the program's valdaFen.ini in
-    ''' HOMEPath and without a Licence.INI.
+    ''' HOMEPath (kept as the last run left it with keepSettings, as on a restart) and without a Licence.INI.
     ''' </summary>
-    Public Function StartMainForm() As frmDBConverter
+    Public Function StartMainForm(Optional ByVal keepSettings As Boolean = False) As frmDBConverter
         Dim home As String = GetHOMEPath()
-        File.Copy(Path.Combine(Application.StartupPath, "valdaFen.ini"), Path.Combine(home, "valdaFen.ini"), True)
+        If Not keepSettings Then File.Copy(Path.Combine(Application.StartupPath, "valdaFen.ini"), Path.Combine(home, "valdaFen.ini"), True)
         File.Delete(Path.Combine(home, "Licence.INI"))
         Dim frm As frmDBConverter = Global.valdaFen.My.MyProject.Forms.frmDBConverter
         frm.Show()
@@ -45,6 +45,10 @@ Friend Module TestProgram
                 For Each box As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList
                     texts.Add(CStr(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
                     box.Close()
+                Next
+                ' A file or folder dialog is cancelled.
+                For Each dialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "DialogForm").ToList
+                    dialog.Close()
                 Next
             End Sub
         closer.Start()
