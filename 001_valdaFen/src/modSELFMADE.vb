@@ -28,14 +28,14 @@ Public Class cls_Check4Update
         Dim myWebResponse As HttpWebResponse
         Dim myWebSource As Stream
 
-        myWebRequest = CType(WebRequest.Create(sourceUri.ToString), HttpWebRequest)
-        myWebResponse = CType(myWebRequest.GetResponse(), HttpWebResponse)
-        myWebSource = myWebResponse.GetResponseStream()
         Dim myReadBuffer As Byte()
         ReDim myReadBuffer(Convert.ToInt32(100000))
         Dim bytesRead As Integer = myReadBuffer.Length
         Dim totBytesRead As Integer = 0
         Try
+            myWebRequest = CType(WebRequest.Create(sourceUri.ToString), HttpWebRequest)
+            myWebResponse = CType(myWebRequest.GetResponse(), HttpWebResponse)
+            myWebSource = myWebResponse.GetResponseStream()
             ' Download external Version File from Site and Read in Version Number of each file
             While bytesRead > 0
                 Dim nRead As Integer = myWebSource.Read(myReadBuffer, totBytesRead, Convert.ToInt32(bytesRead))
