@@ -51,7 +51,7 @@ Public Class DsnTests
         frm.btnSave.PerformClick()
         CloseMainForm()
 
-        frm = StartMainForm(freshIni:=False)
+        frm = StartMainForm(keepSettings:=True)
         frm.cmbDestDSN.SelectedItem = MariaDBDsn
         Assert.Equal({"MariaDB Unicode", "dsn_user", "dsn_secret"}, {frm.txtDriverDestination.Text, frm.txtUsernameDestination.Text, frm.txtPasswordDestination.Text})
     End Sub
