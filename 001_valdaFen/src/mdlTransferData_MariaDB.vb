@@ -283,7 +283,7 @@ ExitSub:
                         tt = frmDBConverter.txtStatus
                         tt.Text = tt.Text & glbSUBS.msg & lngCounter & vbCrLf & "------------" & vbCrLf
 
-                        TableMariaDBName = MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
+                        TableMariaDBName = MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strMapString2 = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
 
                         ' insert record
                         i = 0
@@ -444,7 +444,7 @@ ExitSub:
                                         If bMultipleMapping = False Or (bMultiple > 1 And bMultipleMapping = True) Then
                                             ' not a multiple column insert
 
-                                            If bolInsertMultiple Then
+                                            If strMappingArg2 <> "" Then
                                                 strSQL2 = strSQL2 & MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, strMappingArg2)
                                             Else
                                                 strSQL2 = strSQL2 & MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, .Fields(i - 1).Name)

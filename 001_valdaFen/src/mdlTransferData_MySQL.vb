@@ -200,7 +200,7 @@ SubReturn:
                     Do
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", cultureinfo.CultureInfo)
                         frmDBConverter.txtStatus.Text &= msg & RecNum & vbCrLf & "------------" & vbCrLf
-                        TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
+                        TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sCleanRowContentEnd = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
                         count1 = 0
                         sqlTarget = "Insert into " & SchemaNameDestination & "." & TableMySQLName
                         Fieldnames = " ("
@@ -325,7 +325,7 @@ SubReturn:
                                     'Check if rowitem should be imported
                                     If bFound = True Then
                                         If bCommaFound = False Or iBracketCounter > 1 And bCommaFound = True Then
-                                            If IsNull Then
+                                            If sTmpCol <> "" Then
                                                 'Mapped column: use the column name from the mapping
                                                 Fieldnames = Fieldnames & MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, sTmpCol)
                                             Else 'all other normal cases

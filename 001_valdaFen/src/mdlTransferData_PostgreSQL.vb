@@ -277,7 +277,7 @@ Module mdlTransferData_PostgreSQL
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", mySelectedCultureTable.CultureInfo)
                         frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & msg & iCounter & vbCrLf & "------------" & vbCrLf
 
-                        TablePostgreSQLName = PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
+                        TablePostgreSQLName = PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(Tbl = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
                         i = 0
                         strInto = "Insert into " & SchemaNameDestination & "." & TablePostgreSQLName
                         strFieldList = " ("
@@ -299,7 +299,7 @@ Module mdlTransferData_PostgreSQL
                                     MapiFlds = Tmp
                                     ScanT = Tmp
                                     i = -1
-                                    While InStr(MapiFlds, "XXX") = 0 And ScanT <> Tbl
+                                    While Not (InStr(MapiFlds, "XXX") = 0 And ScanT <> Tbl)
                                         If InStr(ScanT, ",") > 0 Then
                                             MapiFlds = Left(ScanT, InStr(ScanT, ",") - 1)
                                             ScanT = Mid(ScanT, InStr(ScanT, ",") + 1)
@@ -430,7 +430,7 @@ Module mdlTransferData_PostgreSQL
 
                                     If translate = True Then
                                         If MultiMap = False Or (ArrFldCnt > 1 And MultiMap = True) Then
-                                            If blnInserted Then
+                                            If MapiFlds <> "" Then
                                                 strFieldList = strFieldList & PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, MapiFlds)
                                             Else
                                                 strFieldList = strFieldList & PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, .Fields(i - 1).Name)

@@ -270,7 +270,7 @@ Module mdlTransferData_SQLite
 
                         'Access-Attribute-Loop
                         TableSQLiteName = SQLiteName(frmDBConverter.chkAllowSpecialChars.Checked,
-                            frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
+                            frmDBConverter.chkAllowSpaces.Checked, If(MappingMatchDest = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
                         j = 0
 
                         SQLString2 = "Insert into " & TableSQLiteName
@@ -409,7 +409,7 @@ Module mdlTransferData_SQLite
                                     'Only process if Attribute is not in Mapping-Array or at number of comma-separated attribute
                                     If MappingAttrib Then
                                         If MappingvalueUsed = False Or SignalCount > 1 And MappingvalueUsed Then
-                                            If Flag Then
+                                            If TempDateDest <> "" Then
                                                 SQLString3 &= SQLiteName(frmDBConverter.chkAllowSpecialChars.Checked,
                                                     frmDBConverter.chkAllowSpaces.Checked, TempDateDest)
                                             Else
