@@ -76,11 +76,12 @@ Partial Public Class frmDBConverter
         cmbTargetTableName.Items.Clear()
         lstSourceAttribute.Items.Clear()
         lstTargetAttribute.Items.Clear()
+        correlations.Clear()
         cmbSourceTableName.Items.AddRange(MappingList("SourceTableName", "SourceTableName"))
         cmbTargetTableName.Items.AddRange(MappingList("TargetTableName", "TargetTableName"))
         If cmbSourceTableName.Items.Count > 0 Then cmbSourceTableName.SelectedIndex = 0
         If cmbTargetTableName.Items.Count > 0 Then cmbTargetTableName.SelectedIndex = 0
-        ReloadGraphicalAttributeRelationships()
+        picAttributeRelations.Refresh()
     End Sub
 
     Private Sub cmbSourceTableName_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbSourceTableName.SelectedIndexChanged
@@ -92,19 +93,23 @@ Partial Public Class frmDBConverter
     End Sub
 
     ''' <summary>
-    ''' A table's attributes: after btnReadFromDB the columns of the connected database, chosen as the
-    ''' side's table (its handler lists them through MakeFieldList_X; entry 0 is the placeholder),
-    ''' else the file's section.
+    ''' A table's attributes: the file's section, related by position as the file pairs them; after
+    ''' btnReadFromDB the columns of the connected database, chosen as the side's table (its handler
+    ''' lists them through MakeFieldList_X; entry 0 is the placeholder), unrelated.
     ''' </summary>
     Private Sub FillAttributes(ByVal cmbTable As ComboBox, ByVal cmbDBTables As ComboBox, ByVal lstDBColumns As ListBox, ByVal lstAttributes As ListBox, ByVal sectionPrefix As String)
         lstAttributes.Items.Clear()
         If Len(btnReadFromDB.Tag) = 0 Then
             lstAttributes.Items.AddRange(MappingList(sectionPrefix & cmbTable.Text, "Attribute"))
-        ElseIf cmbTable.SelectedIndex > 0 Then
-            cmbDBTables.Text = cmbTable.Text
-            lstAttributes.Items.AddRange(lstDBColumns.Items.Cast(Of Object).ToArray)
+            correlations = Enumerable.Range(0, Math.Min(lstSourceAttribute.Items.Count, lstTargetAttribute.Items.Count)).Select(Function(n) Tuple.Create(n, n)).ToList
+        Else
+            If cmbTable.SelectedIndex > 0 Then
+                cmbDBTables.Text = cmbTable.Text
+                lstAttributes.Items.AddRange(lstDBColumns.Items.Cast(Of Object).ToArray)
+            End If
+            ReloadGraphicalAttributeRelationships()
         End If
-        ReloadGraphicalAttributeRelationships()
+        picAttributeRelations.Refresh()
     End Sub
 
     ''' <summary>
@@ -192,15 +197,15 @@ Partial Public Class frmDBConverter
     End Sub
 
     ''' <summary>
-    ''' Draws the relations once through OnFormPaint: green where source and target are on one row
-    ''' (the file pairs attributes by position), red with Message61 where not.
+    ''' Shows the relations through OnFormPaint (joined once), also while clicks do not relate:
+    ''' green where source and target are on one row (the file pairs attributes by position), red
+    ''' with Message61 where not.
     ''' </summary>
     Private Sub btnCheckMappingRelation_Click(sender As Object, e As EventArgs) Handles btnCheckMappingRelation.Click
+        RemoveHandler picAttributeRelations.Paint, AddressOf OnFormPaint
+        AddHandler picAttributeRelations.Paint, AddressOf OnFormPaint
         picAttributeRelations.Visible = True
         picAttributeRelations.Refresh()
-        Using g As Graphics = picAttributeRelations.CreateGraphics()
-            OnFormPaint(picAttributeRelations, New PaintEventArgs(g, picAttributeRelations.ClientRectangle))
-        End Using
     End Sub
 
     ''' <summary>
@@ -228,8 +233,7 @@ Partial Public Class frmDBConverter
         AddHandler lstTargetAttribute.SelectedIndexChanged, AddressOf OnSelectionChanged
         AddHandler lstSourceAttribute.MouseDown, RelationsMouseDown
         AddHandler lstTargetAttribute.MouseDown, RelationsMouseDown
-        AddHandler picAttributeRelations.Paint, AddressOf OnFormPaint
-        picAttributeRelations.Visible = True
+        btnCheckMappingRelation_Click(sender, e)
         btnCheckRelationshipsOFF.BringToFront()
     End Sub
 

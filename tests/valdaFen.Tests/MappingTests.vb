@@ -99,4 +99,29 @@ Public Class MappingTests
         Assert.Equal({"1|Anna|Bonn"}, RowsOf(destDsn, "SELECT id, name, city FROM map_people"))
     End Sub
 
+    <Fact>
+    Public Sub RelationsSwitchedOn_AreMadeByClicksAndChecked_SwitchedOffNot()
+        Dim frm As frmDBConverter = StartMainForm()
+        frm.tabDBconnect.SelectedTab = frm.tbbDBMappings
+        frm.btnEditMappingGraphical.PerformClick()
+        For Each name As String In {"id", "name"}
+            frm.txtSourceAttribute.Text = name
+            frm.btnAddAttribute_SourceAttribute.PerformClick()
+            frm.txtTargetAttribute.Text = name & "_x"
+            frm.btnAddAttribute_TargetAttribute.PerformClick()
+        Next
+
+        frm.btnCheckRelationshipsON.PerformClick()
+        frm.lstSourceAttribute.SetSelected(0, True)
+        frm.lstTargetAttribute.SetSelected(1, True)
+        Assert.Empty(frm.lstSourceAttribute.SelectedIndices)
+        Assert.StartsWith("Zuordnung nicht bündig", frm.StatusBar1.Panels(2).Text)
+
+        frm.btnCheckRelationshipsOFF.PerformClick()
+        frm.lstTargetAttribute.SetSelected(1, True)
+        frm.lstSourceAttribute.SetSelected(1, True)
+        frm.lstTargetAttribute.SetSelected(0, True)
+        Assert.Equal({1}, frm.lstSourceAttribute.SelectedIndices.Cast(Of Integer))
+    End Sub
+
 End Class
