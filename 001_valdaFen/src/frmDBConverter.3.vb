@@ -115,11 +115,11 @@ Partial Public Class frmDBConverter
     Private Sub setTimerOnOff4Relationships()
 
         If GroupBox10.Visible Then
-            AddHandler Timer1.Tick, AddressOf lstSource_CheckScroll
+            AddHandler Timer3.Tick, AddressOf lstSource_CheckScroll
             Timer3.Start()
 
 
-            AddHandler Timer2.Tick, AddressOf lstTarget_CheckScroll
+            AddHandler Timer4.Tick, AddressOf lstTarget_CheckScroll
             Timer4.Start()
 
         Else
