@@ -232,8 +232,9 @@ Module mdlMainSubs
 					Try
 						' Fields are copied by position, so dt must have its columns in the
 						' recordset's field order. When a field cannot be stored, the remaining
-						' fields of that row are skipped, but the row is still added.
-						dr.Item(dt.Columns.Item(i)) = rst.Fields.Item(i).Value
+						' fields of that row are skipped, but the row is still added. A date is
+						' stored as NonNull writes it, the form CopyRow_X converts from.
+						dr.Item(dt.Columns.Item(i)) = If(TypeOf rst.Fields.Item(i).Value Is Date, NonNull(rst.Fields.Item(i).Value), rst.Fields.Item(i).Value)
 
 					Catch e As Exception
 						Exit For

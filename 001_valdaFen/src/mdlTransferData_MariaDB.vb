@@ -690,6 +690,8 @@ ExitSub:
                 MariaDBType = "DATETIME"
             Case 125
                 MariaDBType = "CHAR(50)"
+            Case 135
+                MariaDBType = "DATETIME"
             Case Else
                 MariaDBType = "LONGTEXT"
         End Select

@@ -1,0 +1,97 @@
+''' <summary>
+''' Converting through btnStart as a user does: each action, and a table copied into each
+''' destination type that runs here; unlicensed, so one table and one row.
+''' </summary>
+Public Class ConvertTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseMainForm()
+    End Sub
+
+    ''' <summary>
+    ''' conv_kinds (the first row with a NULL timestamp, the second with a NULL text) and conv_more,
+    ''' in PostgreSQL's schema conv_schema, so that copying to PostgreSQL goes to another schema.
+    ''' </summary>
+    Private Shared Sub MakeSource(ByVal dbType As String, ByVal dsn As String)
+        Dim prefix As String = If(dbType = "PostgreSQL", "conv_schema.", "")
+        Dim timestamp As String = If(dbType = "MariaDB", "DATETIME NULL", "TIMESTAMP NULL")
+        If prefix <> "" Then ExecuteOn(dsn, "CREATE SCHEMA IF NOT EXISTS conv_schema")
+        ExecuteOn(dsn, "DROP TABLE IF EXISTS " & prefix & "conv_kinds", "DROP TABLE IF EXISTS " & prefix & "conv_more",
+                  "CREATE TABLE " & prefix & "conv_kinds (name VARCHAR(40), qty INTEGER, price DECIMAL(10,2), made " & timestamp & ", gone " & timestamp & ", ok BOOLEAN, note TEXT)",
+                  "INSERT INTO " & prefix & "conv_kinds VALUES ('apple', 3, 1.25, '2024-01-15 13:05:00', NULL, " & If(dbType = "PostgreSQL", "TRUE", "1") & ", 'red')",
+                  "INSERT INTO " & prefix & "conv_kinds VALUES ('pear', 7, 2.50, '2023-12-31 23:59:59', '2024-02-01 08:00:00', " & If(dbType = "PostgreSQL", "FALSE", "0") & ", NULL)",
+                  "CREATE TABLE " & prefix & "conv_more (id INTEGER)", "INSERT INTO " & prefix & "conv_more VALUES (1)")
+    End Sub
+
+    Private Shared Function StartConnected(ByVal srcType As String, ByVal srcDsn As String, ByVal destType As String, ByVal destDsn As String) As frmDBConverter
+        MakeSource(srcType, srcDsn)
+        ExecuteOn(destDsn, "DROP TABLE IF EXISTS conv_kinds")
+        Dim frm As frmDBConverter = StartMainForm()
+        If srcType = "PostgreSQL" Then frm.txtExistingDBnameSource.Text = "conv_schema"
+        ConnectSource(frm, srcType, srcDsn)
+        ConnectDestination(frm, destType, destDsn)
+        frm.cmbAccessTables.Text = "conv_kinds"
+        Return frm
+    End Function
+
+    Private Shared Sub Start(ByVal frm As frmDBConverter, ByVal action As RadioButton)
+        action.Checked = True
+        Assert.Empty(MessageBoxesOf(Sub() frm.btnStart.PerformClick()))
+        Assert.Equal("Aktion beendet.", frm.StatusBar1.Panels(2).Text)
+        Assert.True(frm.imgTLgreen.Visible)
+    End Sub
+
+    ''' <summary>
+    ''' Rows as RowsOf reads them, a CHAR column's padding cut.
+    ''' </summary>
+    Private Shared Function Rows(ByVal dsn As String, ByVal sql As String) As IEnumerable(Of String)
+        Return RowsOf(dsn, sql).Select(Function(row) String.Join("|", row.Split("|"c).Select(Function(value) value.TrimEnd)))
+    End Function
+
+    <Theory>
+    <InlineData("PostgreSQL", PostgreSQLDsn, "MariaDB", MariaDBDsn, "apple|3|1.25|01/15/2024 13:05:00||1|red")>
+    <InlineData("MariaDB", MariaDBDsn, "PostgreSQL", PostgreSQLDsn, "apple|3|1.25|01/15/2024 13:05:00||1|red")>
+    <InlineData("PostgreSQL", PostgreSQLDsn, "SQLite", SQLiteDsn, "apple|3|1.25|2024-01-15 13:05:00||True|red")>
+    <InlineData("SQLite", SQLiteDsn, "MySQL", MariaDBDsn, "apple|3|1.25|01/15/2024 13:05:00||1|red")>
+    <InlineData("PostgreSQL", PostgreSQLDsn, "PostgreSQL", PostgreSQLDsn, "apple|3|1.25|01/15/2024 13:05:00||True|red")>
+    Public Sub CopyTable_CreatesItAndCopiesTheFirstRow(ByVal srcType As String, ByVal srcDsn As String, ByVal destType As String, ByVal destDsn As String, ByVal row As String)
+        Dim frm As frmDBConverter = StartConnected(srcType, srcDsn, destType, destDsn)
+
+        Start(frm, frm.rdoDbAction_0)
+        Assert.Equal({row}, Rows(destDsn, "SELECT * FROM conv_kinds"))
+        Assert.Equal({"1"}, RowsOf(destDsn, "SELECT COUNT(*) FROM conv_kinds WHERE gone IS NULL"))
+    End Sub
+
+    <Fact>
+    Public Sub StructureThenContentThenTheRowShown_FillTheTable()
+        Dim frm As frmDBConverter = StartConnected("PostgreSQL", PostgreSQLDsn, "MariaDB", MariaDBDsn)
+
+        Start(frm, frm.rdoDbAction_1)
+        Assert.Equal({"varchar", "int", "double", "datetime", "datetime", "tinyint", "longtext"},
+                     RowsOf(MariaDBDsn, "SELECT DATA_TYPE FROM information_schema.columns WHERE table_schema = 'valdafen_test' AND table_name = 'conv_kinds' ORDER BY ORDINAL_POSITION"))
+        Assert.Empty(RowsOf(MariaDBDsn, "SELECT * FROM conv_kinds"))
+
+        Start(frm, frm.rdoDbAction_2)
+        Assert.Equal({"apple|3|1.25|01/15/2024 13:05:00||1|red"}, RowsOf(MariaDBDsn, "SELECT * FROM conv_kinds"))
+
+        frm.gridData.CurrentRowIndex = 1
+        Start(frm, frm.rdoDbAction_3)
+        Assert.False(frm.optDataDelete.Enabled)
+        Assert.Equal("pear|7|2.5|12/31/2023 23:59:59|02/01/2024 08:00:00|0|", RowsOf(MariaDBDsn, "SELECT * FROM conv_kinds WHERE qty = 7").Single)
+    End Sub
+
+    <Theory>
+    <InlineData("MariaDB", MariaDBDsn, "DROP DATABASE IF EXISTS conv_newdb", "SHOW TABLES FROM conv_newdb")>
+    <InlineData("PostgreSQL", PostgreSQLDsn, "DROP SCHEMA IF EXISTS conv_newdb CASCADE", "SELECT table_name FROM information_schema.tables WHERE table_schema = 'conv_newdb'")>
+    Public Sub CopyDatabase_MakesTheNewDatabaseOrSchema_AndCopiesTheFirstTable(ByVal destType As String, ByVal destDsn As String, ByVal drop As String, ByVal tables As String)
+        ExecuteOn(destDsn, drop)
+        Dim frm As frmDBConverter = StartConnected("PostgreSQL", PostgreSQLDsn, destType, destDsn)
+        frm.txtNewDBnameDestination.Text = "conv_newdb"
+
+        Start(frm, frm.rdoDbAction_4)
+        Assert.Equal({"conv_kinds"}, RowsOf(destDsn, tables))
+        Assert.Equal(1, RowsOf(destDsn, "SELECT * FROM conv_newdb.conv_kinds").Count)
+    End Sub
+
+End Class
