@@ -11,6 +11,7 @@ Public Class frmStatusReport
         Dim fn As New OpenDialog
 
         rst = fn.SaveFileName("", "Text Files (*.TXT)|*.TXT|All Files (*.*)|*.*")
+        If rst.Length > 0 Then File.WriteAllText(rst, txtStatus.Text)
     End Sub
 
 	Private Sub btnOKButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOKButton.Click
