@@ -790,6 +790,7 @@ ExitSub:
                 If StopProcessing = True Then Exit Function
 
                 CreateDB_MariaDB = True
+                If SimulateConversion Then SchemaNameDestination = NewDBMariaDBName : Exit Function
 
                 Dim srcDBType As String = frmDBConverter.cmbDestDBtype.Text
                 Dim srcDSN As String = frmDBConverter.cmbDestDSN.Text

@@ -617,6 +617,7 @@ SubReturn:
                 '******************************************************
                 If StopProcessing = True Then GoTo SubReturn
                 CreateDB_MySQL = True 'Database created
+                If SimulateConversion Then SchemaNameDestination = NewDBMySQLName : GoTo SubReturn
                 DestDBType = frmDBConverter.cmbDestDBtype.Text
                 Dim DestDSN As String = frmDBConverter.cmbDestDSN.Text
                 Dim DestPWD As String = frmDBConverter.txtPasswordDestination.Text

@@ -94,4 +94,19 @@ Public Class ConvertTests
         Assert.Equal(1, RowsOf(destDsn, "SELECT * FROM conv_newdb.conv_kinds").Count)
     End Sub
 
+    <Fact>
+    Public Sub SimulatingTheCopyIntoANewDatabase_ChangesNothing_StaysConnected_AndLogsTheStatements()
+        ExecuteOn(MariaDBDsn, "DROP DATABASE IF EXISTS conv_newdb")
+        Dim frm As frmDBConverter = StartConnected("PostgreSQL", PostgreSQLDsn, "MariaDB", MariaDBDsn)
+        DebugOutputOn = True
+        File.Delete(DebugOutputFile)
+        frm.chkSimulateConversion.Checked = True
+        frm.txtNewDBnameDestination.Text = "conv_newdb"
+
+        Start(frm, frm.rdoDbAction_4)
+        Assert.Empty(RowsOf(MariaDBDsn, "SHOW DATABASES LIKE 'conv_newdb'"))
+        Assert.True(frm.cmdDisconnectDestDB.Enabled)
+        Assert.Contains("Insert into conv_newdb.`conv_kinds`", File.ReadAllText(DebugOutputFile))
+    End Sub
+
 End Class
