@@ -64,9 +64,9 @@ Partial Public Class frmDBConverter
         Dim culture = DirectCast(cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
         Dim zipName As String = CreateNoInstallerPackage(Path.GetTempPath, "valdaFen_NoInstall")
         If zipName.Length > 0 Then
-            MsgBox(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message59", culture.CultureInfo) & Path.GetTempPath & zipName, MsgBoxStyle.Information)
+            MsgBox(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message62", culture.CultureInfo) & Path.GetTempPath & zipName, MsgBoxStyle.Information)
         Else
-            MsgBox(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message60", culture.CultureInfo), MsgBoxStyle.Exclamation)
+            MsgBox(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message63", culture.CultureInfo), MsgBoxStyle.Exclamation)
         End If
     End Sub
 

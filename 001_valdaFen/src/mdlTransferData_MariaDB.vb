@@ -690,6 +690,8 @@ ExitSub:
                 MariaDBType = "DATETIME"
             Case 125
                 MariaDBType = "CHAR(50)"
+            Case 135
+                MariaDBType = "DATETIME"
             Case Else
                 MariaDBType = "LONGTEXT"
         End Select
@@ -788,6 +790,7 @@ ExitSub:
                 If StopProcessing = True Then Exit Function
 
                 CreateDB_MariaDB = True
+                If SimulateConversion Then SchemaNameDestination = NewDBMariaDBName : Exit Function
 
                 Dim srcDBType As String = frmDBConverter.cmbDestDBtype.Text
                 Dim srcDSN As String = frmDBConverter.cmbDestDSN.Text

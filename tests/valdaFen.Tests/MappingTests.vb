@@ -81,21 +81,19 @@ Public Class MappingTests
     Public Sub ACopyWithTheMapping_FillsOnlyTheTargetColumns_AndWithoutItAllColumns(ByVal srcType As String, ByVal srcDsn As String, ByVal destType As String, ByVal destDsn As String)
         Dim frm As frmDBConverter = StartConnected(srcType, srcDsn, destType, destDsn)
         BuildMapping(frm)
-        Dim copyTableData As Action = AddressOf CopyTableData_MariaDB
-        If destType = "MySQL" Then copyTableData = AddressOf CopyTableData_MySQL
-        If destType = "SQLite" Then copyTableData = AddressOf CopyTableData_SQLite
-        If destType = "PostgreSQL" Then copyTableData = AddressOf CopyTableData_PostgreSQL
 
-        ' As btnStart's action 2 (copy the content): the mapping, the tables, the destination's routine.
+        ' btnStart's action 2 (copy the content) with the mapping chosen, then without it.
+        frm.tabDBconnect.SelectedTab = frm.tabDBConverter
         frm.cmbMappingName.SelectedItem = "map_people.ini"
         frm.cmbAccessTables.Text = "map_people"
         frm.cmbMySQLTables.Text = "map_target"
-        Assert.Empty(MessageBoxesOf(copyTableData))
+        frm.rdoDbAction_2.Checked = True
+        Assert.Empty(MessageBoxesOf(Sub() frm.btnStart.PerformClick()))
         Assert.Equal({"1|Anna"}, RowsOf(destDsn, "SELECT nr, label FROM map_target"))
 
         frm.cmbMappingName.SelectedIndex = 0
         frm.cmbMySQLTables.Text = "map_people"
-        Assert.Empty(MessageBoxesOf(copyTableData))
+        Assert.Empty(MessageBoxesOf(Sub() frm.btnStart.PerformClick()))
         Assert.Equal({"1|Anna|Bonn"}, RowsOf(destDsn, "SELECT id, name, city FROM map_people"))
     End Sub
 
