@@ -133,6 +133,14 @@ Partial Public Class frmDBConverter
     End Sub
 
     ''' <summary>
+    ''' The cursor locations chosen on the configuration tab, as ConnectDatabase and RecordsetOpen read them.
+    ''' </summary>
+    Private Sub TakeCursorLocations()
+        cnnCursorLocation = If(optcnnCursorLocation0.Checked, "Client", "Server")
+        rstCursorLocation = If(optrstCursorLocation0.Checked, "Client", "Server")
+    End Sub
+
+    ''' <summary>
     ''' The connection string the connect handlers store in the database name's Tag: for MS Access
     ''' the DatabaseProvider with the file, else the DSN with user, password and database.
     ''' </summary>
@@ -177,8 +185,7 @@ Partial Public Class frmDBConverter
 
     Private Sub cmdConnectSrcDB_Click(sender As Object, e As EventArgs) Handles cmdConnectSrcDB.Click
         SetHourglass(True)
-        cnnCursorLocation = If(optcnnCursorLocation0.Checked, "Client", "Server")
-        rstCursorLocation = If(optrstCursorLocation0.Checked, "Client", "Server")
+        TakeCursorLocations()
         FileNameAccess = txtSrcDBName.Text
         txtSrcDBName.Tag = BuildConnectString(cmbSrcDBtype.Text, txtDsnSource.Text, txtUsernameSource.Text, txtPasswordSource.Text, txtSrcDBName.Text)
         SchemaNameSource = SchemaNameFor(cmbSrcDBtype.Text, txtExistingDBnameSource.Text, txtSrcDBName.Text, txtUsernameSource.Text)
@@ -210,8 +217,7 @@ Partial Public Class frmDBConverter
 
     Public Sub cmdConnectDestDB_Click(sender As Object, e As EventArgs) Handles cmdConnectDestDB.Click
         SetHourglass(True)
-        cnnCursorLocation = If(optcnnCursorLocation0.Checked, "Client", "Server")
-        rstCursorLocation = If(optrstCursorLocation0.Checked, "Client", "Server")
+        TakeCursorLocations()
         txtDestDBName.Tag = BuildConnectString(cmbDestDBtype.Text, txtDsnDestination.Text, txtUsernameDestination.Text, txtPasswordDestination.Text, txtDestDBName.Text)
         SchemaNameDestination = SchemaNameFor(cmbDestDBtype.Text, String.Empty, txtDestDBName.Text, txtUsernameDestination.Text)
         UserNamePostgreSQL = txtUsernameDestination.Text.Trim

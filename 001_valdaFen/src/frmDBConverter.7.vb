@@ -48,8 +48,7 @@ Partial Public Class frmDBConverter
         TargetCultureName = cmbCultureNameTarget.Text
         TargetDateTimeFormat = txtCultureDateFormatTarget.Text
         TargetDateTimeFormatFix = chkFixDTformatTarget.Checked
-        cnnCursorLocation = If(optcnnCursorLocation0.Checked, "Client", "Server")
-        rstCursorLocation = If(optrstCursorLocation0.Checked, "Client", "Server")
+        TakeCursorLocations()
         StopProcessing = False
         SimulateConversionSuccess = True
 
