@@ -32,6 +32,9 @@ Partial Public Class frmDBConverter
                           ByVal lstTable As ListBox, ByVal lblRecordCount As Label, ByVal lblColumn As Label, ByVal grid As DataGrid,
                           ByRef types() As String, ByRef lengths() As Integer, ByRef nullables() As String, ByVal schemaName As String)
         SetHourglass(True)
+        ' Emptied at once: MakeFieldList_X removes the items one by one, and Mono's ListBox throws
+        ' while drawing a list scrolled further down than the items left.
+        lstTable.Items.Clear()
         Select Case cmbDBtype.Text
             Case "MS Access"
                 MakeFieldList_Access(conn, cmbDBtype, cmbTables, lstTable, FileNameAccess, types, lengths, nullables, schemaName)
@@ -62,7 +65,16 @@ Partial Public Class frmDBConverter
                 MakeIndexList_SQLite(conn, cmbDBtype, txtDBName, cmbTables)
                 LoadData_SQLite(conn, cmbDBtype, cmbTables, lstTable, lblRecordCount, lblColumn, grid, txtDBName.Text, schemaName)
         End Select
+        PreviewOnly(grid)
         SetHourglass(False)
+    End Sub
+
+    ''' <summary>
+    ''' The grids preview what the recordset read: they offer no new row, on which Mono's DataGrid
+    ''' throws when the cursor moves into it.
+    ''' </summary>
+    Private Sub PreviewOnly(ByVal grid As DataGrid)
+        If TypeOf grid.DataSource Is DataTable Then DirectCast(grid.DataSource, DataTable).DefaultView.AllowNew = False
     End Sub
 
     Private Sub lstAccessTable_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstAccessTable.SelectedIndexChanged
@@ -125,6 +137,7 @@ Partial Public Class frmDBConverter
                 rs.Close()
             End If
             grid.DataSource = dt
+            PreviewOnly(grid)
             lblRecordCount.Text = CStr(dt.Rows.Count)
             lblColumn.Text = CStr(dt.Columns.Count)
         ElseIf errNumber <> 0 Then

@@ -60,6 +60,8 @@ Partial Public Class frmDBConverter
         StatusBar1.Panels(2).Text = msg
         ShowRunning(True, imgTLdefault)
 
+        ' A simulation names the new database or schema it did not make: the next run goes into the connected one.
+        Dim connectedSchema As String = SchemaNameDestination
         If action Is rdoDbAction_0 Then
             If createTable() Then copyData()
         ElseIf action Is rdoDbAction_1 Then
@@ -77,6 +79,7 @@ Partial Public Class frmDBConverter
             If rdoCreateDBschema.Checked AndAlso cmbDestDBtype.Text = "PostgreSQL" Then SchemaNameDestination = txtNewDBnameDestination.Text.Trim
             copyTables()
         End If
+        If SimulateConversion Then SchemaNameDestination = connectedSchema
 
         ' Message57: "Aktion beendet.", Message58: "Aktion mit Fehlern beendet.", Message59: "Aktion abgebrochen."
         Dim succeeded As Boolean = SimulateConversionSuccess And Not StopProcessing

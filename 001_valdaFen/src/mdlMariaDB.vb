@@ -147,7 +147,6 @@ Module mdlMariaDB
    End Sub
 
    Public Sub MakeIndexList_MariaDB(ByRef cnn As ADODB.Connection, ByVal cmbSrcDBtype As System.Windows.Forms.ComboBox, ByVal txtSrcDBName As System.Windows.Forms.TextBox, ByVal cmbSrcTables As System.Windows.Forms.ComboBox)
-      Dim TotalRows As Short = 0
       Dim PreviousIndexName As String = String.Empty
       Dim CurrentIndexName As String = String.Empty
       Dim OldRecordCount As Integer = 0
@@ -183,20 +182,17 @@ Module mdlMariaDB
                   End If
 
                   If rs1.Fields("Key_name").Value = "PRIMARY" Then
-                     Do While rs1.Fields("Key_name").Value = "PRIMARY"
-                        rs1.MoveNext()
-                        TotalRows += 1
-                     Loop
-
-                     If rs1.Fields("Key_name").Value <> PreviousIndexName Then TypeMariaDBIndex(UBound(TypeMariaDBIndex)) = "UNIQUE " & rs1.Fields("Key_name").Value & " ("
-                     PreviousIndexName = rs1.Fields("Key_name").Value
+                     ' The PRIMARY rows, one per key column, give the key's columns; the cursor
+                     ' stays on the last of them. PRIMARY names no other index, so the table does.
+                     TypeMariaDBIndex(UBound(TypeMariaDBIndex)) = "UNIQUE PK_" & cmbSrcTables.Text & " ("
 
                      Dim strTemp1 As String = String.Empty
 
-                     For i As Short = 1 To TotalRows
+                     Do
                         strTemp1 &= rs1.Fields("Column_name").Value & ","
-                        If i < TotalRows Then rs1.MoveNext()
-                     Next
+                        rs1.MoveNext()
+                     Loop Until rs1.EOF OrElse rs1.Fields("Key_name").Value <> "PRIMARY"
+                     rs1.MovePrevious()
 
                      strTemp1 = Left(strTemp1, (strTemp1.Length - 1))
 

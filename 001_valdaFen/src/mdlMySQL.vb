@@ -174,7 +174,6 @@ Module mdlMySQL
     ' Is the indexed definitions good ?
     '
     Public Sub MakeIndexList_MySQL(ByRef cnn As Connection, ByVal cmbSrcDBtype As ComboBox, ByVal txtSrcDBName As TextBox, ByVal cmbSrcTables As ComboBox)
-        Dim Number As Short = 0
         Dim LastIndex As String = String.Empty
         Dim FirstIndex As String = String.Empty
         Dim NoRecords As Integer = 0
@@ -209,26 +208,21 @@ Module mdlMySQL
                                 ReDim Preserve TypeMySQLIndex(UBound(TypeMySQLIndex) + 1)
                             End If
                             If rs1.Fields("Key_name").Value = "PRIMARY" Then
-                                ' Counts the PRIMARY rows, one per key column, and leaves the
-                                ' cursor on the first row after them.
-                                Do While rs1.Fields("Key_name").Value = "PRIMARY"
-                                    rs1.MoveNext()
-                                    Number += 1
-                                Loop
-                                If rs1.Fields("Key_name").Value <> LastIndex Then TypeMySQLIndex(UBound(TypeMySQLIndex)) = "UNIQUE " & rs1.Fields("Key_name").Value & " ("
-                                LastIndex = rs1.Fields("Key_name").Value
+                                ' The PRIMARY rows, one per key column, give the key's columns;
+                                ' the cursor stays on the last of them. PRIMARY names no other
+                                ' index, so the table does.
+                                TypeMySQLIndex(UBound(TypeMySQLIndex)) = "UNIQUE PK_" & cmbSrcTables.Text & " ("
                                 '
                                 Dim TypeMySQLIndexValue As String = String.Empty
-                                For n As Short = 1 To Number
+                                Do
                                     TypeMySQLIndexValue &= rs1.Fields("Column_name").Value & ","
-                                    If n < Number Then
-                                        rs1.MoveNext()
-                                    End If
-                                Next n
+                                    rs1.MoveNext()
+                                Loop Until rs1.EOF OrElse rs1.Fields("Key_name").Value <> "PRIMARY"
+                                rs1.MovePrevious()
                                 TypeMySQLIndexValue = Left(TypeMySQLIndexValue, TypeMySQLIndexValue.Length - 1)
-                                ' With Number = 2 and columns a and b, this gives "UNIQUE k (a,b),
-                                ' ADD PRIMARY KEY (a,b". The closing ");" is added when the
-                                ' definition is closed.
+                                ' With columns a and b, this gives "UNIQUE PK_t (a,b), ADD PRIMARY
+                                ' KEY (a,b". The closing ");" is added when the definition is
+                                ' closed.
                                 TypeMySQLIndex(UBound(TypeMySQLIndex)) &= TypeMySQLIndexValue & "), ADD PRIMARY KEY (" & TypeMySQLIndexValue
                             Else
                                 If rs1.Fields("Key_name").Value <> LastIndex Then

@@ -225,12 +225,11 @@ Module mdlPostgreSQL
                                 TypePostgreSQLIndex(UBound(TypePostgreSQLIndex)) = "INDEX " & .Fields("indexname").Value & " ("
                             End If
                             idxDefinition = .Fields("indexdef").Value
-                            ' Keeps the text between the first (" and the next "). Example: CREATE
-                            ' INDEX ix ON public.t USING btree ("Name") gives Name. If no ")
-                            ' follows, Mid gets a negative length and throws, which the Catch
-                            ' below logs.
-                            idxDefinition = Mid(idxDefinition, InStr(idxDefinition, "(" & Chr(34)) + 2)
-                            idxDefinition = Mid(idxDefinition, 1, InStr(idxDefinition, Chr(34) & ")") - 1)
+                            ' Keeps the column list between the first ( and the next ), without
+                            ' quotes. Example: CREATE INDEX ix ON public.t USING btree ("Name", id)
+                            ' gives Name, id.
+                            idxDefinition = Mid(idxDefinition, InStr(idxDefinition, "(") + 1)
+                            idxDefinition = Replace(Mid(idxDefinition, 1, InStr(idxDefinition, ")") - 1), Chr(34), "")
                             TypePostgreSQLIndex(UBound(TypePostgreSQLIndex)) &= idxDefinition
                             ' IdxName is set just before the test, so the test always holds and
                             ' every column gets a trailing comma. Closing an entry turns that last

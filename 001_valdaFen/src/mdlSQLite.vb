@@ -221,16 +221,13 @@ Module mdlSQLite
                                 ' The rewrite turns a CREATE INDEX statement into a fragment, and
                                 ' the order matters. With table Orders, CREATE UNIQUE INDEX
                                 ' "idx_Orders" ON "Orders" ("Id") becomes UNIQUE "idx_Orders" ON
-                                ' "Orders" ("Id"), then UNIQUE "idx_Orders" "Orders" ("Id"), then
-                                ' UNIQUE "idx_Orders" ("Id"), then UNIQUE "idx" ("Id"), and
-                                ' finally UNIQUE idx (Id). Quotes are stripped last because the
-                                ' table-name step looks for the quoted name. Replace compares
-                                ' case-sensitively here, so lower-case keywords pass through
-                                ' unchanged.
+                                ' "Orders" ("Id"), then UNIQUE "idx_Orders" ("Id") (ON and the
+                                ' table name, quoted or not, dropped), then UNIQUE "idx" ("Id"),
+                                ' and finally UNIQUE idx (Id). Replace compares case-sensitively
+                                ' here, so lower-case keywords pass through unchanged.
                                 sIndexSQL = Replace(sIndexSQL, "CREATE UNIQUE INDEX ", "UNIQUE ")
                                 sIndexSQL = Replace(sIndexSQL, "CREATE INDEX ", "INDEX ")
-                                sIndexSQL = Replace(sIndexSQL, " ON ", " ")
-                                sIndexSQL = Replace(sIndexSQL, """" & cmbSrcTables.Text & """" & " ", "")
+                                sIndexSQL = Left(sIndexSQL, InStr(sIndexSQL, " ON ")) & Mid(sIndexSQL, InStr(sIndexSQL, "("))
                                 sIndexSQL = Replace(sIndexSQL, "_" & cmbSrcTables.Text, "")
                                 sIndexSQL = Replace(sIndexSQL, """", "")
 

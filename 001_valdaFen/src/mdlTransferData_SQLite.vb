@@ -714,6 +714,7 @@ Module mdlTransferData_SQLite
         Dim cci2 = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
         Dim Ret As Boolean = False
         Try
+            If SimulateConversion Then Return True
             If System.IO.File.Exists(dbName) Then
             Else
                 SQLiteCreateDB(dbName)
@@ -726,6 +727,8 @@ Module mdlTransferData_SQLite
             Dim CnText As String = frmDBConverter.txtDestDBName.Tag
             CnText = Replace(CnText, "Data Source=" & frmDBConverter.txtDsnDestination.Text,
                 "Data Source=" & frmDBConverter.txtNewDsnNameDestination.Text)
+            ' The new DSN names its own file: the connected one's Initial Catalog goes.
+            CnText = Split(CnText, ";Initial Catalog=")(0)
             frmDBConverter.txtDestDBName.Tag = CnText
 
             Ret = GetDBTables_SQLite(cnn, frmDBConverter.txtDestDBName,

@@ -49,6 +49,11 @@ Public Class Recordset
         Position += 1
     End Sub
 
+    Public Sub MovePrevious()
+        If Position = 0 Then Throw NoCurrentRecord()
+        Position -= 1
+    End Sub
+
     ' Runs the reader and keeps its columns and rows; gives the records affected.
     Friend Function Fill(read As Func(Of Object)) As Integer
         Try

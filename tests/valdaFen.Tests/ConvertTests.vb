@@ -94,8 +94,32 @@ Public Class ConvertTests
         Assert.Equal(1, RowsOf(destDsn, "SELECT * FROM conv_newdb.conv_kinds").Count)
     End Sub
 
+    ''' <summary>
+    ''' "DB kopieren" into SQLite with "Erstellen" and a new DSN: the tables land in the new DSN's
+    ''' file, though the connected DSN's file is named, as the DSN-Credentials tab fills it in.
+    ''' </summary>
     <Fact>
-    Public Sub SimulatingTheCopyIntoANewDatabase_ChangesNothing_StaysConnected_AndLogsTheStatements()
+    Public Sub CopyDatabase_IntoANewSQLiteDsn_FillsItsFile()
+        MakeSource("PostgreSQL", PostgreSQLDsn)
+        ExecuteOn(SQLiteDsn, "DROP TABLE IF EXISTS conv_kinds")
+        ExecuteOn("valdaFen_SQLite_new", "DROP TABLE IF EXISTS conv_kinds")
+        Dim frm As frmDBConverter = StartMainForm()
+        frm.txtExistingDBnameSource.Text = "conv_schema"
+        ConnectSource(frm, "PostgreSQL", PostgreSQLDsn)
+        frm.cmbDestDBtype.SelectedItem = "SQLite"
+        frm.cmbDestDSN.SelectedItem = SQLiteDsn
+        frm.cmdConnectDestDB.PerformClick()
+        frm.cmbAccessTables.Text = "conv_kinds"
+        frm.txtNewDBnameDestination.Text = "/tmp/valdafen_new.sqlite"
+        frm.txtNewDsnNameDestination.Text = "valdaFen_SQLite_new"
+
+        Start(frm, frm.rdoDbAction_4)
+        Assert.Single(RowsOf("valdaFen_SQLite_new", "SELECT * FROM conv_kinds"))
+        Assert.Empty(RowsOf(SQLiteDsn, "SELECT name FROM sqlite_master WHERE name = 'conv_kinds'"))
+    End Sub
+
+    <Fact>
+    Public Sub SimulatingTheCopyIntoANewDatabase_ChangesNothing_StaysConnected_AndLogsTheStatements_ThenARunGoesIntoTheConnectedOne()
         ExecuteOn(MariaDBDsn, "DROP DATABASE IF EXISTS conv_newdb")
         Dim frm As frmDBConverter = StartConnected("PostgreSQL", PostgreSQLDsn, "MariaDB", MariaDBDsn)
         DebugOutputOn = True
@@ -107,6 +131,33 @@ Public Class ConvertTests
         Assert.Empty(RowsOf(MariaDBDsn, "SHOW DATABASES LIKE 'conv_newdb'"))
         Assert.True(frm.cmdDisconnectDestDB.Enabled)
         Assert.Contains("Insert into conv_newdb.`conv_kinds`", File.ReadAllText(DebugOutputFile))
+
+        frm.chkSimulateConversion.Checked = False
+        Start(frm, frm.rdoDbAction_0)
+        Assert.Single(RowsOf(MariaDBDsn, "SELECT * FROM valdafen_test.conv_kinds"))
+    End Sub
+
+    ''' <summary>
+    ''' A table with a primary key (in SQLite with the unique index through which its index list
+    ''' finds it) and a second index, copied with "Index erstellen": each arrives on its columns.
+    ''' </summary>
+    <Theory>
+    <InlineData("PostgreSQL", PostgreSQLDsn, "MariaDB", MariaDBDsn, "SELECT CONCAT(INDEX_NAME, ':', NON_UNIQUE, ':', COLUMN_NAME) FROM information_schema.statistics WHERE table_schema = 'valdafen_test' AND table_name = 'conv_keys' ORDER BY 1", "conv_keys_pkey:1:id ix_conv_keys_name:1:name")>
+    <InlineData("MariaDB", MariaDBDsn, "PostgreSQL", PostgreSQLDsn, "SELECT indexdef FROM pg_indexes WHERE tablename = 'conv_keys' ORDER BY 1",
+                "CREATE INDEX ix_conv_keys_name_conv_keys ON public.conv_keys USING btree (name) CREATE UNIQUE INDEX ""PK_conv_keys_conv_keys"" ON public.conv_keys USING btree (id)")>
+    <InlineData("SQLite", SQLiteDsn, "MariaDB", MariaDBDsn, "SELECT CONCAT(INDEX_NAME, ':', NON_UNIQUE, ':', COLUMN_NAME) FROM information_schema.statistics WHERE table_schema = 'valdafen_test' AND table_name = 'conv_keys' ORDER BY 1", "ix_id:0:id ix_name:1:name PRIMARY:0:id")>
+    Public Sub CopyTable_WithIndexes_TheyArriveOnTheirColumns(ByVal srcType As String, ByVal srcDsn As String, ByVal destType As String, ByVal destDsn As String, ByVal indexes As String, ByVal expected As String)
+        ExecuteOn(srcDsn, "DROP TABLE IF EXISTS conv_keys", "CREATE TABLE conv_keys (id INTEGER PRIMARY KEY, name VARCHAR(40))",
+                  If(srcType = "SQLite", "CREATE UNIQUE INDEX ix_conv_keys_id ON conv_keys (id)", "SELECT 1"), "CREATE INDEX ix_conv_keys_name ON conv_keys (name)", "INSERT INTO conv_keys VALUES (1, 'Anna')")
+        ExecuteOn(destDsn, "DROP TABLE IF EXISTS conv_keys")
+        Dim frm As frmDBConverter = StartMainForm()
+        ConnectSource(frm, srcType, srcDsn)
+        ConnectDestination(frm, destType, destDsn)
+        frm.cmbAccessTables.Text = "conv_keys"
+
+        Start(frm, frm.rdoDbAction_0)
+        Assert.Equal(expected, String.Join(" ", RowsOf(destDsn, indexes)))
+        Assert.Equal({"1|Anna"}, RowsOf(destDsn, "SELECT * FROM conv_keys"))
     End Sub
 
 End Class
