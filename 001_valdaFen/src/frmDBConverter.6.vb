@@ -65,16 +65,9 @@ Partial Public Class frmDBConverter
                 MakeIndexList_SQLite(conn, cmbDBtype, txtDBName, cmbTables)
                 LoadData_SQLite(conn, cmbDBtype, cmbTables, lstTable, lblRecordCount, lblColumn, grid, txtDBName.Text, schemaName)
         End Select
-        PreviewOnly(grid)
+        ' The grid previews what the recordset read: Mono's DataGrid throws on a row added in it.
+        grid.ReadOnly = True
         SetHourglass(False)
-    End Sub
-
-    ''' <summary>
-    ''' The grids preview what the recordset read: they offer no new row, on which Mono's DataGrid
-    ''' throws when the cursor moves into it.
-    ''' </summary>
-    Private Sub PreviewOnly(ByVal grid As DataGrid)
-        If TypeOf grid.DataSource Is DataTable Then DirectCast(grid.DataSource, DataTable).DefaultView.AllowNew = False
     End Sub
 
     Private Sub lstAccessTable_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstAccessTable.SelectedIndexChanged
@@ -137,7 +130,7 @@ Partial Public Class frmDBConverter
                 rs.Close()
             End If
             grid.DataSource = dt
-            PreviewOnly(grid)
+            grid.ReadOnly = True
             lblRecordCount.Text = CStr(dt.Rows.Count)
             lblColumn.Text = CStr(dt.Columns.Count)
         ElseIf errNumber <> 0 Then
