@@ -42,11 +42,13 @@ Partial Public Class frmDBConverter
 #Region "Edit a mapping graphically"
 
     ''' <summary>
-    ''' The editor offers the entries of cmbMappingName and starts on the one chosen there.
+    ''' The editor offers the entries of cmbMappingName and starts on the one chosen there, centred
+    ''' on the page (the designer places it partly outside).
     ''' </summary>
     Private Sub btnEditMappingGraphical_Click(sender As Object, e As EventArgs) Handles btnEditMappingGraphical.Click
         cmbMappingNameGraphically.Items.Clear()
         cmbMappingNameGraphically.Items.AddRange(cmbMappingName.Items.Cast(Of Object).ToArray)
+        GroupBox10.Location = New Point((tbbDBMappings.ClientSize.Width - GroupBox10.Width) \ 2, (tbbDBMappings.ClientSize.Height - GroupBox10.Height) \ 2)
         GroupBox10.Visible = True
         setTimerOnOff4Relationships()
         cmbMappingNameGraphically.SelectedIndex = cmbMappingName.SelectedIndex
