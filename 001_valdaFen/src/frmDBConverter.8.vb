@@ -255,12 +255,12 @@ Partial Public Class frmDBConverter
 
     ''' <summary>
     ''' Writes the shown table pair into the file named in cmbMappingNameGraphically (the "complete
-    ''' DB" entry names none): the pair at the source table's place in the file's lists,
+    ''' DB" entry and an empty name name none): the pair at the source table's place in the file's lists,
     ''' or after them, and each side's attributes in list order, ended by an empty entry so that a
     ''' shorter list reads back whole. Source and target attribute n are paired.
     ''' </summary>
     Private Sub btnSaveMappingFile_Click(sender As Object, e As EventArgs) Handles btnSaveMappingFile.Click
-        If cmbMappingNameGraphically.Text = cmbMappingName.Items(0).ToString Then Exit Sub
+        If cmbMappingNameGraphically.Text = cmbMappingName.Items(0).ToString OrElse Len(cmbMappingNameGraphically.Text) = 0 Then Exit Sub
         Dim mappingName As String = cmbMappingNameGraphically.Text
         Dim fileName As String = MappingFile(mappingName)
         Directory.CreateDirectory(Path.GetDirectoryName(fileName))
