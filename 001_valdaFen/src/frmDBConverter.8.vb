@@ -86,8 +86,12 @@ Partial Public Class frmDBConverter
         picAttributeRelations.Refresh()
     End Sub
 
+    ''' <summary>
+    ''' From the file, the source table's own pair: the target table at its place in the file's lists.
+    ''' </summary>
     Private Sub cmbSourceTableName_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbSourceTableName.SelectedIndexChanged
         FillAttributes(cmbSourceTableName, cmbAccessTables, lstAccessTable, lstSourceAttribute, "Source_")
+        If Len(btnReadFromDB.Tag) = 0 AndAlso cmbSourceTableName.SelectedIndex < cmbTargetTableName.Items.Count Then cmbTargetTableName.SelectedIndex = cmbSourceTableName.SelectedIndex
     End Sub
 
     Private Sub cmbTargetTableName_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbTargetTableName.SelectedIndexChanged

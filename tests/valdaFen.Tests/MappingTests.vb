@@ -73,6 +73,23 @@ Public Class MappingTests
         Assert.Equal(1, frm.cmbMappingName.Items.Cast(Of String).Count(Function(name) name = "map_people.ini"))
     End Sub
 
+    <Fact>
+    Public Sub AFileWithTwoPairs_ShowsAndSavesPair2WithItsOwnTarget()
+        Dim fileName As String = Path.Combine(GetHOMEPath(), "mappings", "map_pairs.ini")
+        Directory.CreateDirectory(Path.GetDirectoryName(fileName))
+        File.WriteAllLines(fileName, {"[SourceTableName]", "SourceTableName1=a", "SourceTableName2=b", "[TargetTableName]", "TargetTableName1=x", "TargetTableName2=y",
+                                      "[Source_a]", "Attribute1=a1", "[Target_x]", "Attribute1=x1", "[Source_b]", "Attribute1=b1", "[Target_y]", "Attribute1=y1"})
+        Dim frm As frmDBConverter = StartMainForm()
+        frm.tabDBconnect.SelectedTab = frm.tbbDBMappings
+        frm.cmbMappingName.SelectedItem = "map_pairs.ini"
+        frm.btnEditMappingGraphical.PerformClick()
+        frm.cmbSourceTableName.SelectedItem = "b"
+        Assert.Equal("y", frm.cmbTargetTableName.Text)
+        Assert.Equal({"y1"}, frm.lstTargetAttribute.Items.Cast(Of String))
+        frm.btnSaveMappingFile.PerformClick()
+        Assert.Equal({"TargetTableName1=x", "TargetTableName2=y"}, File.ReadAllLines(fileName).Where(Function(line) line.StartsWith("TargetTableName")))
+    End Sub
+
     <Theory>
     <InlineData("PostgreSQL", PostgreSQLDsn, "MariaDB", MariaDBDsn)>
     <InlineData("PostgreSQL", PostgreSQLDsn, "MySQL", MariaDBDsn)>
