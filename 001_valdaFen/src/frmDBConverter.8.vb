@@ -42,11 +42,13 @@ Partial Public Class frmDBConverter
 #Region "Edit a mapping graphically"
 
     ''' <summary>
-    ''' The editor offers the entries of cmbMappingName and starts on the one chosen there.
+    ''' The editor offers the entries of cmbMappingName and starts on the one chosen there, centred
+    ''' on the page (the designer places it partly outside).
     ''' </summary>
     Private Sub btnEditMappingGraphical_Click(sender As Object, e As EventArgs) Handles btnEditMappingGraphical.Click
         cmbMappingNameGraphically.Items.Clear()
         cmbMappingNameGraphically.Items.AddRange(cmbMappingName.Items.Cast(Of Object).ToArray)
+        GroupBox10.Location = New Point((tbbDBMappings.ClientSize.Width - GroupBox10.Width) \ 2, (tbbDBMappings.ClientSize.Height - GroupBox10.Height) \ 2)
         GroupBox10.Visible = True
         setTimerOnOff4Relationships()
         cmbMappingNameGraphically.SelectedIndex = cmbMappingName.SelectedIndex
@@ -84,8 +86,12 @@ Partial Public Class frmDBConverter
         picAttributeRelations.Refresh()
     End Sub
 
+    ''' <summary>
+    ''' From the file, the source table's own pair: the target table at its place in the file's lists.
+    ''' </summary>
     Private Sub cmbSourceTableName_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbSourceTableName.SelectedIndexChanged
         FillAttributes(cmbSourceTableName, cmbAccessTables, lstAccessTable, lstSourceAttribute, "Source_")
+        If Len(btnReadFromDB.Tag) = 0 AndAlso cmbSourceTableName.SelectedIndex < cmbTargetTableName.Items.Count Then cmbTargetTableName.SelectedIndex = cmbSourceTableName.SelectedIndex
     End Sub
 
     Private Sub cmbTargetTableName_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbTargetTableName.SelectedIndexChanged
@@ -253,12 +259,12 @@ Partial Public Class frmDBConverter
 
     ''' <summary>
     ''' Writes the shown table pair into the file named in cmbMappingNameGraphically (the "complete
-    ''' DB" entry names none): the pair at the source table's place in the file's lists,
+    ''' DB" entry and an empty name name none): the pair at the source table's place in the file's lists,
     ''' or after them, and each side's attributes in list order, ended by an empty entry so that a
     ''' shorter list reads back whole. Source and target attribute n are paired.
     ''' </summary>
     Private Sub btnSaveMappingFile_Click(sender As Object, e As EventArgs) Handles btnSaveMappingFile.Click
-        If cmbMappingNameGraphically.Text = cmbMappingName.Items(0).ToString Then Exit Sub
+        If cmbMappingNameGraphically.Text = cmbMappingName.Items(0).ToString OrElse Len(cmbMappingNameGraphically.Text) = 0 Then Exit Sub
         Dim mappingName As String = cmbMappingNameGraphically.Text
         Dim fileName As String = MappingFile(mappingName)
         Directory.CreateDirectory(Path.GetDirectoryName(fileName))
