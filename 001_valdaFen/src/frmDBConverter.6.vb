@@ -35,6 +35,8 @@ Partial Public Class frmDBConverter
         ' Emptied at once: MakeFieldList_X removes the items one by one, and Mono's ListBox throws
         ' while drawing a list scrolled further down than the items left.
         lstTable.Items.Clear()
+        ' The grid previews what the recordset read: Mono's DataGrid throws on a row added in it.
+        grid.ReadOnly = True
         Select Case cmbDBtype.Text
             Case "MS Access"
                 MakeFieldList_Access(conn, cmbDBtype, cmbTables, lstTable, FileNameAccess, types, lengths, nullables, schemaName)
@@ -65,8 +67,6 @@ Partial Public Class frmDBConverter
                 MakeIndexList_SQLite(conn, cmbDBtype, txtDBName, cmbTables)
                 LoadData_SQLite(conn, cmbDBtype, cmbTables, lstTable, lblRecordCount, lblColumn, grid, txtDBName.Text, schemaName)
         End Select
-        ' The grid previews what the recordset read: Mono's DataGrid throws on a row added in it.
-        grid.ReadOnly = True
         SetHourglass(False)
     End Sub
 
@@ -129,8 +129,8 @@ Partial Public Class frmDBConverter
                 If Not (rs.EOF And rs.BOF) Then CountRow(rs, dt)
                 rs.Close()
             End If
-            grid.DataSource = dt
             grid.ReadOnly = True
+            grid.DataSource = dt
             lblRecordCount.Text = CStr(dt.Rows.Count)
             lblColumn.Text = CStr(dt.Columns.Count)
         ElseIf errNumber <> 0 Then
