@@ -337,9 +337,9 @@ Friend Module mdlTransferData_Access
                 Do
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", mLanguageItem.CultureInfo)
                     frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & CStr(i) & vbNewLine & "------------" & vbNewLine
-                    ' The name is rebuilt from the source table name on every row. The destination
-                    ' text box is not used here.
-                    TableAccessName = AccessName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, (frmDBConverter.cmbAccessTables.Text))
+                    ' The name is rebuilt on every row: the source table's name, or with a mapping
+                    ' the chosen destination table.
+                    TableAccessName = AccessName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(fCrossLoadingTable = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
                     'Data coming from the first row of the access table
                     j = 0
                     strSql = "Insert into " & TableAccessName
@@ -507,7 +507,7 @@ Friend Module mdlTransferData_Access
                                     ' Field a writes "`a" and "'x". Field b lowers it to 1 and
                                     ' adds " y", so the single target value is "x y".
                                     If firstcopyfield = False Or (ColumnPosition > 1 And firstcopyfield = True) Then
-                                        If copy Then
+                                        If cSourceFields <> "" Then
                                             strSql2 = strSql2 & "`" & cSourceFields
                                         Else
                                             strSql2 = strSql2 & "`" & rs.Fields(j - 1).Name
@@ -947,9 +947,7 @@ InsertRow:
                 strDBTypeDestination = "SQLServer"
             End If
             DetermineDateTimeFormat("DateTimeFormat_" & strDBTypeSource, "DateTimeFormat_" & strDBTypeDestination, FromFormat_Date, FromFormat_Time, FromFormat_DateTime, FromFormat_DateTime2, FromFormat_DateTime3, ToFormat_Date, ToFormat_Time, ToFormat_DateTime)
-            TableAccessName = AccessName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, (frmDBConverter.cmbAccessTables.Text))
             j = 0
-            strSql = "Insert into " & TableAccessName
             strSql2 = " ("
             strSql3 = " values ("
 
@@ -958,6 +956,8 @@ InsertRow:
 
                 ' Init of Mapping Variables
                 Call InitMappingVariables(TableFieldArray, ConvertTableMappingArray, fSourceFields, fCrossLoadingTable, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, AddFields)
+                TableAccessName = AccessName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(fCrossLoadingTable = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                strSql = "Insert into " & TableAccessName
 
                 dt = CType(frmDBConverter.gridData.DataSource, DataTable)
                 If fSourceFields <> fCrossLoadingTable And fCrossLoadingTable <> "" Then
@@ -1071,7 +1071,7 @@ InsertRow:
 
                         If AddFields = True Then
                             If fsize = False Or (ColumnPosition > 1 And fsize = True) Then
-                                If copy Then
+                                If cSourceFields <> "" Then
                                     strSql2 = strSql2 & "`" & cSourceFields
                                 Else
                                     strSql2 = strSql2 & "`" & dt.Columns(i).ColumnName

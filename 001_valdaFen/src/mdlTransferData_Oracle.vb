@@ -473,10 +473,11 @@ Module mdlTransferData_Oracle
                     Do
                         glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", DBLanguage.CultureInfo)
                         frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & numrecords & vbCrLf & "------------" & vbCrLf
-                        ' The insert target is always rebuilt from the source table name in
-                        ' cmbAccessTables, not from txtNewTableDestination. It is quoted again
-                        ' because CreateTable_Oracle left TableOracleName without quotes.
-                        TableOracleName = OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
+                        ' The insert target is rebuilt from the source table name in
+                        ' cmbAccessTables, not from txtNewTableDestination, or with a mapping from
+                        ' the destination table in cmbMySQLTables. It is quoted again because
+                        ' CreateTable_Oracle left TableOracleName without quotes.
+                        TableOracleName = OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strTargetFieldtableName = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
                         ' avoid that a field in the destination table is not available in the source table! (Updated records with new fields)
 
                         i = 0
@@ -499,16 +500,17 @@ Module mdlTransferData_Oracle
 
                                 If CBool(boolComma) = True Then
                                     ' Each name taken from the target list is marked by replacing
-                                    ' it with XXX in strSourceTableFieldMapping. The scan stops at
-                                    ' the first piece that contains XXX, and i ends as the number
-                                    ' of pieces taken minus one. Replace marks every occurrence,
-                                    ' so a name that is part of a longer one marks that one too.
+                                    ' it with XXX in strSourceTableFieldMapping. The scan passes the
+                                    ' pieces that contain XXX and stops at the first that does not,
+                                    ' and i ends as the number of pieces taken minus one. Replace
+                                    ' marks every occurrence, so a name that is part of a longer
+                                    ' one marks that one too.
                                     ' boolComma drops to False with the last piece, which ends the
                                     ' outer Do.
                                     strArray = strSourceTableFieldMapping
                                     strArray_full = strSourceTableFieldMapping
                                     i = -1
-                                    Do While InStr(strArray, "XXX") = 0 And Not strArray_full = strTargetFieldtableName
+                                    Do Until InStr(strArray, "XXX") = 0 And Not strArray_full = strTargetFieldtableName
                                         If InStr(strArray_full, ",") > 0 Then
                                             strArray = Left(strArray_full, InStr(strArray_full, ",") - 1)
                                             strArray_full = Mid(strArray_full, InStr(strArray_full, ",") + 1)
@@ -676,7 +678,7 @@ Module mdlTransferData_Oracle
                                         ' quote and separator follow once the counter is 1 or
                                         ' less.
                                         If boolMultipleMapping = False Or (shortMultiplemapping > 1 And boolMultipleMapping = True) Then
-                                            If CBool(boolComma) = True Then
+                                            If strArray <> "" Then
                                                 strSQLFields = strSQLFields & OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, strArray)
                                             Else
                                                 strSQLFields = strSQLFields & OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, rsAccess.Fields(i - 1).Name)
@@ -1192,9 +1194,7 @@ Module mdlTransferData_Oracle
             End If
             DetermineDateTimeFormat("DateTimeFormat_" & strSourceDBTypeName, "DateTimeFormat_" & strDestinationDBTypeName, strDatefmt_MySQL, strTimestampfmt_MySQL, strTimefmt_MySQL, strDateTimeFormat_MySQL, strDatefmt_Source, strDatefmt_Destination, strTimefmt_Source, strTimefmt_Destination)
 
-            TableOracleName = OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
             i = 0
-            strSQL = "Insert into " & glbSUBS.SchemaNameDestination & "." & TableOracleName
             strSQLFields = " ("
             strSQLValues = " values ("
             With frmDBConverter
@@ -1206,6 +1206,8 @@ Module mdlTransferData_Oracle
                 Dim strSourceFieldtableName As String = String.Empty
                 Dim strTargetFieldtableName As String = String.Empty
                 InitMappingVariables(ArrayQuelltabelle, ArrayZieltabelle, strSourceFieldtableName, strTargetFieldtableName, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, boolMapping)
+                TableOracleName = OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strTargetFieldtableName = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                strSQL = "Insert into " & glbSUBS.SchemaNameDestination & "." & TableOracleName
 
                 dt = CType(.gridData.DataSource, DataTable)
                 If Not strSourceFieldtableName = strTargetFieldtableName And Not strTargetFieldtableName = "" Then
@@ -1226,7 +1228,7 @@ Module mdlTransferData_Oracle
                         strArray = strSourceTableFieldMapping
                         strArray_full = strSourceTableFieldMapping
                         i = -1
-                        Do While InStr(strArray, "XXX") = 0 And Not strArray_full = strTargetFieldtableName
+                        Do Until InStr(strArray, "XXX") = 0 And Not strArray_full = strTargetFieldtableName
                             If InStr(strArray_full, ",") > 0 Then
                                 strArray = Left(strArray_full, InStr(strArray_full, ",") - 1)
                                 strArray_full = Mid(strArray_full, InStr(strArray_full, ",") + 1)
@@ -1336,7 +1338,7 @@ Module mdlTransferData_Oracle
                         If boolMapping = True Then
                             If boolMultipleMapping = False Or (shortMultiplemapping > 1 And boolMultipleMapping = True) Then
 
-                                If CBool(boolComma) = True Then
+                                If strArray <> "" Then
                                     ' Field names here follow the glbSUBS settings, while the
                                     ' table name above follows the form check boxes.
                                     strSQLFields = strSQLFields & OracleName(glbSUBS.AllowSpecialChars, glbSUBS.AllowSpaces, strArray)

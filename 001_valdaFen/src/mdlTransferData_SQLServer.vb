@@ -315,9 +315,9 @@ Module mdlTransferData_SQLServer
                         .txtStatus.Text = .txtStatus.Text & msg & y & vbCrLf & "------------" & vbCrLf
                     End With
                     ' Recomputed for every row from the checkboxes and the source name in
-                    ' cmbAccessTables. It replaces the bracket-free name CreateTable_SQLServer
-                    ' leaves after a real run.
-                    TableSQLServerName = SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
+                    ' cmbAccessTables, or with a mapping the destination table in cmbMySQLTables. It
+                    ' replaces the bracket-free name CreateTable_SQLServer leaves after a real run.
+                    TableSQLServerName = SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(CopyColumnsNewName = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
 
                     ToBeIgnored = 0
                     SqlStrInsTable1 = "Insert into " & frmDBConverter.txtDatabaseDestination.Text & "." & SchemaNameDestination & "." & TableSQLServerName
@@ -494,7 +494,7 @@ Module mdlTransferData_SQLServer
                                     ' appends a space and its value. Both source values end up as
                                     ' 'x y' under the first field's name.
                                     If Not SplitCopyTableActualColumnStarted Or i > 1 And SplitCopyTableActualColumnStarted Then
-                                        If CBool(SplitCopyTableLastColumn) Then
+                                        If CopyColumnsLastPart <> "" Then
                                             SqlStrInsTable2 = SqlStrInsTable2 & SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, CopyColumnsLastPart)
                                         Else
                                             SqlStrInsTable2 = SqlStrInsTable2 & SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, rs1.Fields(ToBeIgnored - 1).Name)
@@ -999,10 +999,7 @@ isnull:
             End If
             DetermineDateTimeFormat("DateTimeFormat_" & sourceDBtype, "DateTimeFormat_" & destDBtype, dateformat_access, timeformat_access, datetimeformat_To, timestampformat_access, dateformat_To, timeformat_To, otherdate1format_access, otherdate2format_access)
 
-            TableSQLServerName = SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
-
             ToBeIgnored = 0
-            SqlStrInsTable1 = "Insert into " & frmDBConverter.txtDatabaseDestination.Text & "." & SchemaNameDestination & "." & TableSQLServerName
             SqlStrInsTable2 = " ("
             SqlStrInsTable3 = " values ("
 
@@ -1016,6 +1013,8 @@ isnull:
             Dim CopyColumnsNewName As String = String.Empty
             With frmDBConverter
                 InitMappingVariables(SplitCopyTableDestination, SplitCopyColumnsPart, SplitCopyTableNewName, CopyColumnsNewName, .cmbAccessTables.Text, .cmbMySQLTables.Text, TblNameModifIns)
+                TableSQLServerName = SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(CopyColumnsNewName = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                SqlStrInsTable1 = "Insert into " & frmDBConverter.txtDatabaseDestination.Text & "." & SchemaNameDestination & "." & TableSQLServerName
                 Dim dt As DataTable = .gridData.DataSource
 
                 If SplitCopyTableNewName <> CopyColumnsNewName And CopyColumnsNewName <> "" Then
@@ -1135,7 +1134,7 @@ isnull:
                         End If
                         If TblNameModifIns Then
                             If Not SplitCopyTableActualColumnStarted Or i > 1 And SplitCopyTableActualColumnStarted Then
-                                If CBool(SplitCopyTableLastColumn) Then
+                                If CopyColumnsLastPart <> "" Then
                                     SqlStrInsTable2 = SqlStrInsTable2 & SQLServerName(AllowSpecialChars, AllowSpaces, CopyColumnsLastPart)
                                 Else
                                     SqlStrInsTable2 = SqlStrInsTable2 & SQLServerName(AllowSpecialChars, AllowSpaces, dt.Columns.Item(j).ColumnName)
