@@ -920,11 +920,8 @@ ExitSub:
 
             DetermineDateTimeFormat("DateTimeFormat_" & strDestDBVar, "DateTimeFormat_" & strSrcDBVar, DateTimeFormatSQLServer, DateFormatAccess, DateTimeFormatAccess, TimeFormatAccess, DateFormatSQLServer, TimeFormatSQLServer, DateFormatMariaDB, TimeFormatMariaDB)
 
-            TableMariaDBName = MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
-
             ' insert record
             i = 0
-            strSQL1 = "Insert into " & glbSUBS.SchemaNameDestination & "." & TableMariaDBName    ' wechseln
             strSQL2 = " ("
             strSQL3 = " values ("
             With frmDBConverter
@@ -940,6 +937,8 @@ ExitSub:
                 Dim strMapString2 As String = String.Empty
 
                 InitMappingVariables(strMapping, strMapping2, strMapString, strMapString2, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bNotFound1)
+                TableMariaDBName = MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strMapString2 = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                strSQL1 = "Insert into " & glbSUBS.SchemaNameDestination & "." & TableMariaDBName    ' wechseln
 
                 dt = .gridData.DataSource
 
@@ -1089,7 +1088,7 @@ ExitSub:
 
                             If bMultipleMapping = False Or (bMultiple > 1 And bMultipleMapping = True) Then
                                 ' No Multiple Column Insert
-                                If bolInsertMultiple Then
+                                If strMappingArg2 <> "" Then
                                     strSQL2 = strSQL2 & MariaDBName(glbSUBS.AllowSpecialChars, glbSUBS.AllowSpaces, strMappingArg2)
                                 Else
                                     strSQL2 = strSQL2 & MariaDBName(glbSUBS.AllowSpecialChars, glbSUBS.AllowSpaces, dt.Columns(iCol).ColumnName)

@@ -709,9 +709,7 @@ SubReturn:
             End If
             Call modSELFMADE.DetermineDateTimeFormat("DateTimeFormat_" & SrcDBType, "DateTimeFormat_" & DestDBType, SourceDateTimeFormat, SourceDateFormat, SourceTimeFormat, DestinationDateTimeFormat, DestinationDateFormat, DestinationTimeFormat_TIME, SourceDateTimeSeparator, DestinationDateTimeSeparator)
 
-            TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
             count1 = 0
-            sqlTarget = "Insert into " & SchemaNameDestination & "." & TableMySQLName
             Fieldnames = " ("
             Fieldvalues = " values ("
             With frmDBConverter
@@ -726,6 +724,8 @@ SubReturn:
                 Dim sCleanRowContentTable, sCleanRowContentEnd As String
                 sCleanRowContentTable = String.Empty : sCleanRowContentEnd = String.Empty
                 Call InitMappingVariables(MappingItem, MappingItemName, sCleanRowContentTable, sCleanRowContentEnd, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)
+                TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sCleanRowContentEnd = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                sqlTarget = "Insert into " & SchemaNameDestination & "." & TableMySQLName
 
                 Dt = CType(.gridData.DataSource, DataTable)
                 If sCleanRowContentTable <> sCleanRowContentEnd And sCleanRowContentEnd <> "" Then
@@ -843,7 +843,7 @@ SubReturn:
                         'Check if rowitem should be imported
                         If bFound = True Then
                             If bCommaFound = False Or iBracketCounter > 1 And bCommaFound = True Then
-                                If bFoundMappingField Then
+                                If sTmpCol <> "" Then
                                     'Mapped column: use the column name from the mapping
                                     Fieldnames = Fieldnames & MySQLName(AllowSpecialChars, AllowSpaces, sTmpCol)
                                 Else 'all other normal cases

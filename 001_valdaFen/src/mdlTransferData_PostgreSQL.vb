@@ -904,13 +904,13 @@ Module mdlTransferData_PostgreSQL
             DetermineDateTimeFormat($"DateTimeFormat_{DBsource}", $"DateTimeFormat_{DBtarget}", DateLongFromSource, DateShortFromSource, TimeFromSource, TimestampFromSource, ConvDateLongTarget, ConvDateShortTarget, ConvDateTarget, ConvTimestampTarget)
 
             'Write the selected row into the PostgreSQL DB
-            TablePostgreSQLName = PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
             i = 0
-            strInto = "Insert into " & SchemaNameDestination & "." & TablePostgreSQLName
             strFieldList = " ("
             strValues = " values ("
 
             InitMappingVariables(MapIni, MapTrg, TblA, Tbl, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, translate)
+            TablePostgreSQLName = PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(Tbl = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+            strInto = "Insert into " & SchemaNameDestination & "." & TablePostgreSQLName
 
             With frmDBConverter
                 dt = .gridData.DataSource
@@ -928,7 +928,7 @@ Module mdlTransferData_PostgreSQL
                         MapiFlds = Tmp
                         ScanT = Tmp
                         i = -1
-                        While InStr(MapiFlds, "XXX") = 0 And ScanT <> Tbl
+                        While Not (InStr(MapiFlds, "XXX") = 0 And ScanT <> Tbl)
                             If InStr(ScanT, ",") > 0 Then
                                 MapiFlds = Left(ScanT, InStr(ScanT, ",") - 1)
                                 ScanT = Mid(ScanT, InStr(ScanT, ",") + 1)
@@ -1043,7 +1043,7 @@ Module mdlTransferData_PostgreSQL
 
                         If translate = True Then
                             If MultiMap = False Or (ArrFldCnt > 1 And MultiMap = True) Then
-                                If blnInserted Then
+                                If MapiFlds <> "" Then
                                     strFieldList = strFieldList & PostgreSQLName(AllowSpecialChars, AllowSpaces, MapiFlds)
                                 Else
                                     strFieldList = strFieldList & PostgreSQLName(AllowSpecialChars, AllowSpaces, dt.Columns(FldCnt).ColumnName)

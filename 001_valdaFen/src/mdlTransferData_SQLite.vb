@@ -844,10 +844,7 @@ Module mdlTransferData_SQLite
                 TimestampFormat, TimestampFormat1, DateFormat, DateTimeFormat, DateTimeFormat1,
                 DateTimeFormat2, DateTimeFormat3, DateTimeFormat4)
 
-            TableSQLiteName = SQLiteName(frmDBConverter.chkAllowSpecialChars.Checked,
-                frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
             j = 0 'make sure to complete timestamp-fields
-            SQLString2 = "Insert into " & TableSQLiteName
             SQLString3 = " ("
             SQLString4 = " values ("
 
@@ -860,6 +857,9 @@ Module mdlTransferData_SQLite
             Dim MappingMatchDest As String = String.Empty
             Call InitMappingVariables(MappingArray, MappingArray1, MappingMatchSource, MappingMatchDest,
                 frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, MappingAttrib)
+            TableSQLiteName = SQLiteName(frmDBConverter.chkAllowSpecialChars.Checked,
+                frmDBConverter.chkAllowSpaces.Checked, If(MappingMatchDest = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+            SQLString2 = "Insert into " & TableSQLiteName
 
             dtTable = frmDBConverter.gridData.DataSource
 
@@ -986,7 +986,7 @@ Module mdlTransferData_SQLite
                     'Only process if Attribute is not in Mapping-Array or at number of comma-separated attribute
                     If MappingAttrib Then
                         If MappingvalueUsed = False Or SignalCount > 1 And MappingvalueUsed Then
-                            If Flag Then
+                            If TempDateDest <> "" Then
                                 SQLString3 &= SQLiteName(AllowSpecialChars, AllowSpaces,
                                     TempDateDest)
                             Else
