@@ -742,6 +742,8 @@ InsertRow:
                 AccessType = "DATETIME"
             Case 125 '2023-12-14 Timestamp
                 AccessType = "CHAR(50)"
+            Case 135
+                AccessType = "DATETIME"
             Case Else
                 AccessType = "LONGTEXT"
         End Select

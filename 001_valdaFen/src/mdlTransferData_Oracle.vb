@@ -931,6 +931,8 @@ Module mdlTransferData_Oracle
                 Orty_pe = "TIMESTAMP"
             Case 125
                 Orty_pe = "CHAR(50)"
+            Case 135
+                Orty_pe = "TIMESTAMP"
             Case Else
                 Orty_pe = "CLOB"
         End Select

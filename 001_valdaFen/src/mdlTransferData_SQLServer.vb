@@ -748,6 +748,8 @@ isnull:
                 SQLServerType = "DATETIME"
             Case 125  ' Timestamp
                 SQLServerType = "CHAR(50)"
+            Case 135
+                SQLServerType = "DATETIME"
             Case Else
                 SQLServerType = "NTEXT"
         End Select
