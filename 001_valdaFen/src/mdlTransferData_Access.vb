@@ -1200,14 +1200,16 @@ InsertRow:
     End Function
 
     ''' <summary>
-    ''' An existing file is never overwritten. In both cases the connection is closed and reopened
-    ''' on dbName. Any error returns False after reporting Message19.
+    ''' In simulation nothing is made or reconnected. An existing file is never overwritten. In both
+    ''' cases the connection is closed and reopened on dbName through DatabaseProvider. Any error
+    ''' returns False after reporting Message19.
     ''' </summary>
     Public Function CreateDB_Access(ByRef cnn As Connection, ByVal dbName As String, ByVal DatabaseProvider As String, ByVal NewDatabaseVersion As String) As Boolean
 
         Dim mLanguageItem As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
 
         Try
+            If glbSUBS.SimulateConversion Then Return True
 
             If System.IO.File.Exists(dbName) = False Then
 
@@ -1215,7 +1217,7 @@ InsertRow:
 
             End If
             cnn.Close()
-            ConnectDatabase(cnn, dbName)
+            ConnectDatabase(cnn, String.Format(DatabaseProvider, dbName))
 
             Return True
 

@@ -1021,7 +1021,8 @@ Module mdlTransferData_Oracle
 
     ''' <summary>
     ''' Runs CREATE DATABASE with the given name on cnn2, then reconnects the destination to it. A
-    ''' blank or whitespace-only name returns False without any statement or reconnect.
+    ''' blank or whitespace-only name returns False without any statement or reconnect. In
+    ''' simulation the statement is only logged and the connection stays as it is.
     ''' </summary>
     Public Function CreateDB_Oracle(ByVal NewDBOracleName As String) As Boolean
 
@@ -1055,6 +1056,7 @@ Module mdlTransferData_Oracle
                     End If
 
                     CreateDB_Oracle = True
+                    If glbSUBS.SimulateConversion Then Exit Function
                 Catch ex As Exception
                     CreateDB_Oracle = False
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message37", DBLanguage.CultureInfo) '="Datenbank ( ) erzeugen schlug fehl!"
@@ -1063,8 +1065,8 @@ Module mdlTransferData_Oracle
                     If glbSUBS.ShowErrorMsgboxes Then MsgBox(glbSUBS.msg & vbCrLf & "https://docs-oracle-com.translate.goog/en/database/oracle/oracle-database/19/sqlrf/CREATE-DATABASE.html?_x_tr_sl=en&_x_tr_tl=de&_x_tr_hl=de&_x_tr_pto=sge#:~:text=To%20create%20a%20database%2C%20you,be%20in%20STARTUP%20NOMOUNT%20mode.&text=Specify%20the%20name%20of%20the,of%20the%20DB_NAME%20initialization%20parameter." & vbCrLf & "CREATE DATABASE <Datenbankname> USER SYS IDENTIFIED BY <Passwort> USER SYSTEM IDENTIFIED BY <Passwort> DATAFILE '<Pfad_zur_Datenfile>' SIZE <Größe> LOGFILE '<Pfad_zum_Logfile>' SIZE <Größe>;" & vbCrLf & " Beschreibung: " & ex.Message, MsgBoxStyle.Critical, Nothing)
                 End Try
 
-                ' Disconnect and reconnect follow whether CREATE DATABASE succeeded or not, and in
-                ' simulation too; only a stop request skips them. Type, DSN and password are saved
+                ' Disconnect and reconnect follow whether CREATE DATABASE succeeded or not; only a
+                ' stop request or a simulation skips them. Type, DSN and password are saved
                 ' first and written back after the disconnect, so the reconnect gets the same
                 ' values whatever the disconnect handler does to these fields.
                 Dim DestDBtype As String = frmDBConverter.cmbDestDBtype.Text

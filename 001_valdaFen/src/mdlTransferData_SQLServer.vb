@@ -842,7 +842,8 @@ isnull:
 
     ''' <summary>
     ''' Runs CREATE DATABASE with the name unquoted, then reconnects the destination to it. A blank
-    ''' name returns False with no statement; a stop request returns False before the reconnect.
+    ''' name returns False with no statement; a stop request returns False before the reconnect. In
+    ''' simulation the statement is only logged and the connection stays as it is.
     ''' </summary>
     Public Function CreateDB_SQLServer(ByVal NewDBSQLServerName As String) As Boolean 'Version 3.0
 
@@ -870,9 +871,10 @@ isnull:
                 '*************************************************
                 'new code to refresh the ODBC-database-names
                 CreateDB_SQLServer = True
+                If SimulateConversion Then Exit Try
                 ' Type, DSN and password are read before the disconnect handler runs and written
                 ' back before the connect handler. The reconnect thus uses the same settings with
-                ' the new database name. This also happens in simulation.
+                ' the new database name, which the module reads from txtDatabaseDestination.
                 Dim DestDBtype As String = frmDBConverter.cmbDestDBtype.Text
                 Dim DestDSN As String = frmDBConverter.cmbDestDSN.Text
                 Dim DestPwd As String = frmDBConverter.txtPasswordDestination.Text
@@ -880,7 +882,7 @@ isnull:
                 frmDBConverter.cmbDestDBtype.Text = DestDBtype
                 frmDBConverter.cmbDestDSN.Text = DestDSN
                 frmDBConverter.txtPasswordDestination.Text = DestPwd
-                frmDBConverter.txtDestDBName.Text = NewDBSQLServerName
+                frmDBConverter.txtDatabaseDestination.Text = NewDBSQLServerName
                 frmDBConverter.cmdConnectDestDB_Click(frmDBConverter.cmdConnectDestDB, New System.EventArgs)
                 '*************************************************
 
