@@ -566,7 +566,7 @@ Friend Module mdlTransferData_Access
                                                 strSql3 = strSql3 & ")"
                                             ElseIf rs.Fields(j - 1).Type = DataTypeEnum.adDate Then
                                                 If data.Trim.Length > 0 Then
-                                                    strSql3 = strSql3 & "#)"
+                                                    strSql3 = strSql3 & "')"
                                                 Else
                                                     strSql3 = strSql3 & ")"
                                                 End If
