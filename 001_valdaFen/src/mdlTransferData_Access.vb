@@ -13,8 +13,7 @@ Friend Module mdlTransferData_Access
 
     ''' <summary>
     ''' This is the bracketed target name from AccessName. After a real table creation the brackets
-    ''' are removed. The copy routines derive the name again from cmbAccessTables before they use
-    ''' it.
+    ''' are removed. The copy routines derive the name again before they use it.
     ''' </summary>
     Public TableAccessName As String
 
@@ -337,9 +336,9 @@ Friend Module mdlTransferData_Access
                 Do
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", mLanguageItem.CultureInfo)
                     frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & CStr(i) & vbNewLine & "------------" & vbNewLine
-                    ' The name is rebuilt on every row: the source table's name, or with a mapping
-                    ' the chosen destination table.
-                    TableAccessName = AccessName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(fCrossLoadingTable = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                    ' The name is rebuilt on every row: the new name in txtNewTableDestination,
+                    ' else the source table's name, or with a mapping the chosen destination table.
+                    TableAccessName = AccessName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(fCrossLoadingTable = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
                     'Data coming from the first row of the access table
                     j = 0
                     strSql = "Insert into " & TableAccessName

@@ -283,7 +283,7 @@ ExitSub:
                         tt = frmDBConverter.txtStatus
                         tt.Text = tt.Text & glbSUBS.msg & lngCounter & vbCrLf & "------------" & vbCrLf
 
-                        TableMariaDBName = MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strMapString2 = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                        TableMariaDBName = MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strMapString2 = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
 
                         ' insert record
                         i = 0

@@ -200,7 +200,7 @@ SubReturn:
                     Do
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", cultureinfo.CultureInfo)
                         frmDBConverter.txtStatus.Text &= msg & RecNum & vbCrLf & "------------" & vbCrLf
-                        TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sCleanRowContentEnd = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                        TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sCleanRowContentEnd = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
                         count1 = 0
                         sqlTarget = "Insert into " & SchemaNameDestination & "." & TableMySQLName
                         Fieldnames = " ("

@@ -11,7 +11,7 @@ Module mdlTransferData_Oracle
     ''' <summary>
     ''' Shared by CreateTable_Oracle and CopyTableData_Oracle. After a real table creation it holds
     ''' the name without quotes. In simulation it keeps the quoted form. CopyTableData_Oracle
-    ''' overwrites it per row with the quoted source table name.
+    ''' overwrites it per row with the quoted name of the table it inserts into.
     ''' </summary>
     Public TableOracleName As String
 
@@ -473,11 +473,11 @@ Module mdlTransferData_Oracle
                     Do
                         glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", DBLanguage.CultureInfo)
                         frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & numrecords & vbCrLf & "------------" & vbCrLf
-                        ' The insert target is rebuilt from the source table name in
-                        ' cmbAccessTables, not from txtNewTableDestination, or with a mapping from
-                        ' the destination table in cmbMySQLTables. It is quoted again because
+                        ' The insert target is rebuilt from the new name in txtNewTableDestination,
+                        ' else the source table name in cmbAccessTables, or with a mapping from the
+                        ' destination table in cmbMySQLTables. It is quoted again because
                         ' CreateTable_Oracle left TableOracleName without quotes.
-                        TableOracleName = OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strTargetFieldtableName = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                        TableOracleName = OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strTargetFieldtableName = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
                         ' avoid that a field in the destination table is not available in the source table! (Updated records with new fields)
 
                         i = 0

@@ -277,7 +277,7 @@ Module mdlTransferData_PostgreSQL
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", mySelectedCultureTable.CultureInfo)
                         frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & msg & iCounter & vbCrLf & "------------" & vbCrLf
 
-                        TablePostgreSQLName = PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(Tbl = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                        TablePostgreSQLName = PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(Tbl = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
                         i = 0
                         strInto = "Insert into " & SchemaNameDestination & "." & TablePostgreSQLName
                         strFieldList = " ("

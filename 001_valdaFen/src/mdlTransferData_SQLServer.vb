@@ -314,10 +314,11 @@ Module mdlTransferData_SQLServer
                     With frmDBConverter
                         .txtStatus.Text = .txtStatus.Text & msg & y & vbCrLf & "------------" & vbCrLf
                     End With
-                    ' Recomputed for every row from the checkboxes and the source name in
-                    ' cmbAccessTables, or with a mapping the destination table in cmbMySQLTables. It
-                    ' replaces the bracket-free name CreateTable_SQLServer leaves after a real run.
-                    TableSQLServerName = SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(CopyColumnsNewName = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                    ' Recomputed for every row from the checkboxes and the new name in
+                    ' txtNewTableDestination, else the source name in cmbAccessTables, or with a
+                    ' mapping the destination table in cmbMySQLTables. It replaces the bracket-free
+                    ' name CreateTable_SQLServer leaves after a real run.
+                    TableSQLServerName = SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(CopyColumnsNewName = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
 
                     ToBeIgnored = 0
                     SqlStrInsTable1 = "Insert into " & frmDBConverter.txtDatabaseDestination.Text & "." & SchemaNameDestination & "." & TableSQLServerName

@@ -270,7 +270,7 @@ Module mdlTransferData_SQLite
 
                         'Access-Attribute-Loop
                         TableSQLiteName = SQLiteName(frmDBConverter.chkAllowSpecialChars.Checked,
-                            frmDBConverter.chkAllowSpaces.Checked, If(MappingMatchDest = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                            frmDBConverter.chkAllowSpaces.Checked, If(MappingMatchDest = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
                         j = 0
 
                         SQLString2 = "Insert into " & TableSQLiteName

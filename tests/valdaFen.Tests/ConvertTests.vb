@@ -64,6 +64,17 @@ Public Class ConvertTests
     End Sub
 
     <Fact>
+    Public Sub CopyTableUnderANewName_CopiesIntoTheNewTable()
+        ExecuteOn(MariaDBDsn, "DROP TABLE IF EXISTS conv_kinds_new")
+        Dim frm As frmDBConverter = StartConnected("PostgreSQL", PostgreSQLDsn, "MariaDB", MariaDBDsn)
+        frm.rdoDbAction_0.Checked = True
+        frm.txtNewTableDestination.Text = "conv_kinds_new"
+
+        Start(frm, frm.rdoDbAction_0)
+        Assert.Equal({"apple"}, RowsOf(MariaDBDsn, "SELECT name FROM conv_kinds_new"))
+    End Sub
+
+    <Fact>
     Public Sub StructureThenContentThenTheRowShown_FillTheTable()
         Dim frm As frmDBConverter = StartConnected("PostgreSQL", PostgreSQLDsn, "MariaDB", MariaDBDsn)
 
