@@ -103,7 +103,8 @@ Partial Public Class frmDBConverter
     ''' <summary>
     ''' Each action enables the options its routines read: table type and index where tables are
     ''' made, keeping or deleting the source's data where content is copied, a new table name for
-    ''' one table, a new database or schema for the whole database.
+    ''' one table (emptied for the other actions, whose routines would read it), a new database or
+    ''' schema for the whole database.
     ''' </summary>
     Private Sub rdoDbAction_CheckedChanged(sender As Object, e As EventArgs) Handles rdoDbAction_0.CheckedChanged, rdoDbAction_1.CheckedChanged,
         rdoDbAction_2.CheckedChanged, rdoDbAction_3.CheckedChanged, rdoDbAction_4.CheckedChanged
@@ -114,6 +115,7 @@ Partial Public Class frmDBConverter
         optDataProtec.Enabled = copiesContent
         optDataDelete.Enabled = copiesContent
         txtNewTableDestination.Enabled = rdoDbAction_0.Checked Or rdoDbAction_1.Checked
+        If Not txtNewTableDestination.Enabled Then txtNewTableDestination.Clear()
         grbDBschema.Enabled = rdoDbAction_4.Checked
         txtNewDBnameDestination.Enabled = rdoDbAction_4.Checked
     End Sub
