@@ -106,7 +106,7 @@ Friend Module mdlTransferData_Access
                         strSQL = strSQL & ", "
                     End If
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", mLanguageItem.CultureInfo)
-                    .txtStatus.Text = .txtStatus.Text & glbSUBS.msg & .lstAccessTable.Text & "/" & AccessType(CInt(TypeAccess(i + 1)), i + 1) & vbNewLine
+                    .txtStatus.Text = .txtStatus.Text & glbSUBS.msg & .lstAccessTable.Items(i) & "/" & AccessType(CInt(TypeAccess(i + 1)), i + 1) & vbNewLine
                 Next i
 
                 strSQL = strSQL & ");"

@@ -88,7 +88,7 @@ Friend Module mdlTransferData_MariaDB
 
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", cultureInfo.CultureInfo)
                     tt = .txtStatus
-                    tt.Text = tt.Text & glbSUBS.msg & .lstAccessTable.Text & "/" & MariaDBType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
+                    tt.Text = tt.Text & glbSUBS.msg & .lstAccessTable.Items(i) & "/" & MariaDBType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
                 Next i
 
                 ' Index für Primary bzw. Unique
@@ -586,7 +586,7 @@ ExitSub:
 
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", cultureInfo.CultureInfo)
                 tt = frmDBConverter.txtStatus
-                tt.Text = tt.Text & glbSUBS.msg & vbCrLf & vbCrLf & "Total : " & lngCounter & " record copied." & vbCrLf
+                tt.Text = tt.Text & glbSUBS.msg & vbCrLf & vbCrLf & "Total : " & (lngCounter - 1) & " record copied." & vbCrLf
 
             End If
 

@@ -65,7 +65,7 @@ Module mdlTransferData_MySQL
                         SQLString &= ", "
                     End If
                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", cultureinfo.CultureInfo)
-                    .txtStatus.Text &= msg & .lstAccessTable.Text & "/" & MySQLType(CInt(TypeAccess(Counter + 1)), Counter + 1) & vbCrLf
+                    .txtStatus.Text &= msg & .lstAccessTable.Items(Counter) & "/" & MySQLType(CInt(TypeAccess(Counter + 1)), Counter + 1) & vbCrLf
                 Next Counter
                 'Add Index definition
                 If .chkCreateIndexMySQL.Checked = True Then
@@ -442,7 +442,7 @@ CopyNextRecord:
                         If LicCheck = False And RecNum = 2 Then Exit Do
                     Loop Until accessRstIn.EOF
                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", cultureinfo.CultureInfo)
-                    frmDBConverter.txtStatus.Text &= msg & vbCrLf & vbCrLf & "Total : " & RecNum & " record copied." & vbCrLf
+                    frmDBConverter.txtStatus.Text &= msg & vbCrLf & vbCrLf & "Total : " & (RecNum - 1) & " record copied." & vbCrLf
                 End With
             End If
             If frmDBConverter.optDataDelete.Checked Then

@@ -107,7 +107,7 @@ Module mdlTransferData_Oracle
                         strSQL = strSQL & ", "
                     End If
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", DBLanguage.CultureInfo)
-                    frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & frmDBConverter.lstAccessTable.Text & "/" &
+                    frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & frmDBConverter.lstAccessTable.Items(iFields) & "/" &
                     OracleType(CInt(TypeAccess(iFields + 1)), iFields + 1) & vbCrLf
 
                 Next
@@ -434,9 +434,9 @@ Module mdlTransferData_Oracle
             DetermineDateTimeFormat("DateTimeFormat_" & strSourceDBTypeName, "DateTimeFormat_" & strDestinationDBTypeName, strDatefmt_MySQL, strTimestampfmt_MySQL, strTimefmt_MySQL, strDateTimeFormat_MySQL, strDatefmt_Source, strDatefmt_Destination, strTimefmt_Source, strTimefmt_Destination)
 
             glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", DBLanguage.CultureInfo)
-            Dim Expression5 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", DBLanguage.CultureInfo) '" and new records created "
-            Dim Expression6 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message55", DBLanguage.CultureInfo) ' 1. Schritt: data of table 
-            frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & frmDBConverter.cmbAccessTables.Text & " (" & frmDBConverter.cmbSrcDBtype.Text & ") " & glbSUBS.msg & TableOracleName & " (" & frmDBConverter.cmbDestDBtype.Text & ") " & glbSUBS.msg & vbCrLf & "------------------------" & vbCrLf
+            Dim Expression5 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", DBLanguage.CultureInfo) ' werden in die Tabelle
+            Dim Expression6 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message55", DBLanguage.CultureInfo) ' kopiert und neue Datensätze angelegt
+            frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & frmDBConverter.cmbAccessTables.Text & " (" & frmDBConverter.cmbSrcDBtype.Text & ") " & Expression5 & TableOracleName & " (" & frmDBConverter.cmbDestDBtype.Text & ") " & Expression6 & vbCrLf & "------------------------" & vbCrLf
             Dim strSourceTableFieldMapping As String = String.Empty
             Dim boolMapping As Boolean = False
             Dim boolMultipleMapping As Boolean = False
@@ -813,7 +813,7 @@ Module mdlTransferData_Oracle
 
                     Loop Until rsAccess.EOF
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message49", DBLanguage.CultureInfo)
-                    frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbCrLf & vbCrLf & "Total : " & numrecords & " record copied." & vbCrLf
+                    frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbCrLf & vbCrLf & "Total : " & (numrecords - 1) & " record copied." & vbCrLf
 
                 End With
 

@@ -65,7 +65,7 @@ Module mdlTransferData_PostgreSQL
                 If i <> frmDBConverter.lstAccessTable.Items.Count - 1 Then strSQL = strSQL & ", "
 
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", mySelectedCultureTable.CultureInfo)
-                frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & msg & frmDBConverter.lstAccessTable.Text & "/" & PostgreSQLType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
+                frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & msg & frmDBConverter.lstAccessTable.Items(i) & "/" & PostgreSQLType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
             Next
 
             strSQL &= ");"
@@ -571,7 +571,7 @@ Module mdlTransferData_PostgreSQL
 #End Region
 
                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", mySelectedCultureTable.CultureInfo)
-                    frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & msg & vbCrLf & vbCrLf & "Total : " & iCounter & " record copied." & vbCrLf
+                    frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & msg & vbCrLf & vbCrLf & "Total : " & (iCounter - 1) & " record copied." & vbCrLf
 
                 End With
 

@@ -99,7 +99,7 @@ Module mdlTransferData_SQLServer
                     End If
                     msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", cultureInfoDisplayItem.CultureInfo))
                     .txtStatus.Text = .txtStatus.Text & msg _
-                        & .lstAccessTable.Text & "/" _
+                        & .lstAccessTable.Items(i) & "/" _
                         & SQLServerType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
                 Next i
 
@@ -649,7 +649,7 @@ isnull:
 
                 msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", cultureInfoDisplayItem.CultureInfo))
                 With frmDBConverter
-                    .txtStatus.Text = .txtStatus.Text & msg & vbCrLf & vbCrLf & "Total : " & y & " record copied." & vbCrLf
+                    .txtStatus.Text = .txtStatus.Text & msg & vbCrLf & vbCrLf & "Total : " & (y - 1) & " record copied." & vbCrLf
                 End With
             End If
 

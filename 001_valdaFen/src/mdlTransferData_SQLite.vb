@@ -75,7 +75,7 @@ Module mdlTransferData_SQLite
                 End If
 
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", cci2.CultureInfo)
-                frmDBConverter.txtStatus.Text &= msg & frmDBConverter.lstAccessTable.Text & "/" &
+                frmDBConverter.txtStatus.Text &= msg & frmDBConverter.lstAccessTable.Items(NumOfEl) & "/" &
                     SQLiteType(CInt(TypeAccess(NumOfEl + 1)), CShort(NumOfEl + 1)) & vbNewLine
             Next NumOfEl
 
@@ -546,7 +546,7 @@ Module mdlTransferData_SQLite
                     Loop Until rsAccess.EOF
 
                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", cci2.CultureInfo)
-                    frmDBConverter.txtStatus.Text &= msg & vbNewLine & vbNewLine & "Total : " & i & " record copied." & vbNewLine
+                    frmDBConverter.txtStatus.Text &= msg & vbNewLine & vbNewLine & "Total : " & (i - 1) & " record copied." & vbNewLine
 
                 End With
             End If
