@@ -13,8 +13,7 @@ Friend Module mdlTransferData_Access
 
     ''' <summary>
     ''' This is the bracketed target name from AccessName. After a real table creation the brackets
-    ''' are removed. The copy routines derive the name again from cmbAccessTables before they use
-    ''' it.
+    ''' are removed. The copy routines derive the name again before they use it.
     ''' </summary>
     Public TableAccessName As String
 
@@ -107,7 +106,7 @@ Friend Module mdlTransferData_Access
                         strSQL = strSQL & ", "
                     End If
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", mLanguageItem.CultureInfo)
-                    .txtStatus.Text = .txtStatus.Text & glbSUBS.msg & .lstAccessTable.Text & "/" & AccessType(CInt(TypeAccess(i + 1)), i + 1) & vbNewLine
+                    .txtStatus.Text = .txtStatus.Text & glbSUBS.msg & .lstAccessTable.Items(i) & "/" & AccessType(CInt(TypeAccess(i + 1)), i + 1) & vbNewLine
                 Next i
 
                 strSQL = strSQL & ");"
@@ -337,9 +336,9 @@ Friend Module mdlTransferData_Access
                 Do
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", mLanguageItem.CultureInfo)
                     frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & CStr(i) & vbNewLine & "------------" & vbNewLine
-                    ' The name is rebuilt from the source table name on every row. The destination
-                    ' text box is not used here.
-                    TableAccessName = AccessName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, (frmDBConverter.cmbAccessTables.Text))
+                    ' The name is rebuilt on every row: the new name in txtNewTableDestination,
+                    ' else the source table's name, or with a mapping the chosen destination table.
+                    TableAccessName = AccessName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(fCrossLoadingTable = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
                     'Data coming from the first row of the access table
                     j = 0
                     strSql = "Insert into " & TableAccessName
@@ -507,7 +506,7 @@ Friend Module mdlTransferData_Access
                                     ' Field a writes "`a" and "'x". Field b lowers it to 1 and
                                     ' adds " y", so the single target value is "x y".
                                     If firstcopyfield = False Or (ColumnPosition > 1 And firstcopyfield = True) Then
-                                        If copy Then
+                                        If cSourceFields <> "" Then
                                             strSql2 = strSql2 & "`" & cSourceFields
                                         Else
                                             strSql2 = strSql2 & "`" & rs.Fields(j - 1).Name
@@ -566,7 +565,7 @@ Friend Module mdlTransferData_Access
                                                 strSql3 = strSql3 & ")"
                                             ElseIf rs.Fields(j - 1).Type = DataTypeEnum.adDate Then
                                                 If data.Trim.Length > 0 Then
-                                                    strSql3 = strSql3 & "#)"
+                                                    strSql3 = strSql3 & "')"
                                                 Else
                                                     strSql3 = strSql3 & ")"
                                                 End If
@@ -742,6 +741,8 @@ InsertRow:
                 AccessType = "DATETIME"
             Case 125 '2023-12-14 Timestamp
                 AccessType = "CHAR(50)"
+            Case 135
+                AccessType = "DATETIME"
             Case Else
                 AccessType = "LONGTEXT"
         End Select
@@ -947,9 +948,7 @@ InsertRow:
                 strDBTypeDestination = "SQLServer"
             End If
             DetermineDateTimeFormat("DateTimeFormat_" & strDBTypeSource, "DateTimeFormat_" & strDBTypeDestination, FromFormat_Date, FromFormat_Time, FromFormat_DateTime, FromFormat_DateTime2, FromFormat_DateTime3, ToFormat_Date, ToFormat_Time, ToFormat_DateTime)
-            TableAccessName = AccessName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, (frmDBConverter.cmbAccessTables.Text))
             j = 0
-            strSql = "Insert into " & TableAccessName
             strSql2 = " ("
             strSql3 = " values ("
 
@@ -958,6 +957,8 @@ InsertRow:
 
                 ' Init of Mapping Variables
                 Call InitMappingVariables(TableFieldArray, ConvertTableMappingArray, fSourceFields, fCrossLoadingTable, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, AddFields)
+                TableAccessName = AccessName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(fCrossLoadingTable = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                strSql = "Insert into " & TableAccessName
 
                 dt = CType(frmDBConverter.gridData.DataSource, DataTable)
                 If fSourceFields <> fCrossLoadingTable And fCrossLoadingTable <> "" Then
@@ -1071,7 +1072,7 @@ InsertRow:
 
                         If AddFields = True Then
                             If fsize = False Or (ColumnPosition > 1 And fsize = True) Then
-                                If copy Then
+                                If cSourceFields <> "" Then
                                     strSql2 = strSql2 & "`" & cSourceFields
                                 Else
                                     strSql2 = strSql2 & "`" & dt.Columns(i).ColumnName
@@ -1198,14 +1199,16 @@ InsertRow:
     End Function
 
     ''' <summary>
-    ''' An existing file is never overwritten. In both cases the connection is closed and reopened
-    ''' on dbName. Any error returns False after reporting Message19.
+    ''' In simulation nothing is made or reconnected. An existing file is never overwritten. In both
+    ''' cases the connection is closed and reopened on dbName through DatabaseProvider. Any error
+    ''' returns False after reporting Message19.
     ''' </summary>
     Public Function CreateDB_Access(ByRef cnn As Connection, ByVal dbName As String, ByVal DatabaseProvider As String, ByVal NewDatabaseVersion As String) As Boolean
 
         Dim mLanguageItem As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
 
         Try
+            If glbSUBS.SimulateConversion Then Return True
 
             If System.IO.File.Exists(dbName) = False Then
 
@@ -1213,7 +1216,7 @@ InsertRow:
 
             End If
             cnn.Close()
-            ConnectDatabase(cnn, dbName)
+            ConnectDatabase(cnn, String.Format(DatabaseProvider, dbName))
 
             Return True
 

@@ -88,7 +88,7 @@ Friend Module mdlTransferData_MariaDB
 
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", cultureInfo.CultureInfo)
                     tt = .txtStatus
-                    tt.Text = tt.Text & glbSUBS.msg & .lstAccessTable.Text & "/" & MariaDBType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
+                    tt.Text = tt.Text & glbSUBS.msg & .lstAccessTable.Items(i) & "/" & MariaDBType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
                 Next i
 
                 ' Index für Primary bzw. Unique
@@ -283,7 +283,7 @@ ExitSub:
                         tt = frmDBConverter.txtStatus
                         tt.Text = tt.Text & glbSUBS.msg & lngCounter & vbCrLf & "------------" & vbCrLf
 
-                        TableMariaDBName = MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strMapString2 = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                        TableMariaDBName = MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strMapString2 = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
 
                         ' insert record
                         i = 0
@@ -586,7 +586,7 @@ ExitSub:
 
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", cultureInfo.CultureInfo)
                 tt = frmDBConverter.txtStatus
-                tt.Text = tt.Text & glbSUBS.msg & vbCrLf & vbCrLf & "Total : " & lngCounter & " record copied." & vbCrLf
+                tt.Text = tt.Text & glbSUBS.msg & vbCrLf & vbCrLf & "Total : " & (lngCounter - 1) & " record copied." & vbCrLf
 
             End If
 
@@ -920,11 +920,8 @@ ExitSub:
 
             DetermineDateTimeFormat("DateTimeFormat_" & strDestDBVar, "DateTimeFormat_" & strSrcDBVar, DateTimeFormatSQLServer, DateFormatAccess, DateTimeFormatAccess, TimeFormatAccess, DateFormatSQLServer, TimeFormatSQLServer, DateFormatMariaDB, TimeFormatMariaDB)
 
-            TableMariaDBName = MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
-
             ' insert record
             i = 0
-            strSQL1 = "Insert into " & glbSUBS.SchemaNameDestination & "." & TableMariaDBName    ' wechseln
             strSQL2 = " ("
             strSQL3 = " values ("
             With frmDBConverter
@@ -940,6 +937,8 @@ ExitSub:
                 Dim strMapString2 As String = String.Empty
 
                 InitMappingVariables(strMapping, strMapping2, strMapString, strMapString2, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bNotFound1)
+                TableMariaDBName = MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strMapString2 = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                strSQL1 = "Insert into " & glbSUBS.SchemaNameDestination & "." & TableMariaDBName    ' wechseln
 
                 dt = .gridData.DataSource
 
@@ -1089,7 +1088,7 @@ ExitSub:
 
                             If bMultipleMapping = False Or (bMultiple > 1 And bMultipleMapping = True) Then
                                 ' No Multiple Column Insert
-                                If bolInsertMultiple Then
+                                If strMappingArg2 <> "" Then
                                     strSQL2 = strSQL2 & MariaDBName(glbSUBS.AllowSpecialChars, glbSUBS.AllowSpaces, strMappingArg2)
                                 Else
                                     strSQL2 = strSQL2 & MariaDBName(glbSUBS.AllowSpecialChars, glbSUBS.AllowSpaces, dt.Columns(iCol).ColumnName)

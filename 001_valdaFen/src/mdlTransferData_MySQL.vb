@@ -65,7 +65,7 @@ Module mdlTransferData_MySQL
                         SQLString &= ", "
                     End If
                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", cultureinfo.CultureInfo)
-                    .txtStatus.Text &= msg & .lstAccessTable.Text & "/" & MySQLType(CInt(TypeAccess(Counter + 1)), Counter + 1) & vbCrLf
+                    .txtStatus.Text &= msg & .lstAccessTable.Items(Counter) & "/" & MySQLType(CInt(TypeAccess(Counter + 1)), Counter + 1) & vbCrLf
                 Next Counter
                 'Add Index definition
                 If .chkCreateIndexMySQL.Checked = True Then
@@ -200,7 +200,7 @@ SubReturn:
                     Do
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", cultureinfo.CultureInfo)
                         frmDBConverter.txtStatus.Text &= msg & RecNum & vbCrLf & "------------" & vbCrLf
-                        TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sCleanRowContentEnd = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                        TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sCleanRowContentEnd = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
                         count1 = 0
                         sqlTarget = "Insert into " & SchemaNameDestination & "." & TableMySQLName
                         Fieldnames = " ("
@@ -442,7 +442,7 @@ CopyNextRecord:
                         If LicCheck = False And RecNum = 2 Then Exit Do
                     Loop Until accessRstIn.EOF
                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", cultureinfo.CultureInfo)
-                    frmDBConverter.txtStatus.Text &= msg & vbCrLf & vbCrLf & "Total : " & RecNum & " record copied." & vbCrLf
+                    frmDBConverter.txtStatus.Text &= msg & vbCrLf & vbCrLf & "Total : " & (RecNum - 1) & " record copied." & vbCrLf
                 End With
             End If
             If frmDBConverter.optDataDelete.Checked Then
@@ -709,9 +709,7 @@ SubReturn:
             End If
             Call modSELFMADE.DetermineDateTimeFormat("DateTimeFormat_" & SrcDBType, "DateTimeFormat_" & DestDBType, SourceDateTimeFormat, SourceDateFormat, SourceTimeFormat, DestinationDateTimeFormat, DestinationDateFormat, DestinationTimeFormat_TIME, SourceDateTimeSeparator, DestinationDateTimeSeparator)
 
-            TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
             count1 = 0
-            sqlTarget = "Insert into " & SchemaNameDestination & "." & TableMySQLName
             Fieldnames = " ("
             Fieldvalues = " values ("
             With frmDBConverter
@@ -726,6 +724,8 @@ SubReturn:
                 Dim sCleanRowContentTable, sCleanRowContentEnd As String
                 sCleanRowContentTable = String.Empty : sCleanRowContentEnd = String.Empty
                 Call InitMappingVariables(MappingItem, MappingItemName, sCleanRowContentTable, sCleanRowContentEnd, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)
+                TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sCleanRowContentEnd = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                sqlTarget = "Insert into " & SchemaNameDestination & "." & TableMySQLName
 
                 Dt = CType(.gridData.DataSource, DataTable)
                 If sCleanRowContentTable <> sCleanRowContentEnd And sCleanRowContentEnd <> "" Then
@@ -843,7 +843,7 @@ SubReturn:
                         'Check if rowitem should be imported
                         If bFound = True Then
                             If bCommaFound = False Or iBracketCounter > 1 And bCommaFound = True Then
-                                If bFoundMappingField Then
+                                If sTmpCol <> "" Then
                                     'Mapped column: use the column name from the mapping
                                     Fieldnames = Fieldnames & MySQLName(AllowSpecialChars, AllowSpaces, sTmpCol)
                                 Else 'all other normal cases

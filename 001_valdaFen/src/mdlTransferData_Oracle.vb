@@ -11,7 +11,7 @@ Module mdlTransferData_Oracle
     ''' <summary>
     ''' Shared by CreateTable_Oracle and CopyTableData_Oracle. After a real table creation it holds
     ''' the name without quotes. In simulation it keeps the quoted form. CopyTableData_Oracle
-    ''' overwrites it per row with the quoted source table name.
+    ''' overwrites it per row with the quoted name of the table it inserts into.
     ''' </summary>
     Public TableOracleName As String
 
@@ -107,7 +107,7 @@ Module mdlTransferData_Oracle
                         strSQL = strSQL & ", "
                     End If
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", DBLanguage.CultureInfo)
-                    frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & frmDBConverter.lstAccessTable.Text & "/" &
+                    frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & frmDBConverter.lstAccessTable.Items(iFields) & "/" &
                     OracleType(CInt(TypeAccess(iFields + 1)), iFields + 1) & vbCrLf
 
                 Next
@@ -434,9 +434,9 @@ Module mdlTransferData_Oracle
             DetermineDateTimeFormat("DateTimeFormat_" & strSourceDBTypeName, "DateTimeFormat_" & strDestinationDBTypeName, strDatefmt_MySQL, strTimestampfmt_MySQL, strTimefmt_MySQL, strDateTimeFormat_MySQL, strDatefmt_Source, strDatefmt_Destination, strTimefmt_Source, strTimefmt_Destination)
 
             glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", DBLanguage.CultureInfo)
-            Dim Expression5 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", DBLanguage.CultureInfo) '" and new records created "
-            Dim Expression6 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message55", DBLanguage.CultureInfo) ' 1. Schritt: data of table 
-            frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & frmDBConverter.cmbAccessTables.Text & " (" & frmDBConverter.cmbSrcDBtype.Text & ") " & glbSUBS.msg & TableOracleName & " (" & frmDBConverter.cmbDestDBtype.Text & ") " & glbSUBS.msg & vbCrLf & "------------------------" & vbCrLf
+            Dim Expression5 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", DBLanguage.CultureInfo) ' werden in die Tabelle
+            Dim Expression6 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message55", DBLanguage.CultureInfo) ' kopiert und neue Datensätze angelegt
+            frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & frmDBConverter.cmbAccessTables.Text & " (" & frmDBConverter.cmbSrcDBtype.Text & ") " & Expression5 & TableOracleName & " (" & frmDBConverter.cmbDestDBtype.Text & ") " & Expression6 & vbCrLf & "------------------------" & vbCrLf
             Dim strSourceTableFieldMapping As String = String.Empty
             Dim boolMapping As Boolean = False
             Dim boolMultipleMapping As Boolean = False
@@ -473,10 +473,11 @@ Module mdlTransferData_Oracle
                     Do
                         glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", DBLanguage.CultureInfo)
                         frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & numrecords & vbCrLf & "------------" & vbCrLf
-                        ' The insert target is always rebuilt from the source table name in
-                        ' cmbAccessTables, not from txtNewTableDestination. It is quoted again
-                        ' because CreateTable_Oracle left TableOracleName without quotes.
-                        TableOracleName = OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
+                        ' The insert target is rebuilt from the new name in txtNewTableDestination,
+                        ' else the source table name in cmbAccessTables, or with a mapping from the
+                        ' destination table in cmbMySQLTables. It is quoted again because
+                        ' CreateTable_Oracle left TableOracleName without quotes.
+                        TableOracleName = OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strTargetFieldtableName = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
                         ' avoid that a field in the destination table is not available in the source table! (Updated records with new fields)
 
                         i = 0
@@ -499,16 +500,17 @@ Module mdlTransferData_Oracle
 
                                 If CBool(boolComma) = True Then
                                     ' Each name taken from the target list is marked by replacing
-                                    ' it with XXX in strSourceTableFieldMapping. The scan stops at
-                                    ' the first piece that contains XXX, and i ends as the number
-                                    ' of pieces taken minus one. Replace marks every occurrence,
-                                    ' so a name that is part of a longer one marks that one too.
+                                    ' it with XXX in strSourceTableFieldMapping. The scan passes the
+                                    ' pieces that contain XXX and stops at the first that does not,
+                                    ' and i ends as the number of pieces taken minus one. Replace
+                                    ' marks every occurrence, so a name that is part of a longer
+                                    ' one marks that one too.
                                     ' boolComma drops to False with the last piece, which ends the
                                     ' outer Do.
                                     strArray = strSourceTableFieldMapping
                                     strArray_full = strSourceTableFieldMapping
                                     i = -1
-                                    Do While InStr(strArray, "XXX") = 0 And Not strArray_full = strTargetFieldtableName
+                                    Do Until InStr(strArray, "XXX") = 0 And Not strArray_full = strTargetFieldtableName
                                         If InStr(strArray_full, ",") > 0 Then
                                             strArray = Left(strArray_full, InStr(strArray_full, ",") - 1)
                                             strArray_full = Mid(strArray_full, InStr(strArray_full, ",") + 1)
@@ -676,7 +678,7 @@ Module mdlTransferData_Oracle
                                         ' quote and separator follow once the counter is 1 or
                                         ' less.
                                         If boolMultipleMapping = False Or (shortMultiplemapping > 1 And boolMultipleMapping = True) Then
-                                            If CBool(boolComma) = True Then
+                                            If strArray <> "" Then
                                                 strSQLFields = strSQLFields & OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, strArray)
                                             Else
                                                 strSQLFields = strSQLFields & OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, rsAccess.Fields(i - 1).Name)
@@ -811,7 +813,7 @@ Module mdlTransferData_Oracle
 
                     Loop Until rsAccess.EOF
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message49", DBLanguage.CultureInfo)
-                    frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbCrLf & vbCrLf & "Total : " & numrecords & " record copied." & vbCrLf
+                    frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbCrLf & vbCrLf & "Total : " & (numrecords - 1) & " record copied." & vbCrLf
 
                 End With
 
@@ -929,6 +931,8 @@ Module mdlTransferData_Oracle
                 Orty_pe = "TIMESTAMP"
             Case 125
                 Orty_pe = "CHAR(50)"
+            Case 135
+                Orty_pe = "TIMESTAMP"
             Case Else
                 Orty_pe = "CLOB"
         End Select
@@ -1017,7 +1021,8 @@ Module mdlTransferData_Oracle
 
     ''' <summary>
     ''' Runs CREATE DATABASE with the given name on cnn2, then reconnects the destination to it. A
-    ''' blank or whitespace-only name returns False without any statement or reconnect.
+    ''' blank or whitespace-only name returns False without any statement or reconnect. In
+    ''' simulation the statement is only logged and the connection stays as it is.
     ''' </summary>
     Public Function CreateDB_Oracle(ByVal NewDBOracleName As String) As Boolean
 
@@ -1051,6 +1056,7 @@ Module mdlTransferData_Oracle
                     End If
 
                     CreateDB_Oracle = True
+                    If glbSUBS.SimulateConversion Then Exit Function
                 Catch ex As Exception
                     CreateDB_Oracle = False
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message37", DBLanguage.CultureInfo) '="Datenbank ( ) erzeugen schlug fehl!"
@@ -1059,8 +1065,8 @@ Module mdlTransferData_Oracle
                     If glbSUBS.ShowErrorMsgboxes Then MsgBox(glbSUBS.msg & vbCrLf & "https://docs-oracle-com.translate.goog/en/database/oracle/oracle-database/19/sqlrf/CREATE-DATABASE.html?_x_tr_sl=en&_x_tr_tl=de&_x_tr_hl=de&_x_tr_pto=sge#:~:text=To%20create%20a%20database%2C%20you,be%20in%20STARTUP%20NOMOUNT%20mode.&text=Specify%20the%20name%20of%20the,of%20the%20DB_NAME%20initialization%20parameter." & vbCrLf & "CREATE DATABASE <Datenbankname> USER SYS IDENTIFIED BY <Passwort> USER SYSTEM IDENTIFIED BY <Passwort> DATAFILE '<Pfad_zur_Datenfile>' SIZE <Größe> LOGFILE '<Pfad_zum_Logfile>' SIZE <Größe>;" & vbCrLf & " Beschreibung: " & ex.Message, MsgBoxStyle.Critical, Nothing)
                 End Try
 
-                ' Disconnect and reconnect follow whether CREATE DATABASE succeeded or not, and in
-                ' simulation too; only a stop request skips them. Type, DSN and password are saved
+                ' Disconnect and reconnect follow whether CREATE DATABASE succeeded or not; only a
+                ' stop request or a simulation skips them. Type, DSN and password are saved
                 ' first and written back after the disconnect, so the reconnect gets the same
                 ' values whatever the disconnect handler does to these fields.
                 Dim DestDBtype As String = frmDBConverter.cmbDestDBtype.Text
@@ -1192,9 +1198,7 @@ Module mdlTransferData_Oracle
             End If
             DetermineDateTimeFormat("DateTimeFormat_" & strSourceDBTypeName, "DateTimeFormat_" & strDestinationDBTypeName, strDatefmt_MySQL, strTimestampfmt_MySQL, strTimefmt_MySQL, strDateTimeFormat_MySQL, strDatefmt_Source, strDatefmt_Destination, strTimefmt_Source, strTimefmt_Destination)
 
-            TableOracleName = OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
             i = 0
-            strSQL = "Insert into " & glbSUBS.SchemaNameDestination & "." & TableOracleName
             strSQLFields = " ("
             strSQLValues = " values ("
             With frmDBConverter
@@ -1206,6 +1210,8 @@ Module mdlTransferData_Oracle
                 Dim strSourceFieldtableName As String = String.Empty
                 Dim strTargetFieldtableName As String = String.Empty
                 InitMappingVariables(ArrayQuelltabelle, ArrayZieltabelle, strSourceFieldtableName, strTargetFieldtableName, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, boolMapping)
+                TableOracleName = OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strTargetFieldtableName = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                strSQL = "Insert into " & glbSUBS.SchemaNameDestination & "." & TableOracleName
 
                 dt = CType(.gridData.DataSource, DataTable)
                 If Not strSourceFieldtableName = strTargetFieldtableName And Not strTargetFieldtableName = "" Then
@@ -1226,7 +1232,7 @@ Module mdlTransferData_Oracle
                         strArray = strSourceTableFieldMapping
                         strArray_full = strSourceTableFieldMapping
                         i = -1
-                        Do While InStr(strArray, "XXX") = 0 And Not strArray_full = strTargetFieldtableName
+                        Do Until InStr(strArray, "XXX") = 0 And Not strArray_full = strTargetFieldtableName
                             If InStr(strArray_full, ",") > 0 Then
                                 strArray = Left(strArray_full, InStr(strArray_full, ",") - 1)
                                 strArray_full = Mid(strArray_full, InStr(strArray_full, ",") + 1)
@@ -1336,7 +1342,7 @@ Module mdlTransferData_Oracle
                         If boolMapping = True Then
                             If boolMultipleMapping = False Or (shortMultiplemapping > 1 And boolMultipleMapping = True) Then
 
-                                If CBool(boolComma) = True Then
+                                If strArray <> "" Then
                                     ' Field names here follow the glbSUBS settings, while the
                                     ' table name above follows the form check boxes.
                                     strSQLFields = strSQLFields & OracleName(glbSUBS.AllowSpecialChars, glbSUBS.AllowSpaces, strArray)

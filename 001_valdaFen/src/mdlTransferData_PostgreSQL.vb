@@ -65,7 +65,7 @@ Module mdlTransferData_PostgreSQL
                 If i <> frmDBConverter.lstAccessTable.Items.Count - 1 Then strSQL = strSQL & ", "
 
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", mySelectedCultureTable.CultureInfo)
-                frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & msg & frmDBConverter.lstAccessTable.Text & "/" & PostgreSQLType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
+                frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & msg & frmDBConverter.lstAccessTable.Items(i) & "/" & PostgreSQLType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
             Next
 
             strSQL &= ");"
@@ -277,7 +277,7 @@ Module mdlTransferData_PostgreSQL
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", mySelectedCultureTable.CultureInfo)
                         frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & msg & iCounter & vbCrLf & "------------" & vbCrLf
 
-                        TablePostgreSQLName = PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(Tbl = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                        TablePostgreSQLName = PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(Tbl = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
                         i = 0
                         strInto = "Insert into " & SchemaNameDestination & "." & TablePostgreSQLName
                         strFieldList = " ("
@@ -571,7 +571,7 @@ Module mdlTransferData_PostgreSQL
 #End Region
 
                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", mySelectedCultureTable.CultureInfo)
-                    frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & msg & vbCrLf & vbCrLf & "Total : " & iCounter & " record copied." & vbCrLf
+                    frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & msg & vbCrLf & vbCrLf & "Total : " & (iCounter - 1) & " record copied." & vbCrLf
 
                 End With
 
@@ -904,13 +904,13 @@ Module mdlTransferData_PostgreSQL
             DetermineDateTimeFormat($"DateTimeFormat_{DBsource}", $"DateTimeFormat_{DBtarget}", DateLongFromSource, DateShortFromSource, TimeFromSource, TimestampFromSource, ConvDateLongTarget, ConvDateShortTarget, ConvDateTarget, ConvTimestampTarget)
 
             'Write the selected row into the PostgreSQL DB
-            TablePostgreSQLName = PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
             i = 0
-            strInto = "Insert into " & SchemaNameDestination & "." & TablePostgreSQLName
             strFieldList = " ("
             strValues = " values ("
 
             InitMappingVariables(MapIni, MapTrg, TblA, Tbl, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, translate)
+            TablePostgreSQLName = PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(Tbl = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+            strInto = "Insert into " & SchemaNameDestination & "." & TablePostgreSQLName
 
             With frmDBConverter
                 dt = .gridData.DataSource
@@ -928,7 +928,7 @@ Module mdlTransferData_PostgreSQL
                         MapiFlds = Tmp
                         ScanT = Tmp
                         i = -1
-                        While InStr(MapiFlds, "XXX") = 0 And ScanT <> Tbl
+                        While Not (InStr(MapiFlds, "XXX") = 0 And ScanT <> Tbl)
                             If InStr(ScanT, ",") > 0 Then
                                 MapiFlds = Left(ScanT, InStr(ScanT, ",") - 1)
                                 ScanT = Mid(ScanT, InStr(ScanT, ",") + 1)
@@ -1043,7 +1043,7 @@ Module mdlTransferData_PostgreSQL
 
                         If translate = True Then
                             If MultiMap = False Or (ArrFldCnt > 1 And MultiMap = True) Then
-                                If blnInserted Then
+                                If MapiFlds <> "" Then
                                     strFieldList = strFieldList & PostgreSQLName(AllowSpecialChars, AllowSpaces, MapiFlds)
                                 Else
                                     strFieldList = strFieldList & PostgreSQLName(AllowSpecialChars, AllowSpaces, dt.Columns(FldCnt).ColumnName)

@@ -99,7 +99,7 @@ Module mdlTransferData_SQLServer
                     End If
                     msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", cultureInfoDisplayItem.CultureInfo))
                     .txtStatus.Text = .txtStatus.Text & msg _
-                        & .lstAccessTable.Text & "/" _
+                        & .lstAccessTable.Items(i) & "/" _
                         & SQLServerType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
                 Next i
 
@@ -314,10 +314,11 @@ Module mdlTransferData_SQLServer
                     With frmDBConverter
                         .txtStatus.Text = .txtStatus.Text & msg & y & vbCrLf & "------------" & vbCrLf
                     End With
-                    ' Recomputed for every row from the checkboxes and the source name in
-                    ' cmbAccessTables. It replaces the bracket-free name CreateTable_SQLServer
-                    ' leaves after a real run.
-                    TableSQLServerName = SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
+                    ' Recomputed for every row from the checkboxes and the new name in
+                    ' txtNewTableDestination, else the source name in cmbAccessTables, or with a
+                    ' mapping the destination table in cmbMySQLTables. It replaces the bracket-free
+                    ' name CreateTable_SQLServer leaves after a real run.
+                    TableSQLServerName = SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(CopyColumnsNewName = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
 
                     ToBeIgnored = 0
                     SqlStrInsTable1 = "Insert into " & frmDBConverter.txtDatabaseDestination.Text & "." & SchemaNameDestination & "." & TableSQLServerName
@@ -494,7 +495,7 @@ Module mdlTransferData_SQLServer
                                     ' appends a space and its value. Both source values end up as
                                     ' 'x y' under the first field's name.
                                     If Not SplitCopyTableActualColumnStarted Or i > 1 And SplitCopyTableActualColumnStarted Then
-                                        If CBool(SplitCopyTableLastColumn) Then
+                                        If CopyColumnsLastPart <> "" Then
                                             SqlStrInsTable2 = SqlStrInsTable2 & SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, CopyColumnsLastPart)
                                         Else
                                             SqlStrInsTable2 = SqlStrInsTable2 & SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, rs1.Fields(ToBeIgnored - 1).Name)
@@ -648,7 +649,7 @@ isnull:
 
                 msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", cultureInfoDisplayItem.CultureInfo))
                 With frmDBConverter
-                    .txtStatus.Text = .txtStatus.Text & msg & vbCrLf & vbCrLf & "Total : " & y & " record copied." & vbCrLf
+                    .txtStatus.Text = .txtStatus.Text & msg & vbCrLf & vbCrLf & "Total : " & (y - 1) & " record copied." & vbCrLf
                 End With
             End If
 
@@ -748,6 +749,8 @@ isnull:
                 SQLServerType = "DATETIME"
             Case 125  ' Timestamp
                 SQLServerType = "CHAR(50)"
+            Case 135
+                SQLServerType = "DATETIME"
             Case Else
                 SQLServerType = "NTEXT"
         End Select
@@ -840,7 +843,8 @@ isnull:
 
     ''' <summary>
     ''' Runs CREATE DATABASE with the name unquoted, then reconnects the destination to it. A blank
-    ''' name returns False with no statement; a stop request returns False before the reconnect.
+    ''' name returns False with no statement; a stop request returns False before the reconnect. In
+    ''' simulation the statement is only logged and the connection stays as it is.
     ''' </summary>
     Public Function CreateDB_SQLServer(ByVal NewDBSQLServerName As String) As Boolean 'Version 3.0
 
@@ -868,9 +872,10 @@ isnull:
                 '*************************************************
                 'new code to refresh the ODBC-database-names
                 CreateDB_SQLServer = True
+                If SimulateConversion Then Exit Try
                 ' Type, DSN and password are read before the disconnect handler runs and written
                 ' back before the connect handler. The reconnect thus uses the same settings with
-                ' the new database name. This also happens in simulation.
+                ' the new database name, which the module reads from txtDatabaseDestination.
                 Dim DestDBtype As String = frmDBConverter.cmbDestDBtype.Text
                 Dim DestDSN As String = frmDBConverter.cmbDestDSN.Text
                 Dim DestPwd As String = frmDBConverter.txtPasswordDestination.Text
@@ -878,7 +883,7 @@ isnull:
                 frmDBConverter.cmbDestDBtype.Text = DestDBtype
                 frmDBConverter.cmbDestDSN.Text = DestDSN
                 frmDBConverter.txtPasswordDestination.Text = DestPwd
-                frmDBConverter.txtDestDBName.Text = NewDBSQLServerName
+                frmDBConverter.txtDatabaseDestination.Text = NewDBSQLServerName
                 frmDBConverter.cmdConnectDestDB_Click(frmDBConverter.cmdConnectDestDB, New System.EventArgs)
                 '*************************************************
 
@@ -999,10 +1004,7 @@ isnull:
             End If
             DetermineDateTimeFormat("DateTimeFormat_" & sourceDBtype, "DateTimeFormat_" & destDBtype, dateformat_access, timeformat_access, datetimeformat_To, timestampformat_access, dateformat_To, timeformat_To, otherdate1format_access, otherdate2format_access)
 
-            TableSQLServerName = SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
-
             ToBeIgnored = 0
-            SqlStrInsTable1 = "Insert into " & frmDBConverter.txtDatabaseDestination.Text & "." & SchemaNameDestination & "." & TableSQLServerName
             SqlStrInsTable2 = " ("
             SqlStrInsTable3 = " values ("
 
@@ -1016,6 +1018,8 @@ isnull:
             Dim CopyColumnsNewName As String = String.Empty
             With frmDBConverter
                 InitMappingVariables(SplitCopyTableDestination, SplitCopyColumnsPart, SplitCopyTableNewName, CopyColumnsNewName, .cmbAccessTables.Text, .cmbMySQLTables.Text, TblNameModifIns)
+                TableSQLServerName = SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(CopyColumnsNewName = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                SqlStrInsTable1 = "Insert into " & frmDBConverter.txtDatabaseDestination.Text & "." & SchemaNameDestination & "." & TableSQLServerName
                 Dim dt As DataTable = .gridData.DataSource
 
                 If SplitCopyTableNewName <> CopyColumnsNewName And CopyColumnsNewName <> "" Then
@@ -1135,7 +1139,7 @@ isnull:
                         End If
                         If TblNameModifIns Then
                             If Not SplitCopyTableActualColumnStarted Or i > 1 And SplitCopyTableActualColumnStarted Then
-                                If CBool(SplitCopyTableLastColumn) Then
+                                If CopyColumnsLastPart <> "" Then
                                     SqlStrInsTable2 = SqlStrInsTable2 & SQLServerName(AllowSpecialChars, AllowSpaces, CopyColumnsLastPart)
                                 Else
                                     SqlStrInsTable2 = SqlStrInsTable2 & SQLServerName(AllowSpecialChars, AllowSpaces, dt.Columns.Item(j).ColumnName)

@@ -75,7 +75,7 @@ Module mdlTransferData_SQLite
                 End If
 
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", cci2.CultureInfo)
-                frmDBConverter.txtStatus.Text &= msg & frmDBConverter.lstAccessTable.Text & "/" &
+                frmDBConverter.txtStatus.Text &= msg & frmDBConverter.lstAccessTable.Items(NumOfEl) & "/" &
                     SQLiteType(CInt(TypeAccess(NumOfEl + 1)), CShort(NumOfEl + 1)) & vbNewLine
             Next NumOfEl
 
@@ -270,7 +270,7 @@ Module mdlTransferData_SQLite
 
                         'Access-Attribute-Loop
                         TableSQLiteName = SQLiteName(frmDBConverter.chkAllowSpecialChars.Checked,
-                            frmDBConverter.chkAllowSpaces.Checked, If(MappingMatchDest = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                            frmDBConverter.chkAllowSpaces.Checked, If(MappingMatchDest = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
                         j = 0
 
                         SQLString2 = "Insert into " & TableSQLiteName
@@ -546,7 +546,7 @@ Module mdlTransferData_SQLite
                     Loop Until rsAccess.EOF
 
                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", cci2.CultureInfo)
-                    frmDBConverter.txtStatus.Text &= msg & vbNewLine & vbNewLine & "Total : " & i & " record copied." & vbNewLine
+                    frmDBConverter.txtStatus.Text &= msg & vbNewLine & vbNewLine & "Total : " & (i - 1) & " record copied." & vbNewLine
 
                 End With
             End If
@@ -847,10 +847,7 @@ Module mdlTransferData_SQLite
                 TimestampFormat, TimestampFormat1, DateFormat, DateTimeFormat, DateTimeFormat1,
                 DateTimeFormat2, DateTimeFormat3, DateTimeFormat4)
 
-            TableSQLiteName = SQLiteName(frmDBConverter.chkAllowSpecialChars.Checked,
-                frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
             j = 0 'make sure to complete timestamp-fields
-            SQLString2 = "Insert into " & TableSQLiteName
             SQLString3 = " ("
             SQLString4 = " values ("
 
@@ -863,6 +860,9 @@ Module mdlTransferData_SQLite
             Dim MappingMatchDest As String = String.Empty
             Call InitMappingVariables(MappingArray, MappingArray1, MappingMatchSource, MappingMatchDest,
                 frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, MappingAttrib)
+            TableSQLiteName = SQLiteName(frmDBConverter.chkAllowSpecialChars.Checked,
+                frmDBConverter.chkAllowSpaces.Checked, If(MappingMatchDest = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+            SQLString2 = "Insert into " & TableSQLiteName
 
             dtTable = frmDBConverter.gridData.DataSource
 
@@ -989,7 +989,7 @@ Module mdlTransferData_SQLite
                     'Only process if Attribute is not in Mapping-Array or at number of comma-separated attribute
                     If MappingAttrib Then
                         If MappingvalueUsed = False Or SignalCount > 1 And MappingvalueUsed Then
-                            If Flag Then
+                            If TempDateDest <> "" Then
                                 SQLString3 &= SQLiteName(AllowSpecialChars, AllowSpaces,
                                     TempDateDest)
                             Else
