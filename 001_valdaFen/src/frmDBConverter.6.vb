@@ -40,7 +40,14 @@ Partial Public Class frmDBConverter
         Select Case cmbDBtype.Text
             Case "MS Access"
                 MakeFieldList_Access(conn, cmbDBtype, cmbTables, lstTable, FileNameAccess, types, lengths, nullables, schemaName)
-                MakeIndexList_Access(conn, DatabaseProvider, cmbDBtype, txtDBName, cmbTables, FileNameAccess)
+                ' Its index list reads through OleDb, which needs the Access engine (README); Mono has
+                ' none, so the table counts as one without indexes, as in the other types' lists.
+                Try
+                    MakeIndexList_Access(conn, DatabaseProvider, cmbDBtype, txtDBName, cmbTables, FileNameAccess)
+                Catch ex As NotImplementedException
+                    StoreDebugInfo("SUB:  ShowTable - Message   : ", ex.Message)
+                    chkCreateIndexMySQL.Checked = False
+                End Try
                 LoadData_Access(conn, cmbDBtype, cmbTables, lstTable, lblRecordCount, lblColumn, grid, FileNameAccess, schemaName)
             Case "MS SQL Server"
                 MakeFieldList_SQLServer(conn, cmbDBtype, cmbTables, lstTable, types, lengths, nullables, schemaName)
@@ -147,6 +154,16 @@ Partial Public Class frmDBConverter
         Dim grid As DataGrid = DirectCast(sender, DataGrid)
         Dim rows As Integer = DirectCast(grid.BindingContext(grid.DataSource, grid.DataMember), CurrencyManager).Count
         If grid Is gridData Then lblRecordCountAccess.Text = CStr(rows) Else lblRecordCountMySQL.Text = CStr(rows)
+    End Sub
+
+    ''' <summary>
+    ''' Mono's DataGrid ends the program when it loses the focus with no list bound, or takes it on an
+    ''' empty list that offers an added row: it gets an empty list, and none offers an added row.
+    ''' </summary>
+    Private Sub gridData_Enter(sender As Object, e As EventArgs) Handles gridData.Enter, gridDataMySQL.Enter
+        Dim grid As DataGrid = DirectCast(sender, DataGrid)
+        If grid.DataSource Is Nothing Then ClearDataGrid(grid)
+        DirectCast(grid.DataSource, DataTable).DefaultView.AllowNew = False
     End Sub
 
 #End Region

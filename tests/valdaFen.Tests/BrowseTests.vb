@@ -66,4 +66,26 @@ Public Class BrowseTests
         Assert.StartsWith("Fehler beim Lesen der Quelldaten", boxes.Single)
     End Sub
 
+    <Fact>
+    Public Sub AGridWithNoRows_TakesAndLosesTheFocus()
+        MakeTable(MariaDBDsn, "BOOLEAN", "DATETIME")
+        Dim frm As frmDBConverter = StartMainForm()
+        frm.ActiveControl = frm.gridData
+        frm.ActiveControl = frm.gridDataMySQL
+        ConnectSource(frm, "MariaDB", MariaDBDsn)
+        frm.cmbAccessTables.Text = "browse_empty"
+        frm.ActiveControl = frm.gridData
+        frm.ActiveControl = frm.txtSQLAccess
+        frm.txtSQLAccess.Text = "SELECT * FROM browse_kinds WHERE 1=0"
+        frm.cmdExecuteAccess.PerformClick()
+        frm.ActiveControl = frm.gridData
+        frm.ActiveControl = frm.txtSQLAccess
+
+        frm.txtSQLAccess.Text = "SELECT name FROM browse_kinds"
+        frm.cmdExecuteAccess.PerformClick()
+        frm.ActiveControl = frm.gridData
+        frm.gridData.CurrentRowIndex = 1
+        Assert.Equal(1, frm.gridData.CurrentRowIndex)
+    End Sub
+
 End Class
