@@ -208,15 +208,14 @@ Module mdlSQLite
                         ' Each pass works on the current index row and then calls MoveNext; the
                         ' loop leaves at EOF.
                         For Each field As Field In .Fields
-                            ' Consecutive rows with the same index name share one slot.
-                            If .Fields("name").Value <> sPreviousIndexName Then
+                            ' Consecutive rows with the same index name share one slot. SQLite
+                            ' stores NULL in sql for indexes it creates itself for UNIQUE and
+                            ' PRIMARY KEY constraints; such a row gets no slot and is passed over.
+                            If .Fields("name").Value <> sPreviousIndexName And Not IsDBNull(.Fields("sql").Value) Then
                                 ReDim Preserve TypeSQLiteIndex(UBound(TypeSQLiteIndex) + 1)
                             End If
-                            If .Fields("name").Value <> sPreviousIndexName Then
+                            If .Fields("name").Value <> sPreviousIndexName And Not IsDBNull(.Fields("sql").Value) Then
                                 Dim sIndexSQL As String
-                                ' SQLite stores NULL in sql for indexes it creates itself for
-                                ' UNIQUE and PRIMARY KEY constraints. Converting that DBNull to
-                                ' String throws, and the Catch then ends the whole sub.
                                 sIndexSQL = CType(.Fields("sql").Value, String)
                                 ' The rewrite turns a CREATE INDEX statement into a fragment, and
                                 ' the order matters. With table Orders, CREATE UNIQUE INDEX
@@ -284,6 +283,8 @@ Module mdlSQLite
                             If .EOF Then Exit For
                         Next
                     End With
+                    ' Only indexes SQLite made itself: a table without indexes of its own.
+                    If UBound(TypeSQLiteIndex) = 0 Then frmDBConverter.chkCreateIndexMySQL.Checked = False
                     If Right(TypeSQLiteIndex(UBound(TypeSQLiteIndex)), 1) = "," Then    'Testing if the last "Create Index" command in the array ends with a ","
                         'If Yes then remove that last ","
                         TypeSQLiteIndex(UBound(TypeSQLiteIndex)) = Left(TypeSQLiteIndex(UBound(TypeSQLiteIndex)), Len(TypeSQLiteIndex(UBound(TypeSQLiteIndex))) - 2) & ");"

@@ -180,9 +180,9 @@ Module mdlTransferData_Oracle
                                 strFeldnamen = Replace(strFeldnamen, "(", "")
                                 iIndexText = Mid(iIndexText, InStr(iIndexText, "), ") + 3)
                             ElseIf InStr(iIndexText, "),") > 0 And (boolUnique = False) Then
-                                ' For a multi-column list, A),(B); turns into A","B, which the
-                                ' outer quotes added below make ("A","B").
-                                strFeldnamen = Replace(iIndexText, "),(", """,""")
+                                ' For a multi-column list, A),(B); turns into A,B, whose columns
+                                ' are quoted one by one below: ("A","B").
+                                strFeldnamen = Replace(iIndexText, "),(", ",")
                                 strFeldnamen = Replace(strFeldnamen, ";", "")
                                 strFeldnamen = Replace(strFeldnamen, "(", """")
                                 strFeldnamen = Replace(strFeldnamen, ")", "")
@@ -208,7 +208,7 @@ Module mdlTransferData_Oracle
                             ' The table is named without SchemaNameDestination, so Oracle looks it
                             ' up in the session's current schema. The index name is left unquoted.
                             ' For the example above the result is CREATE INDEX ix_a ON "T" ("A");.
-                            strSQL = strSQL & strIndexname & " ON " & OracleName(glbSUBS.AllowSpecialChars, glbSUBS.AllowSpaces, TableOracleName) & " (""" & strFeldnamen & """)"
+                            strSQL = strSQL & strIndexname & " ON " & OracleName(glbSUBS.AllowSpecialChars, glbSUBS.AllowSpaces, TableOracleName) & " (""" & Replace(Replace(strFeldnamen, ", ", ","), ",", """,""") & """)"
 
                             strSQL = strSQL & ";"
                             Dim bSkipCLOBtoVARCHARconversion As Boolean = False
@@ -727,7 +727,7 @@ Module mdlTransferData_Oracle
                                                     If value0.Trim.Length > 0 Then
                                                         strSQLValues = strSQLValues & "')"
                                                     Else
-                                                        strSQLValues = strSQLValues & ")"
+                                                        strSQLValues = strSQLValues & "')"
                                                     End If
                                                 Else
                                                     strSQLValues = strSQLValues & "')"
@@ -1384,7 +1384,7 @@ Module mdlTransferData_Oracle
                                         If value0.Trim.Length > 0 Then
                                             strSQLValues = strSQLValues & "')"
                                         Else
-                                            strSQLValues = strSQLValues & ")"
+                                            strSQLValues = strSQLValues & "')"
                                         End If
                                     Else
                                         strSQLValues = strSQLValues & "')"

@@ -117,11 +117,11 @@ Module mdlTransferData_PostgreSQL
                         tmpIndexOnTargetTable = Mid(TypePostgreSQLIndex(i), InStr(TypePostgreSQLIndex(i), "(") - 1)
 
                         If InStr(tmpIndexOnTargetTable, ", ADD PRIMARY KEY") > 0 Then
-                            tmpIndexOnTargetTable = Left(tmpIndexOnTargetTable, InStr(tmpIndexOnTargetTable, ",") - 1)
+                            tmpIndexOnTargetTable = Left(tmpIndexOnTargetTable, InStr(tmpIndexOnTargetTable, ", ADD PRIMARY KEY") - 1)
                         End If
 
                         tmpIndexOnTargetTable = Replace(tmpIndexOnTargetTable, ";", "")
-                        tmpIndexOnTargetTable = Replace(tmpIndexOnTargetTable, "),(", Chr(34) & "," & Chr(34))
+                        tmpIndexOnTargetTable = Replace(Replace(Replace(tmpIndexOnTargetTable, "),(", ","), ", ", ","), ",", Chr(34) & "," & Chr(34))
                         tmpIndexOnTargetTable = Replace(tmpIndexOnTargetTable, "(", "(" & Chr(34))
                         tmpIndexOnTargetTable = Replace(tmpIndexOnTargetTable, ")", Chr(34) & ")")
 

@@ -173,9 +173,9 @@ Module mdlTransferData_SQLServer
                             Else
                                 SqlStrCreateTable = "CREATE INDEX "
                             End If
-                            ' IndexColumns sits inside one pair of double quotes. SQL Server reads
-                            ' that as a single quoted identifier while QUOTED_IDENTIFIER is ON.
-                            SqlStrCreateTable = SqlStrCreateTable & IndexName & " ON " & .txtDatabaseDestination.Text & "." & SchemaNameDestination & "." & SQLServerName(AllowSpecialChars, AllowSpaces, TableSQLServerName) & " (""" & IndexColumns & """)"
+                            ' Each column of IndexColumns gets its own pair of double quotes, which
+                            ' SQL Server reads as quoted identifiers while QUOTED_IDENTIFIER is ON.
+                            SqlStrCreateTable = SqlStrCreateTable & IndexName & " ON " & .txtDatabaseDestination.Text & "." & SchemaNameDestination & "." & SQLServerName(AllowSpecialChars, AllowSpaces, TableSQLServerName) & " (""" & Replace(Replace(IndexColumns, ", ", ","), ",", """,""") & """)"
                             SqlStrCreateTable = SqlStrCreateTable & ";"
                             If Not SimulateConversion Then
                                 StoreDebugInfo("SUB:  CreateTable_SQLServer - SQL: ", SqlStrCreateTable, "", "", "", "")

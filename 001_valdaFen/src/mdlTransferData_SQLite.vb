@@ -119,11 +119,11 @@ Module mdlTransferData_SQLite
 
                         'Remove ("ADD PRIMARY KEY")
                         If InStr(UniqueTxt, ", ADD PRIMARY KEY") > 0 Then
-                            UniqueTxt = Left(UniqueTxt, InStr(UniqueTxt, ",") - 1)
+                            UniqueTxt = Left(UniqueTxt, InStr(UniqueTxt, ", ADD PRIMARY KEY") - 1)
                         End If
 
                         UniqueTxt = Replace(UniqueTxt, ";", "")
-                        UniqueTxt = Replace(UniqueTxt, "),(", Chr(34) & "," & Chr(34))
+                        UniqueTxt = Replace(Replace(Replace(UniqueTxt, "),(", ","), ", ", ","), ",", Chr(34) & "," & Chr(34))
                         UniqueTxt = Replace(UniqueTxt, "(", "(" & Chr(34))
                         UniqueTxt = Replace(UniqueTxt, ")", Chr(34) & ")")
                         CreateTableSQLString &= " ON " & SQLiteName(AllowSpecialChars, AllowSpaces,

@@ -171,4 +171,24 @@ Public Class ConvertTests
         Assert.Equal({"1|Anna"}, RowsOf(destDsn, "SELECT * FROM conv_keys"))
     End Sub
 
+    ''' <summary>
+    ''' A key on two columns, and an index beside those SQLite makes itself (with no sql), copied into
+    ''' PostgreSQL with "Index erstellen": the key arrives on both columns, the index after SQLite's own.
+    ''' </summary>
+    <Theory>
+    <InlineData("MariaDB", MariaDBDsn, "CREATE TABLE conv_pair (a INTEGER, b INTEGER, PRIMARY KEY (a,b))", "CREATE UNIQUE INDEX ""PK_conv_pair_conv_pair"" ON public.conv_pair USING btree (a, b)")>
+    <InlineData("SQLite", SQLiteDsn, "CREATE TABLE conv_pair (a VARCHAR(10) PRIMARY KEY, b TEXT UNIQUE, c TEXT)|CREATE INDEX ix_c ON conv_pair (c)", "CREATE INDEX ix_c_conv_pair ON public.conv_pair USING btree (c)")>
+    Public Sub CopyTable_AKeyOnTwoColumns_AndAnIndexBesideSQLitesOwn_Arrive(ByVal srcType As String, ByVal srcDsn As String, ByVal statements As String, ByVal expected As String)
+        ExecuteOn(srcDsn, "DROP TABLE IF EXISTS conv_pair")
+        ExecuteOn(srcDsn, statements.Split("|"c))
+        ExecuteOn(PostgreSQLDsn, "DROP TABLE IF EXISTS conv_pair")
+        Dim frm As frmDBConverter = StartMainForm()
+        ConnectSource(frm, srcType, srcDsn)
+        ConnectDestination(frm, "PostgreSQL", PostgreSQLDsn)
+        frm.cmbAccessTables.Text = "conv_pair"
+
+        Start(frm, frm.rdoDbAction_0)
+        Assert.Equal(expected, String.Join(" ", RowsOf(PostgreSQLDsn, "SELECT indexdef FROM pg_indexes WHERE tablename = 'conv_pair' ORDER BY 1")))
+    End Sub
+
 End Class
