@@ -166,6 +166,27 @@ Partial Public Class frmDBConverter
         DirectCast(grid.DataSource, DataTable).DefaultView.AllowNew = False
     End Sub
 
+    ''' <summary>
+    ''' Mono's DataGrid ends the program on Page Up/Down, Home and End (Ctrl too) and on Tab while it
+    ''' shows no rows: its own key processing moves to a row it does not have. Such a key stops here,
+    ''' and Tab moves on to the next control.
+    ''' </summary>
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+        Dim target As Control = Control.FromChildHandle(msg.HWnd)
+        For Each grid As DataGrid In {gridData, gridDataMySQL}
+            If (target Is grid OrElse grid.Contains(target)) AndAlso
+                (grid.DataSource Is Nothing OrElse grid.BindingContext(grid.DataSource, grid.DataMember).Count = 0) Then
+                Select Case keyData And Keys.KeyCode
+                    Case Keys.PageDown, Keys.PageUp, Keys.End, Keys.Home
+                        Return True
+                    Case Keys.Tab
+                        If keyData = Keys.Tab Then Return SelectNextControl(grid, True, True, True, True)
+                End Select
+            End If
+        Next
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
+
 #End Region
 
 End Class

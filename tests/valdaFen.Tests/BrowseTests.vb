@@ -66,11 +66,23 @@ Public Class BrowseTests
         Assert.StartsWith("Fehler beim Lesen der Quelldaten", boxes.Single)
     End Sub
 
+    ''' <summary>
+    ''' Presses, in the focused grid, the keys Mono's DataGrid scrolls on; Tab last, which leaves it.
+    ''' </summary>
+    Private Shared Sub PressTheScrollingKeys(ByVal frm As frmDBConverter, ByVal grid As DataGrid)
+        For Each key As Keys In {Keys.PageDown, Keys.PageUp, Keys.End, Keys.Home, Keys.Tab}
+            Dim msg As Message = Message.Create(grid.Handle, &H100, New IntPtr(key), IntPtr.Zero)
+            grid.PreProcessMessage(msg)
+        Next
+        Assert.NotSame(grid, frm.ActiveControl)
+    End Sub
+
     <Fact>
     Public Sub AGridWithNoRows_TakesAndLosesTheFocus()
         MakeTable(MariaDBDsn, "BOOLEAN", "DATETIME")
         Dim frm As frmDBConverter = StartMainForm()
         frm.ActiveControl = frm.gridData
+        PressTheScrollingKeys(frm, frm.gridData)
         frm.ActiveControl = frm.gridDataMySQL
         ConnectSource(frm, "MariaDB", MariaDBDsn)
         frm.cmbAccessTables.Text = "browse_empty"
@@ -79,7 +91,7 @@ Public Class BrowseTests
         frm.txtSQLAccess.Text = "SELECT * FROM browse_kinds WHERE 1=0"
         frm.cmdExecuteAccess.PerformClick()
         frm.ActiveControl = frm.gridData
-        frm.ActiveControl = frm.txtSQLAccess
+        PressTheScrollingKeys(frm, frm.gridData)
 
         frm.txtSQLAccess.Text = "SELECT name FROM browse_kinds"
         frm.cmdExecuteAccess.PerformClick()
