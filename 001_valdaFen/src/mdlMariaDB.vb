@@ -167,7 +167,7 @@ Module mdlMariaDB
             rs1.Open("SHOW KEYS FROM `" & Replace(cmbSrcTables.Text, "`", "``") & "`;")
 
             If rs1.RecordCount > 0 Then
-               For Each ofld As ADODB.Field In rs1.Fields
+               Do
                   ' SHOW KEYS returns one row per indexed column. A new array entry starts only
                   ' when Key_name changes, so this relies on the rows of one key being adjacent.
                   If rs1.Fields("Key_name").Value <> PreviousIndexName Then
@@ -208,8 +208,8 @@ Module mdlMariaDB
                   If rs1.Fields("Key_name").Value = PreviousIndexName Then TypeMariaDBIndex(UBound(TypeMariaDBIndex)) &= ","
 
                   rs1.MoveNext()
-                  If rs1.EOF Then Exit For
-               Next
+                  If rs1.EOF Then Exit Do
+               Loop
 
                ' The last entry has no following key to close it, so it is closed here.
                If Right(TypeMariaDBIndex(UBound(TypeMariaDBIndex)), 1) = "," Then

@@ -194,9 +194,9 @@ Module mdlMySQL
                 '
                 If rs1.RecordCount > 0 Then
                     With rs1
-                        ' The number of passes is bounded by the number of result columns. Rows
-                        ' are advanced inside the body with MoveNext, and the loop leaves at EOF.
-                        For Each fld In rs1.Fields
+                        ' Rows are advanced inside the body with MoveNext, and the loop leaves at
+                        ' EOF.
+                        Do
                             If rs1.Fields("Key_name").Value <> LastIndex Then
                                 ' A new Key_name closes the previous definition by swapping its
                                 ' trailing comma for ");".
@@ -237,8 +237,8 @@ Module mdlMySQL
                                 TypeMySQLIndex(UBound(TypeMySQLIndex)) &= ","
                             End If
                             rs1.MoveNext()
-                            If rs1.EOF Then Exit For
-                        Next
+                            If rs1.EOF Then Exit Do
+                        Loop
                         If Right(TypeMySQLIndex(UBound(TypeMySQLIndex)), 1) = "," Then
                             TypeMySQLIndex(UBound(TypeMySQLIndex)) = Left(TypeMySQLIndex(UBound(TypeMySQLIndex)), Len(TypeMySQLIndex(UBound(TypeMySQLIndex))) - 1)
                             TypeMySQLIndex(UBound(TypeMySQLIndex)) &= ");"

@@ -226,7 +226,7 @@ Module mdlOracle
                 rs1.Open(strSQL)
                 If rs1.RecordCount > 0 Then
                     With rs1
-                        For Each fld In .Fields
+                        Do
                             'check for new index
                             If .Fields("Index_name").Value <> strIndexName Then
                                 ' A change of index name closes the previous entry before a new
@@ -309,9 +309,9 @@ Module mdlOracle
                                 rs2 = Nothing
                             End If
                             If rs1.EOF Then
-                                Exit For
+                                Exit Do
                             End If
-                        Next fld
+                        Loop
                         ' Closes the last entry, which no later name change would close.
                         If Right(TypeOracleIndex(UBound(TypeOracleIndex)), 1) = "," Then
                             'generate end

@@ -209,9 +209,9 @@ Module mdlPostgreSQL
                     Dim fld As ADODB.Field
                     Dim idxDefinition As String = String.Empty
                     With rs1
-                        ' Each pass handles one row of pg_indexes, not one field. It reads the
-                        ' current row's index, then advances the recordset and stops early at EOF.
-                        For Each fld In .Fields
+                        ' Each pass handles one row of pg_indexes. It reads the current row's
+                        ' index, then advances the recordset, and the loop leaves at EOF.
+                        Do
                             ' A row whose index name differs from the previous row's starts a new
                             ' entry, and the previous entry is closed first. On the first row
                             ' IdxName is empty and slot 0 holds no comma, so nothing is closed.
@@ -239,8 +239,8 @@ Module mdlPostgreSQL
                                 TypePostgreSQLIndex(UBound(TypePostgreSQLIndex)) &= ","
                             End If
                             rs1.MoveNext()
-                            If rs1.EOF Then Exit For
-                        Next
+                            If rs1.EOF Then Exit Do
+                        Loop
                         ' Closes the last entry, since no later name change closes it inside the
                         ' loop.
                         If Right(TypePostgreSQLIndex(UBound(TypePostgreSQLIndex)), 1) = "," Then

@@ -197,7 +197,7 @@ Module mdlSQLServer
 
       If rs1.RecordCount > 0 Then
         ' Each pass reads the current row of sp_helpindex and then advances one row.
-        For Each rd As ADODB.Field In rs1.Fields
+        Do
 
           ' A new index name closes the previous entry by replacing its trailing comma with ");"
           ' before a new slot is added.
@@ -232,8 +232,8 @@ Module mdlSQLServer
           End If
 
           rs1.MoveNext()
-          If rs1.EOF Then Exit For
-        Next
+          If rs1.EOF Then Exit Do
+        Loop
 
         ' Closes the last entry, since no following index name triggers the close inside the loop.
         If Right(TypeSQLServerIndex(UBound(TypeSQLServerIndex)), 1) = "," Then

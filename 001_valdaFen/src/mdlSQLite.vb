@@ -207,7 +207,7 @@ Module mdlSQLite
                     With rs1
                         ' Each pass works on the current index row and then calls MoveNext; the
                         ' loop leaves at EOF.
-                        For Each field As Field In .Fields
+                        Do
                             ' Consecutive rows with the same index name share one slot. SQLite
                             ' stores NULL in sql for indexes it creates itself for UNIQUE and
                             ' PRIMARY KEY constraints; such a row gets no slot and is passed over.
@@ -280,8 +280,8 @@ Module mdlSQLite
                             End If
                             sPreviousIndexName = .Fields("name").Value
                             .MoveNext()
-                            If .EOF Then Exit For
-                        Next
+                            If .EOF Then Exit Do
+                        Loop
                     End With
                     ' Only indexes SQLite made itself: a table without indexes of its own.
                     If UBound(TypeSQLiteIndex) = 0 Then frmDBConverter.chkCreateIndexMySQL.Checked = False

@@ -150,7 +150,8 @@ Public Class ConvertTests
 
     ''' <summary>
     ''' A table with a primary key (in SQLite with the unique index through which its index list
-    ''' finds it) and a second index, copied with "Index erstellen": each arrives on its columns.
+    ''' finds it), a second index and seven more on two columns, more index rows than each list's
+    ''' query has columns, copied with "Index erstellen": each arrives on its columns.
     ''' </summary>
     <Theory>
     <InlineData("PostgreSQL", PostgreSQLDsn, "MariaDB", MariaDBDsn, "SELECT CONCAT(INDEX_NAME, ':', NON_UNIQUE, ':', COLUMN_NAME) FROM information_schema.statistics WHERE table_schema = 'valdafen_test' AND table_name = 'conv_keys' ORDER BY 1", "conv_keys_pkey:1:id ix_conv_keys_name:1:name")>
@@ -160,6 +161,7 @@ Public Class ConvertTests
     Public Sub CopyTable_WithIndexes_TheyArriveOnTheirColumns(ByVal srcType As String, ByVal srcDsn As String, ByVal destType As String, ByVal destDsn As String, ByVal indexes As String, ByVal expected As String)
         ExecuteOn(srcDsn, "DROP TABLE IF EXISTS conv_keys", "CREATE TABLE conv_keys (id INTEGER PRIMARY KEY, name VARCHAR(40))",
                   If(srcType = "SQLite", "CREATE UNIQUE INDEX ix_conv_keys_id ON conv_keys (id)", "SELECT 1"), "CREATE INDEX ix_conv_keys_name ON conv_keys (name)", "INSERT INTO conv_keys VALUES (1, 'Anna')")
+        ExecuteOn(srcDsn, Enumerable.Range(1, 7).Select(Function(n) $"CREATE INDEX ix_more{n} ON conv_keys (name, id)").ToArray)
         ExecuteOn(destDsn, "DROP TABLE IF EXISTS conv_keys")
         Dim frm As frmDBConverter = StartMainForm()
         ConnectSource(frm, srcType, srcDsn)
@@ -167,7 +169,11 @@ Public Class ConvertTests
         frm.cmbAccessTables.Text = "conv_keys"
 
         Start(frm, frm.rdoDbAction_0)
-        Assert.Equal(expected, String.Join(" ", RowsOf(destDsn, indexes)))
+        Dim arrived As List(Of String) = RowsOf(destDsn, indexes)
+        Assert.Equal(expected, String.Join(" ", arrived.Where(Function(index) Not index.Contains("ix_more"))))
+        For n As Integer = 1 To 7
+            Assert.Equal(If(destType = "PostgreSQL", 1, 2), arrived.Where(Function(index) index.Contains($"ix_more{n}")).Count)
+        Next
         Assert.Equal({"1|Anna"}, RowsOf(destDsn, "SELECT * FROM conv_keys"))
     End Sub
 
