@@ -278,10 +278,11 @@ Friend Module mdlTransferData_Access
             strDBTypeDestination = frmDBConverter.cmbDestDBtype.Text
             If frmDBConverter.cmbSrcDBtype.Text = "MS Access" Then
                 strDBTypeSource = "Access"
-            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
-                strDBTypeDestination = "Access"
             ElseIf frmDBConverter.cmbSrcDBtype.Text = "MS SQL Server" Then
                 strDBTypeSource = "SQLServer"
+            End If
+            If frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
+                strDBTypeDestination = "Access"
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 strDBTypeDestination = "SQLServer"
             End If
@@ -940,10 +941,11 @@ InsertRow:
             strDBTypeDestination = frmDBConverter.cmbDestDBtype.Text
             If frmDBConverter.cmbSrcDBtype.Text = "MS Access" Then
                 strDBTypeSource = "Access"
-            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
-                strDBTypeDestination = "Access"
             ElseIf frmDBConverter.cmbSrcDBtype.Text = "MS SQL Server" Then
                 strDBTypeSource = "SQLServer"
+            End If
+            If frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
+                strDBTypeDestination = "Access"
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 strDBTypeDestination = "SQLServer"
             End If

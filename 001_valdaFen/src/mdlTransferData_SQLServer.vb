@@ -263,10 +263,11 @@ Module mdlTransferData_SQLServer
             destDBtype = frmDBConverter.cmbDestDBtype.Text
             If frmDBConverter.cmbSrcDBtype.Text = "MS Access" Then
                 sourceDBtype = "Access"
-            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
-                destDBtype = "Access"
             ElseIf frmDBConverter.cmbSrcDBtype.Text = "MS SQL Server" Then
                 sourceDBtype = "SQLServer"
+            End If
+            If frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
+                destDBtype = "Access"
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 destDBtype = "SQLServer"
             End If
@@ -995,10 +996,11 @@ isnull:
             destDBtype = frmDBConverter.cmbDestDBtype.Text
             If frmDBConverter.cmbSrcDBtype.Text = "MS Access" Then
                 sourceDBtype = "Access"
-            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
-                destDBtype = "Access"
             ElseIf frmDBConverter.cmbSrcDBtype.Text = "MS SQL Server" Then
                 sourceDBtype = "SQLServer"
+            End If
+            If frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
+                destDBtype = "Access"
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 destDBtype = "SQLServer"
             End If

@@ -92,6 +92,27 @@ Public Class ConvertTests
         Assert.Equal("pear|7|2.5|12/31/2023 23:59:59|02/01/2024 08:00:00|0|", RowsOf(MariaDBDsn, "SELECT * FROM conv_kinds WHERE qty = 7").Single)
     End Sub
 
+    ''' <summary>
+    ''' MS Access on both sides, each through a DSN typed as its database name (README): each side
+    ''' finds its own date formats, so the date arrives with the row.
+    ''' </summary>
+    <Fact>
+    Public Sub CopyTable_FromMSAccessIntoMSAccess_CopiesTheDate()
+        ExecuteOn(SQLiteDsn, "DROP TABLE IF EXISTS conv_dates", "CREATE TABLE conv_dates (id INTEGER PRIMARY KEY, seit DATETIME)", "INSERT INTO conv_dates VALUES (1, '2024-01-13 14:05:06')")
+        ExecuteOn("valdaFen_SQLite_new", "DROP TABLE IF EXISTS conv_dates")
+        Dim frm As frmDBConverter = StartMainForm()
+        frm.cmbSrcDBtype.Text = "MS Access"
+        frm.txtDatabaseSource.Text = SQLiteDsn
+        frm.cmdConnectSrcDB.PerformClick()
+        frm.cmbDestDBtype.Text = "MS Access"
+        frm.txtDatabaseDestination.Text = "valdaFen_SQLite_new"
+        frm.cmdConnectDestDB.PerformClick()
+        frm.cmbAccessTables.Text = "conv_dates"
+
+        Start(frm, frm.rdoDbAction_0)
+        Assert.Equal({"1|01/13/2024 14:05:06"}, RowsOf("valdaFen_SQLite_new", "SELECT * FROM conv_dates"))
+    End Sub
+
     <Theory>
     <InlineData("MariaDB", MariaDBDsn, "DROP DATABASE IF EXISTS conv_newdb", "SHOW TABLES FROM conv_newdb")>
     <InlineData("PostgreSQL", PostgreSQLDsn, "DROP SCHEMA IF EXISTS conv_newdb CASCADE", "SELECT table_name FROM information_schema.tables WHERE table_schema = 'conv_newdb'")>
