@@ -179,7 +179,6 @@ Module mdlMySQL
         Dim NoRecords As Integer = 0
         '
         ReDim Preserve TypeMySQLIndex(0)
-        Dim fld As Field
         Try
             If (cmbSrcTables.Text Is Nothing) OrElse cmbSrcTables.Text = "" Then
                 Exit Sub

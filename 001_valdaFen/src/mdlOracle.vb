@@ -196,7 +196,7 @@ Module mdlOracle
     ''' </summary>
     Public Sub MakeIndexList_Oracle(ByRef cnn As ADODB.Connection, ByVal SrcDBtype As ComboBox, ByVal txtSrcDBName As TextBox, ByVal cmbSrcTables As ComboBox)
         Dim strIndexName As String, strSQL As String
-        Dim fld As ADODB.Field, fld1 As ADODB.Field, HasPrimaryKey As Short
+        Dim fld1 As ADODB.Field, HasPrimaryKey As Short
         Dim strIndexColumnList As String, intFieldCount As Integer
         Dim blnIndexCreate As String
         'init vars

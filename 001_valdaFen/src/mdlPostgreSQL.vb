@@ -206,7 +206,6 @@ Module mdlPostgreSQL
                 rs1.Open(sSql)
 
                 If rs1.RecordCount > 0 Then
-                    Dim fld As ADODB.Field
                     Dim idxDefinition As String = String.Empty
                     With rs1
                         ' Each pass handles one row of pg_indexes. It reads the current row's
