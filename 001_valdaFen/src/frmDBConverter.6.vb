@@ -167,9 +167,9 @@ Partial Public Class frmDBConverter
     End Sub
 
     ''' <summary>
-    ''' Mono's DataGrid ends the program on Page Up/Down, Home and End (Ctrl too) and on Tab while it
-    ''' shows no rows: its own key processing moves to a row it does not have. Such a key stops here,
-    ''' and Tab moves on to the next control.
+    ''' Mono's DataGrid ends the program on Page Up/Down, Home, End and the arrow keys (Ctrl and Shift
+    ''' too) and on Tab while it shows no rows: its own key processing moves to a row it does not have.
+    ''' Such a key stops here, and Tab (Ctrl too) moves on to the next control, Shift+Tab back.
     ''' </summary>
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
         Dim target As Control = Control.FromChildHandle(msg.HWnd)
@@ -177,10 +177,10 @@ Partial Public Class frmDBConverter
             If (target Is grid OrElse grid.Contains(target)) AndAlso
                 (grid.DataSource Is Nothing OrElse grid.BindingContext(grid.DataSource, grid.DataMember).Count = 0) Then
                 Select Case keyData And Keys.KeyCode
-                    Case Keys.PageDown, Keys.PageUp, Keys.End, Keys.Home
+                    Case Keys.PageDown, Keys.PageUp, Keys.End, Keys.Home, Keys.Left, Keys.Right, Keys.Up, Keys.Down
                         Return True
                     Case Keys.Tab
-                        If keyData = Keys.Tab Then Return SelectNextControl(grid, True, True, True, True)
+                        Return SelectNextControl(grid, (keyData And Keys.Shift) = 0, True, True, True)
                 End Select
             End If
         Next

@@ -70,7 +70,7 @@ Public Class BrowseTests
     ''' Presses, in the focused grid, the keys Mono's DataGrid scrolls on; Tab last, which leaves it.
     ''' </summary>
     Private Shared Sub PressTheScrollingKeys(ByVal frm As frmDBConverter, ByVal grid As DataGrid)
-        For Each key As Keys In {Keys.PageDown, Keys.PageUp, Keys.End, Keys.Home, Keys.Tab}
+        For Each key As Keys In {Keys.PageDown, Keys.PageUp, Keys.End, Keys.Home, Keys.Right, Keys.Tab}
             Dim msg As Message = Message.Create(grid.Handle, &H100, New IntPtr(key), IntPtr.Zero)
             grid.PreProcessMessage(msg)
         Next
