@@ -168,6 +168,7 @@ Friend Module mdlTransferData_Access
                                 ParseCreateIndexRemark = ColumnList
                             ElseIf InStr(ParseCreateIndexRemark, ");") > 0 Then
                                 ColumnList = Left(ParseCreateIndexRemark, InStr(ParseCreateIndexRemark, ");") - 1)
+                                If InStr(ColumnList, "(") = 1 Then ColumnList = Mid(ColumnList, 2)
                             End If
                             ' Example: "ADD PRIMARY KEY (id);" leaves "id);" and sets IsPrimary,
                             ' which adds WITH PRIMARY to the statement.

@@ -188,9 +188,10 @@ Module mdlTransferData_Oracle
                                 strFeldnamen = Replace(strFeldnamen, ")", "")
                                 iIndexText = strFeldnamen
                             ElseIf InStr(iIndexText, ");") > 0 Then
-                                ' A single column ending in ");" is cut just before it: A); gives
-                                ' A.
+                                ' A single column ending in ");" is cut just before it, and the
+                                ' "(" that a UNIQUE entry keeps is dropped: A); and (A); give A.
                                 strFeldnamen = Left(iIndexText, InStr(iIndexText, ");") - 1)
+                                If InStr(strFeldnamen, "(") = 1 Then strFeldnamen = Mid(strFeldnamen, 2)
                             End If
 
                             'Primarykey   .. falls PRIMARY KEY vorhanden  .. isolieren

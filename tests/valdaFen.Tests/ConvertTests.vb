@@ -43,6 +43,15 @@ Public Class ConvertTests
     End Sub
 
     ''' <summary>
+    ''' MS Access as the destination, through the second SQLite DSN typed as its database name (README).
+    ''' </summary>
+    Private Shared Sub ConnectMSAccessDestination(ByVal frm As frmDBConverter)
+        frm.cmbDestDBtype.Text = "MS Access"
+        frm.txtDatabaseDestination.Text = "valdaFen_SQLite_new"
+        frm.cmdConnectDestDB.PerformClick()
+    End Sub
+
+    ''' <summary>
     ''' Rows as RowsOf reads them, a CHAR column's padding cut.
     ''' </summary>
     Private Shared Function Rows(ByVal dsn As String, ByVal sql As String) As IEnumerable(Of String)
@@ -104,13 +113,30 @@ Public Class ConvertTests
         frm.cmbSrcDBtype.Text = "MS Access"
         frm.txtDatabaseSource.Text = SQLiteDsn
         frm.cmdConnectSrcDB.PerformClick()
-        frm.cmbDestDBtype.Text = "MS Access"
-        frm.txtDatabaseDestination.Text = "valdaFen_SQLite_new"
-        frm.cmdConnectDestDB.PerformClick()
+        ConnectMSAccessDestination(frm)
         frm.cmbAccessTables.Text = "conv_dates"
 
         Start(frm, frm.rdoDbAction_0)
         Assert.Equal({"1|01/13/2024 14:05:06"}, RowsOf("valdaFen_SQLite_new", "SELECT * FROM conv_dates"))
+    End Sub
+
+    ''' <summary>
+    ''' A unique index of a SQLite table that is not its key, copied with "Index erstellen" into MS
+    ''' Access (a DSN typed as its database name): the index arrives unique on its column, with the row.
+    ''' </summary>
+    <Fact>
+    Public Sub CopyTable_AUniqueIndexFromSQLiteIntoMSAccess_Arrives()
+        ExecuteOn(SQLiteDsn, "DROP TABLE IF EXISTS conv_unique", "CREATE TABLE conv_unique (id INTEGER PRIMARY KEY, code VARCHAR(10))",
+                  "CREATE UNIQUE INDEX ix_conv_unique_code ON conv_unique (code)", "INSERT INTO conv_unique VALUES (1, 'A1')")
+        ExecuteOn("valdaFen_SQLite_new", "DROP TABLE IF EXISTS conv_unique")
+        Dim frm As frmDBConverter = StartMainForm()
+        ConnectSource(frm, "SQLite", SQLiteDsn)
+        ConnectMSAccessDestination(frm)
+        frm.cmbAccessTables.Text = "conv_unique"
+
+        Start(frm, frm.rdoDbAction_0)
+        Assert.Equal({"CREATE UNIQUE INDEX ix_code ON [conv_unique] (code)"}, RowsOf("valdaFen_SQLite_new", "SELECT sql FROM sqlite_master WHERE type = 'index' AND tbl_name = 'conv_unique'"))
+        Assert.Equal({"1|A1"}, RowsOf("valdaFen_SQLite_new", "SELECT * FROM conv_unique"))
     End Sub
 
     <Theory>
