@@ -196,7 +196,7 @@ Module mdlOracle
     ''' </summary>
     Public Sub MakeIndexList_Oracle(ByRef cnn As ADODB.Connection, ByVal SrcDBtype As ComboBox, ByVal txtSrcDBName As TextBox, ByVal cmbSrcTables As ComboBox)
         Dim strIndexName As String, strSQL As String
-        Dim fld1 As ADODB.Field, HasPrimaryKey As Short
+        Dim HasPrimaryKey As Short
         Dim strIndexColumnList As String, intFieldCount As Integer
         Dim blnIndexCreate As String
         'init vars
@@ -252,15 +252,15 @@ Module mdlOracle
                                 strSQL = "SELECT * FROM ALL_IND_COLUMNS" & " WHERE INDEX_NAME = '" & Replace(CStr(.Fields("Index_name").Value), "'", "''") & "';"
                                 Call StoreDebugInfo("SUB:  MakeIndexList_Oracle - SQL: ", strSQL, "", "", "", "")
                                 rs2.Open(strSQL)
-                                For Each fld1 In rs2.Fields
+                                Do
                                     If rs2.RecordCount > 0 Then
                                         strIndexColumnList = strIndexColumnList & rs2.Fields("Column_name").Value & ","
                                         rs2.MoveNext()
                                         If rs2.EOF Then
-                                            Exit For
+                                            Exit Do
                                         End If
                                     End If
-                                Next fld1
+                                Loop While rs2.RecordCount > 0
                                 ' Drops the trailing comma from the column list. With no column
                                 ' rows the list is empty, Left receives -1, and the error ends in
                                 ' the Catch.
@@ -277,15 +277,15 @@ Module mdlOracle
                                 strSQL = "SELECT * FROM ALL_IND_COLUMNS" & " WHERE INDEX_NAME = '" & Replace(CStr(.Fields("Index_name").Value), "'", "''") & "';"
                                 Call StoreDebugInfo("SUB:  MakeIndexList_Oracle - SQL: ", strSQL, "", "", "", "")
                                 rs2.Open(strSQL)
-                                For Each fld1 In rs2.Fields
+                                Do
                                     If rs2.RecordCount > 0 Then
                                         strIndexColumnList = strIndexColumnList & rs2.Fields("Column_name").Value & ","
                                         rs2.MoveNext()
                                         If rs2.EOF Then
-                                            Exit For
+                                            Exit Do
                                         End If
                                     End If
-                                Next fld1
+                                Loop While rs2.RecordCount > 0
                                 strIndexColumnList = Left(strIndexColumnList, strIndexColumnList.Length - 1)
                                 TypeOracleIndex(UBound(TypeOracleIndex)) = TypeOracleIndex(UBound(TypeOracleIndex)) & strIndexColumnList
                             End If
