@@ -26,7 +26,8 @@ Partial Public Class frmDBConverter
     End Sub
 
     ''' <summary>
-    ''' MakeFieldList_X, MakeIndexList_X and LoadData_X of the side's database type.
+    ''' MakeFieldList_X and LoadData_X of the side's database type, and MakeIndexList_X for the source
+    ''' table only: its list is the one CreateTable_X copies, and it unticks "Index erstellen".
     ''' </summary>
     Private Sub ShowTable(ByRef conn As ADODB.Connection, ByVal cmbDBtype As ComboBox, ByVal txtDBName As TextBox, ByVal cmbTables As ComboBox,
                           ByVal lstTable As ListBox, ByVal lblRecordCount As Label, ByVal lblColumn As Label, ByVal grid As DataGrid,
@@ -37,13 +38,14 @@ Partial Public Class frmDBConverter
         lstTable.Items.Clear()
         ' The grid previews what the recordset read: Mono's DataGrid throws on a row added in it.
         grid.ReadOnly = True
+        Dim source As Boolean = cmbTables Is cmbAccessTables
         Select Case cmbDBtype.Text
             Case "MS Access"
                 MakeFieldList_Access(conn, cmbDBtype, cmbTables, lstTable, FileNameAccess, types, lengths, nullables, schemaName)
                 ' Its index list reads through OleDb, which needs the Access engine (README); Mono has
                 ' none, so the table counts as one without indexes, as in the other types' lists.
                 Try
-                    MakeIndexList_Access(conn, DatabaseProvider, cmbDBtype, txtDBName, cmbTables, FileNameAccess)
+                    If source Then MakeIndexList_Access(conn, DatabaseProvider, cmbDBtype, txtDBName, cmbTables, FileNameAccess)
                 Catch ex As NotImplementedException
                     StoreDebugInfo("SUB:  ShowTable - Message   : ", ex.Message)
                     chkCreateIndexMySQL.Checked = False
@@ -51,27 +53,27 @@ Partial Public Class frmDBConverter
                 LoadData_Access(conn, cmbDBtype, cmbTables, lstTable, lblRecordCount, lblColumn, grid, FileNameAccess, schemaName)
             Case "MS SQL Server"
                 MakeFieldList_SQLServer(conn, cmbDBtype, cmbTables, lstTable, types, lengths, nullables, schemaName)
-                MakeIndexList_SQLServer(conn, cmbDBtype, txtDBName, cmbTables)
+                If source Then MakeIndexList_SQLServer(conn, cmbDBtype, txtDBName, cmbTables)
                 LoadData_SQLServer(conn, cmbDBtype, cmbTables, lstTable, lblRecordCount, lblColumn, grid, txtDBName.Text, schemaName)
             Case "MariaDB"
                 MakeFieldList_MariaDB(conn, cmbDBtype, cmbTables, lstTable, types, lengths, nullables, schemaName)
-                MakeIndexList_MariaDB(conn, cmbDBtype, txtDBName, cmbTables)
+                If source Then MakeIndexList_MariaDB(conn, cmbDBtype, txtDBName, cmbTables)
                 LoadData_MariaDB(conn, cmbDBtype, cmbTables, lstTable, lblRecordCount, lblColumn, grid, txtDBName.Text, schemaName)
             Case "MySQL"
                 MakeFieldList_MySQL(conn, cmbDBtype, cmbTables, lstTable, types, lengths, nullables, schemaName)
-                MakeIndexList_MySQL(conn, cmbDBtype, txtDBName, cmbTables)
+                If source Then MakeIndexList_MySQL(conn, cmbDBtype, txtDBName, cmbTables)
                 LoadData_MySQL(conn, cmbDBtype, cmbTables, lstTable, lblRecordCount, lblColumn, grid, txtDBName.Text, schemaName)
             Case "Oracle"
                 MakeFieldList_Oracle(conn, cmbDBtype, cmbTables, lstTable, types, lengths, nullables, schemaName)
-                MakeIndexList_Oracle(conn, cmbDBtype, txtDBName, cmbTables)
+                If source Then MakeIndexList_Oracle(conn, cmbDBtype, txtDBName, cmbTables)
                 LoadData_Oracle(conn, cmbDBtype, cmbTables, lstTable, lblRecordCount, lblColumn, grid, txtDBName.Text, schemaName)
             Case "PostgreSQL"
                 MakeFieldList_PostgreSQL(conn, cmbDBtype, cmbTables, lstTable, types, lengths, nullables, schemaName)
-                MakeIndexList_PostgreSQL(conn, cmbDBtype, txtDBName, cmbTables)
+                If source Then MakeIndexList_PostgreSQL(conn, cmbDBtype, txtDBName, cmbTables)
                 LoadData_PostgreSQL(conn, cmbDBtype, cmbTables, lstTable, lblRecordCount, lblColumn, grid, txtDBName.Text, schemaName)
             Case "SQLite"
                 MakeFieldList_SQLite(conn, cmbDBtype, cmbTables, lstTable, types, lengths, nullables, schemaName)
-                MakeIndexList_SQLite(conn, cmbDBtype, txtDBName, cmbTables)
+                If source Then MakeIndexList_SQLite(conn, cmbDBtype, txtDBName, cmbTables)
                 LoadData_SQLite(conn, cmbDBtype, cmbTables, lstTable, lblRecordCount, lblColumn, grid, txtDBName.Text, schemaName)
         End Select
         SetHourglass(False)

@@ -139,6 +139,28 @@ Public Class ConvertTests
         Assert.Equal({"1|A1"}, RowsOf("valdaFen_SQLite_new", "SELECT * FROM conv_unique"))
     End Sub
 
+    ''' <summary>
+    ''' A destination table of the source's type, with another index, looked at before the copy with
+    ''' "Index erstellen": the source table's own index arrives on the new table, with its row.
+    ''' </summary>
+    <Fact>
+    Public Sub CopyTable_AfterADestinationTableWasShown_TheSourcesIndexArrives()
+        ExecuteOn(MariaDBDsn, "DROP TABLE IF EXISTS conv_src", "DROP TABLE IF EXISTS conv_src_copy", "DROP TABLE IF EXISTS conv_other",
+                  "CREATE TABLE conv_src (id INTEGER, name VARCHAR(20), INDEX ix_conv_src_name (name))", "INSERT INTO conv_src VALUES (1, 'Anna')",
+                  "CREATE TABLE conv_other (q INTEGER, INDEX ix_conv_other_q (q))")
+        Dim frm As frmDBConverter = StartMainForm()
+        ConnectSource(frm, "MariaDB", MariaDBDsn)
+        ConnectDestination(frm, "MariaDB", MariaDBDsn)
+        frm.cmbAccessTables.Text = "conv_src"
+        frm.cmbMySQLTables.Text = "conv_other"
+        frm.rdoDbAction_0.Checked = True
+        frm.txtNewTableDestination.Text = "conv_src_copy"
+
+        Start(frm, frm.rdoDbAction_0)
+        Assert.Equal({"ix_conv_src_name:name"}, RowsOf(MariaDBDsn, "SELECT CONCAT(INDEX_NAME, ':', COLUMN_NAME) FROM information_schema.statistics WHERE table_schema = 'valdafen_test' AND table_name = 'conv_src_copy'"))
+        Assert.Equal({"1|Anna"}, RowsOf(MariaDBDsn, "SELECT * FROM conv_src_copy"))
+    End Sub
+
     <Theory>
     <InlineData("MariaDB", MariaDBDsn, "DROP DATABASE IF EXISTS conv_newdb", "SHOW TABLES FROM conv_newdb")>
     <InlineData("PostgreSQL", PostgreSQLDsn, "DROP SCHEMA IF EXISTS conv_newdb CASCADE", "SELECT table_name FROM information_schema.tables WHERE table_schema = 'conv_newdb'")>
