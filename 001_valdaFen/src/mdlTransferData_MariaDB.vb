@@ -93,7 +93,7 @@ Friend Module mdlTransferData_MariaDB
 
                 ' Index für Primary bzw. Unique
                 If .chkCreateIndexMySQL.Checked Then
-                    If Not IsNothing(TypeMariaDBIndex(1)) Then
+                    If UBound(TypeMariaDBIndex) > 0 AndAlso Not IsNothing(TypeMariaDBIndex(1)) Then
                         Dim u As Short = UBound(TypeMariaDBIndex)
                         For i = 1 To u
                             strTempIndex = TypeMariaDBIndex(i)

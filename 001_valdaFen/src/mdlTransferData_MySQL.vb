@@ -69,7 +69,7 @@ Module mdlTransferData_MySQL
                 Next Counter
                 'Add Index definition
                 If .chkCreateIndexMySQL.Checked = True Then
-                    If Not IsNothing(TypeMySQLIndex(1)) Then
+                    If UBound(TypeMySQLIndex) > 0 AndAlso Not IsNothing(TypeMySQLIndex(1)) Then
                         For Counter = 1 To CShort(UBound(TypeMySQLIndex, 1))
                             SQLCreateIndex = TypeMySQLIndex(Counter)
                             SQLCreateIndex = Replace(SQLCreateIndex, "),(", ",")

@@ -140,9 +140,9 @@ Module mdlTransferData_Oracle
                 ' ---------------------------------------------------------------------------------
                 If frmDBConverter.chkCreateIndexMySQL.Checked = True Then
                     ' auswerten der übergebenen TypeOracleIndex Informationen
-                    If IsNothing(TypeOracleIndex(1)) = False Then
+                    If UBound(TypeOracleIndex) > 0 AndAlso IsNothing(TypeOracleIndex(1)) = False Then
                         ' Entries are read from slot 1 on. The If above looks only at slot 1, so
-                        ' when that slot is Nothing no index is created at all.
+                        ' when the list has no slot 1, or that slot is Nothing, no index is created at all.
                         For iFields = 1 To UBound(TypeOracleIndex, 1)
                             strSQL = "ALTER TABLE " & glbSUBS.SchemaNameDestination & "." & OracleName(glbSUBS.AllowSpecialChars, glbSUBS.AllowSpaces, TableOracleName) & " ADD " & TypeOracleIndex(iFields)
                             ' in TypeOracleIndex steckt z.B. drin: UNIQUE INDEX TESTTABLE_idx_1 (Feld1Referenz) -> Indexname & Felder extrahieren

@@ -86,7 +86,7 @@ Module mdlTransferData_PostgreSQL
             'create indexes out of the source table
             If frmDBConverter.chkCreateIndexMySQL.Checked = True Then
 
-                If IsNothing(TypePostgreSQLIndex(1)) = False Then
+                If UBound(TypePostgreSQLIndex) > 0 AndAlso IsNothing(TypePostgreSQLIndex(1)) = False Then
 
                     For i = 1 To CShort(UBound(TypePostgreSQLIndex))
 

@@ -117,9 +117,9 @@ Module mdlTransferData_SQLServer
 
                 If .chkCreateIndexMySQL.Checked Then
                     Dim SqlStr0 As String
-                    ' Index definitions start at entry 1; if entry 1 is Nothing, no index is
-                    ' built.
-                    If Not IsNothing(TypeSQLServerIndex(1)) Then
+                    ' Index definitions start at entry 1; a list without entry 1, or with entry 1
+                    ' Nothing, builds no index.
+                    If UBound(TypeSQLServerIndex) > 0 AndAlso Not IsNothing(TypeSQLServerIndex(1)) Then
                         For i = 1 To UBound(TypeSQLServerIndex)
                             SqlStr0 = TypeSQLServerIndex(i)
                             Dim blnUnique As Boolean = False

@@ -98,7 +98,7 @@ Module mdlTransferData_SQLite
 
             'Create Indexes
             If frmDBConverter.chkCreateIndexMySQL.Checked Then
-                If Not IsNothing(TypeSQLiteIndex(1)) Then
+                If UBound(TypeSQLiteIndex) > 0 AndAlso Not IsNothing(TypeSQLiteIndex(1)) Then
                     For NumOfEl = 1 To UBound(TypeSQLiteIndex)
                         Dim UniqueTxt As String = String.Empty
                         If InStr(TypeSQLiteIndex(NumOfEl), "UNIQUE") = 1 Then

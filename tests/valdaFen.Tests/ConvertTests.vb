@@ -161,6 +161,20 @@ Public Class ConvertTests
         Assert.Equal({"1|Anna"}, RowsOf(MariaDBDsn, "SELECT * FROM conv_src_copy"))
     End Sub
 
+    ''' <summary>
+    ''' "Index erstellen" ticked again on a source table without indexes, which unticked it: the table
+    ''' and its row arrive as with the box unticked.
+    ''' </summary>
+    <Fact>
+    Public Sub CopyTable_WithIndexErstellenTickedOnATableWithoutIndexes_CopiesTheTable()
+        Dim frm As frmDBConverter = StartConnected("PostgreSQL", PostgreSQLDsn, "MariaDB", MariaDBDsn)
+        Assert.False(frm.chkCreateIndexMySQL.Checked)
+        frm.chkCreateIndexMySQL.Checked = True
+
+        Start(frm, frm.rdoDbAction_0)
+        Assert.Equal({"apple"}, RowsOf(MariaDBDsn, "SELECT name FROM conv_kinds"))
+    End Sub
+
     <Theory>
     <InlineData("MariaDB", MariaDBDsn, "DROP DATABASE IF EXISTS conv_newdb", "SHOW TABLES FROM conv_newdb")>
     <InlineData("PostgreSQL", PostgreSQLDsn, "DROP SCHEMA IF EXISTS conv_newdb CASCADE", "SELECT table_name FROM information_schema.tables WHERE table_schema = 'conv_newdb'")>
