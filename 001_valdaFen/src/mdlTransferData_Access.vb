@@ -399,27 +399,24 @@ Friend Module mdlTransferData_Access
                                         data = NonNull((rs.Fields(j).Value)) '' convert Null values to empty string
                                         If data <> "" Then
                                             ' Values are written inside '...' literals, so single
-                                            ' quotes become underscores and Chr(0) is removed.
-                                            ' Every comma becomes a point, in text as well as
-                                            ' numbers. Example: "Smith, J" becomes "Smith. J".
-                                            data = Replace(data, "'", "_")
+                                            ' quotes are doubled and Chr(0) is removed. A comma
+                                            ' becomes a point in numbers only, whose text may
+                                            ' carry the culture's decimal comma.
+                                            data = Replace(data, "'", "''")
                                             data = Replace(data, Chr(18), " ")
                                             data = Replace(data, Chr(0), "")
                                             ' Set comma in numbers to point
-                                            data = Replace(data, ",", ".")
+                                            If Not TypeOf rs.Fields(j).Value Is String Then data = Replace(data, ",", ".")
                                         End If
 
-                                    End If
-                                    ' Every backslash is doubled. Example: "C:\x" becomes "C:\\x".
-                                    If InStr(data, "\") > 0 Then ' Replace Backslash, because the MySQL-INSERT-Configuration thinks that the Backslash is a start of a special kind of letters
-                                        data = Replace(data, Chr(92), Chr(92) & Chr(92))
                                     End If
                                     j = j + 1
                                     ' This check only runs when ChangeTimestamp2TextColumnFormat
                                     ' is on and the column's code is not already a date or time
                                     ' code. If the value parses as a date in the current culture,
-                                    ' TypeAccess(j) becomes 122. TypeAccess is shared state, so
-                                    ' every later row treats this column as 122 as well.
+                                    ' TypeAccess(j) becomes 122 for this value only: the column's own
+                                    ' code is put back after the conversion, for the next row.
+                                    Dim TypeOfColumn As String = TypeAccess(j)
                                     If ChangeTimestamp2TextColumnFormat And (TypeAccess(j) <> 121 And TypeAccess(j) <> 122 And TypeAccess(j) <> 123 And TypeAccess(j) <> 124 And TypeAccess(j) <> 7 And TypeAccess(j) <> 135) Then
                                         If DateTime.TryParse(Convert.ToString(data), Nothing) = True Then
                                             TypeAccess(j) = 122
@@ -452,13 +449,14 @@ Friend Module mdlTransferData_Access
                                         ElseIf TypeAccess(j) = 124 Then
                                             data = Replace(data, "/", ".")
                                             data = DateRemoveGarbage(data)
-                                            data = Format(CDate(data), 0)
+                                            data = Format(CDate(data), FromFormat_Date)
                                         ElseIf TypeAccess(j) = 125 Then
                                             data = Replace(data, "/", ".")
                                             data = DateRemoveGarbage(data)
                                             data = Format(CDate(data), FromFormat_DateTime2)
                                         End If
                                     End If
+                                    TypeAccess(j) = TypeOfColumn
 
                                 End If
 
@@ -513,9 +511,9 @@ Friend Module mdlTransferData_Access
                                         Else
                                             strSql2 = strSql2 & "`" & rs.Fields(j - 1).Name
                                         End If
-                                        If rs.Fields(j - 1).Type = DataTypeEnum.adBoolean Then
+                                        If rs.Fields(j - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(rs.Fields(j - 1).Value) Then
                                             strSql3 = strSql3 & data.Trim
-                                        ElseIf rs.Fields(j - 1).Type = DataTypeEnum.adDate Then
+                                        ElseIf rs.Fields(j - 1).Type = DataTypeEnum.adDate Or IsDBNull(rs.Fields(j - 1).Value) And Not firstcopyfield Then
                                             If data.Trim.Length > 0 Then
                                                 strSql3 = strSql3 & "'" & data.Trim
                                             Else
@@ -563,9 +561,9 @@ Friend Module mdlTransferData_Access
                                                 strSql2 = Mid(strSql2, 1, strSql2.Length - 1)
                                             End If
                                             strSql2 = strSql2 & "`)"
-                                            If rs.Fields(j - 1).Type = DataTypeEnum.adBoolean Then
+                                            If rs.Fields(j - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(rs.Fields(j - 1).Value) Then
                                                 strSql3 = strSql3 & ")"
-                                            ElseIf rs.Fields(j - 1).Type = DataTypeEnum.adDate Then
+                                            ElseIf rs.Fields(j - 1).Type = DataTypeEnum.adDate Or IsDBNull(rs.Fields(j - 1).Value) And Not firstcopyfield Then
                                                 If data.Trim.Length > 0 Then
                                                     strSql3 = strSql3 & "')"
                                                 Else
@@ -579,11 +577,11 @@ Friend Module mdlTransferData_Access
                                                 strSql2 = Mid(strSql2, 1, strSql2.Length - 1)
                                             End If
                                             strSql2 = strSql2 & "`,"
-                                            If rs.Fields(j - 1).Type = DataTypeEnum.adBoolean Then
+                                            If rs.Fields(j - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(rs.Fields(j - 1).Value) Then
                                                 ' SQLaddString breaks into the debugger only when
                                                 ' the fragment added nothing.
                                                 strSql3 = SQLaddString(strSql3, ",")
-                                            ElseIf rs.Fields(j - 1).Type = DataTypeEnum.adDate Then
+                                            ElseIf rs.Fields(j - 1).Type = DataTypeEnum.adDate Or IsDBNull(rs.Fields(j - 1).Value) And Not firstcopyfield Then
                                                 If data.Trim.Length > 0 Then
                                                     strSql3 = SQLaddString(strSql3, "',")
                                                 Else
@@ -598,14 +596,13 @@ Friend Module mdlTransferData_Access
                                     frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & "   " & CStr(j) & glbSUBS.msg & vbNewLine
                                 End If
                                 ' In copy mode one field is done per pass of the outer Do, and the
-                                ' next pass recomputes j from the mapping.
-                                If copy Then Exit For
+                                ' next pass recomputes j from the mapping; the last pass also ends here.
+                                If fSourceFields <> fCrossLoadingTable And fCrossLoadingTable <> "" Then Exit For
 
                             Catch ex As Exception
-                                ' An error in any field ends the field loop for this row. The
-                                ' statement built so far is still executed, and the remaining
-                                ' fields of the row are not added.
-                                GoTo InsertRow
+                                ' An error in any field ends the copy of the table with its
+                                ' message; the row's statement, built only in part, is not run.
+                                Throw
                             End Try
                         Next
                     Loop Until copy = False
@@ -613,6 +610,9 @@ InsertRow:
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message48", mLanguageItem.CultureInfo)
                     frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & "SQL-String OK!" & vbNewLine & glbSUBS.msg & vbNewLine
                     ' The statement has the shape: Insert into [t] (`a`,`b`) values ('1','x');
+                    ' A last field left out of the mapping leaves both lists open after a comma.
+                    If Right(strSql2, 1) = "," Then strSql2 = Left(strSql2, strSql2.Length - 1) & ")"
+                    If Right(strSql3, 1) = "," Then strSql3 = Left(strSql3, strSql3.Length - 1) & ")"
                     strSql = strSql & strSql2 & strSql3 & ChrW(59)
                     Debug.WriteLine(strSql)
                     If glbSUBS.SimulateConversion = False Then
@@ -643,16 +643,16 @@ InsertRow:
                 ' i started at 1 and was raised once per row, so i - 1 is the number of rows
                 ' processed.
                 frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbNewLine & vbNewLine & "Total : " & CStr(i - 1) & " record copied." & vbNewLine
-                rs = Nothing
+                If rs.EOF Then rs = Nothing ' rs stays set while rows are left: the delete below waits for a copy of them all
             End If
 
 
 
             'Delete all records if necessary
-            If frmDBConverter.optDataDelete.Checked Then
+            If frmDBConverter.optDataDelete.Checked And rs Is Nothing Then
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message39", mLanguageItem.CultureInfo)
                 frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbNewLine & "-------------" & vbNewLine
-                strSql = "Delete * from " & AccessName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, (frmDBConverter.cmbAccessTables.Text))
+                strSql = Replace(retrieveDataFromSourceTable("*", SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
                 If glbSUBS.SimulateConversion = False Then
                     modSELFMADE.StoreDebugInfo("SUB:  CopyTableData_Access - SQL: ", strSql, "", "", "", "")
                     rs = mdlAcces.cnn.Execute(strSql)
@@ -995,20 +995,22 @@ InsertRow:
                     End If
 
                     Try
-                        If IsDBNull(data) = True Then
+                        If IsDBNull(dr.Item(dc, DataRowVersion.Current)) = True Then
                             data = ""
                             j = j + 1
                         Else
                             data = NonNull(data) '' convert Null values to empty string
                             If data <> "" Then
-                                data = Replace(data, "'", "_")
+                                data = Replace(data, "'", "''")
                                 data = Replace(data, Chr(18), " ")
                                 data = Replace(data, Chr(0), "")
                                 ' Set comma in numbers to point
-                                data = Replace(data, ",", ".")
+                                If Not TypeOf dr.Item(dc, DataRowVersion.Current) Is String Then data = Replace(data, ",", ".")
                             End If
 
                             j = j + 1
+                            ' The column keeps its own type: a value taken as a date below is converted as one.
+                            Dim TypeOfColumn As String = TypeAccess(j)
 
                             If ChangeTimestamp2TextColumnFormat And (TypeAccess(j) <> 121 And TypeAccess(j) <> 122 And TypeAccess(j) <> 123 And TypeAccess(j) <> 124 And TypeAccess(j) <> 7 And TypeAccess(j) <> 135) Then
                                 If DateTime.TryParse(Convert.ToString(data), Nothing) = True Then
@@ -1037,13 +1039,14 @@ InsertRow:
                                 ElseIf TypeAccess(j) = 124 Then
                                     data = Replace(data, "/", ".")
                                     data = DateRemoveGarbage(data)
-                                    data = Format(CDate(data), 0)
+                                    data = Format(CDate(data), FromFormat_Date)
                                 ElseIf TypeAccess(j) = 125 Then
                                     data = Replace(data, "/", ".")
                                     data = DateRemoveGarbage(data)
                                     data = Format(CDate(data), FromFormat_DateTime2)
                                 End If
                             End If
+                            TypeAccess(j) = TypeOfColumn
                         End If
 
                         glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", mLanguageItem.CultureInfo)
@@ -1083,9 +1086,9 @@ InsertRow:
                                 ' Here the type code, not the ADO field type, decides the quoting.
                                 ' Code 11 is unquoted, codes 7 and 122 are wrapped in # as Access
                                 ' date literals, and everything else goes inside quotes.
-                                If TypeAccess(j) = 11 Then
+                                If TypeAccess(j) = 11 And Not IsDBNull(dr.Item(dc, DataRowVersion.Current)) Then
                                     strSql3 = strSql3 & data.Trim
-                                ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Then
+                                ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not fsize Then
                                     If data.Trim.Length > 0 Then
                                         strSql3 = strSql3 & "#" & data.Trim
                                     Else
@@ -1112,9 +1115,9 @@ InsertRow:
                                 ColumnPosition = 0
                                 If j = dt.Columns.Count Then
                                     strSql2 = strSql2 & "`)"
-                                    If TypeAccess(j) = 11 Then
+                                    If TypeAccess(j) = 11 And Not IsDBNull(dr.Item(dc, DataRowVersion.Current)) Then
                                         strSql3 = strSql3 & ")"
-                                    ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Then
+                                    ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not fsize Then
                                         If data.Trim.Length > 0 Then
                                             strSql3 = strSql3 & "#)"
                                         Else
@@ -1125,9 +1128,9 @@ InsertRow:
                                     End If
                                 Else
                                     strSql2 = strSql2 & "`,"
-                                    If TypeAccess(j) = 11 Then
+                                    If TypeAccess(j) = 11 And Not IsDBNull(dr.Item(dc, DataRowVersion.Current)) Then
                                         strSql3 = SQLaddString(strSql3, ",")
-                                    ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Then
+                                    ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not fsize Then
                                         If data.Trim.Length > 0 Then
                                             strSql3 = SQLaddString(strSql3, "#,")
                                         Else
@@ -1140,6 +1143,7 @@ InsertRow:
                             End If
                         End If
                     Catch ex As Exception
+                        Throw
                     End Try
                 Next
 

@@ -342,10 +342,10 @@ ExitSub:
                                             strADO1 = NonNull(ADODBFieldValue)
 
                                             If strADO1 <> "" Then
-                                                strADO1 = Replace(strADO1, "'", "_")
+                                                strADO1 = Replace(strADO1, "'", "''")
                                                 strADO1 = Replace(strADO1, Chr(18), " ")
                                                 strADO1 = Replace(strADO1, vbNullChar, "")
-                                                strADO1 = Replace(strADO1, ",", ".")
+                                                If Not TypeOf ADODBFieldValue Is String Then strADO1 = Replace(strADO1, ",", ".")
                                             End If
                                         End If
 
@@ -354,6 +354,8 @@ ExitSub:
                                         End If
 
                                         i = i + 1
+                                        ' The column keeps its own type: a value taken as a date below is converted as one.
+                                        Dim TypeOfColumn As String = TypeAccess(i)
 
                                         ' if field type is a date or time, check for valid date
                                         If glbSUBS.ChangeTimestamp2TextColumnFormat = True And TypeAccess(i) <> 121 And TypeAccess(i) <> 122 And TypeAccess(i) <> 123 And TypeAccess(i) <> 124 And TypeAccess(i) <> 7 And TypeAccess(i) <> 135 Then
@@ -388,7 +390,7 @@ ExitSub:
                                             ElseIf TypeAccess(i) = 124 Then
                                                 strADO1 = Replace(strADO1, "/", ".")
                                                 strADO1 = DateRemoveGarbage(strADO1)
-                                                strADO1 = Format(CDate(strADO1), 0)
+                                                strADO1 = Format(CDate(strADO1), DateTimeFormatSQLServer)
                                             ElseIf TypeAccess(i) = 125 Then
                                                 strADO1 = Replace(strADO1, "/", ".")
                                                 strADO1 = DateRemoveGarbage(strADO1)
@@ -396,6 +398,7 @@ ExitSub:
                                             End If
 
                                         End If
+                                        TypeAccess(i) = TypeOfColumn
 
                                     End If
 
@@ -450,9 +453,9 @@ ExitSub:
                                                 strSQL2 = strSQL2 & MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, .Fields(i - 1).Name)
                                             End If
 
-                                            If .Fields(i - 1).Type = ADODB.DataTypeEnum.adBoolean Then
+                                            If .Fields(i - 1).Type = ADODB.DataTypeEnum.adBoolean And Not IsDBNull(.Fields(i - 1).Value) Then
                                                 strSQL3 = strSQL3 & strADO1.Trim
-                                            ElseIf .Fields(i - 1).Type = ADODB.DataTypeEnum.adDate Or .Fields(i - 1).Type = ADODB.DataTypeEnum.adDBTimeStamp Then
+                                            ElseIf .Fields(i - 1).Type = ADODB.DataTypeEnum.adDate Or .Fields(i - 1).Type = ADODB.DataTypeEnum.adDBTimeStamp Or IsDBNull(.Fields(i - 1).Value) And Not bMultipleMapping Then
                                                 If strADO1.Trim.Length > 0 Then
                                                     strSQL3 = strSQL3 & "'" & strADO1.Trim
                                                 Else
@@ -500,9 +503,9 @@ ExitSub:
                                                 strSQL2 = strSQL2 & "`)"
 
                                                 ' Insert Values Statement
-                                                If .Fields(i - 1).Type = ADODB.DataTypeEnum.adBoolean Then
+                                                If .Fields(i - 1).Type = ADODB.DataTypeEnum.adBoolean And Not IsDBNull(.Fields(i - 1).Value) Then
                                                     strSQL3 = strSQL3 & ")"
-                                                ElseIf .Fields(i - 1).Type = ADODB.DataTypeEnum.adDate Or .Fields(i - 1).Type = ADODB.DataTypeEnum.adDBTimeStamp Then
+                                                ElseIf .Fields(i - 1).Type = ADODB.DataTypeEnum.adDate Or .Fields(i - 1).Type = ADODB.DataTypeEnum.adDBTimeStamp Or IsDBNull(.Fields(i - 1).Value) And Not bMultipleMapping Then
                                                     If strADO1.Trim.Length > 0 Then
                                                         strSQL3 = strSQL3 & "')"
                                                     Else
@@ -517,9 +520,9 @@ ExitSub:
                                                 strSQL2 = strSQL2 & "`,"
 
                                                 ' Insert Values Statement
-                                                If .Fields(i - 1).Type = ADODB.DataTypeEnum.adBoolean Then
+                                                If .Fields(i - 1).Type = ADODB.DataTypeEnum.adBoolean And Not IsDBNull(.Fields(i - 1).Value) Then
                                                     strSQL3 = SQLaddString(strSQL3, ",")
-                                                ElseIf .Fields(i - 1).Type = ADODB.DataTypeEnum.adDate Or .Fields(i - 1).Type = ADODB.DataTypeEnum.adDBTimeStamp Then
+                                                ElseIf .Fields(i - 1).Type = ADODB.DataTypeEnum.adDate Or .Fields(i - 1).Type = ADODB.DataTypeEnum.adDBTimeStamp Or IsDBNull(.Fields(i - 1).Value) And Not bMultipleMapping Then
                                                     If strADO1.Trim.Length > 0 Then
                                                         strSQL3 = SQLaddString(strSQL3, "',")
                                                     Else
@@ -538,10 +541,10 @@ ExitSub:
                                     tt = frmDBConverter.txtStatus
                                     tt.Text = tt.Text & "   " & i & glbSUBS.msg & vbCrLf
 
-                                    If bolInsertMultiple Then Exit For
+                                    If strMapString <> strMapString2 And strMapString2 <> "" Then Exit For
 
                                 Catch ex As Exception
-                                    Exit Do
+                                    Throw
                                 End Try
 
                             Next
@@ -553,6 +556,9 @@ ExitSub:
                         tt = frmDBConverter.txtStatus
                         tt.Text = tt.Text & "SQL-String OK!" & vbCrLf & glbSUBS.msg & vbCrLf
 
+                        ' A last field left out of the mapping leaves both lists open after a comma.
+                        If Right(strSQL2, 1) = "," Then strSQL2 = Left(strSQL2, strSQL2.Length - 1) & ")"
+                        If Right(strSQL3, 1) = "," Then strSQL3 = Left(strSQL3, strSQL3.Length - 1) & ")"
                         strSQL1 = strSQL1 & strSQL2 & strSQL3 & ";"
 
                         Debug.WriteLine(strSQL1)
@@ -590,13 +596,13 @@ ExitSub:
 
             End If
 
-            If frmDBConverter.optDataDelete.Checked = True Then
+            If frmDBConverter.optDataDelete.Checked = True And rst.EOF Then
 
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message39", cultureInfo.CultureInfo)
                 tt = frmDBConverter.txtStatus
                 tt.Text = tt.Text & glbSUBS.msg & vbCrLf & "-------------" & vbCrLf
 
-                sdtdest = "Delete * from " & MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
+                sdtdest = Replace(retrieveDataFromSourceTable("*", glbSUBS.SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
                 If SimulateConversion = False Then
                     StoreDebugInfo("SUB:  CopyTableData_MariaDB - SQL: ", sdtdest)
                     rst = cnn.Execute(sdtdest)
@@ -980,7 +986,7 @@ ExitSub:
 
                     Try
                         ' skip missing fields from table input
-                        If IsDBNull(strADO1) Then
+                        If IsDBNull(dr(dc, DataRowVersion.Current)) Then
 
                             strADO1 = ""       ' set empty string if field is DBNull
                             i = i + 1
@@ -988,10 +994,10 @@ ExitSub:
                             strADO1 = NonNull(strADO1)
 
                             If strADO1 <> "" Then
-                                strADO1 = Replace(strADO1, "'", "_")
+                                strADO1 = Replace(strADO1, "'", "''")
                                 strADO1 = Replace(strADO1, Chr(18), " ")
                                 strADO1 = Replace(strADO1, vbNullChar, "")
-                                strADO1 = Replace(strADO1, ",", ".")
+                                If Not TypeOf dr(dc, DataRowVersion.Current) Is String Then strADO1 = Replace(strADO1, ",", ".")
                             End If
 
                             If InStr(strADO1, "\", CompareMethod.Binary) > 0 Then
@@ -999,6 +1005,8 @@ ExitSub:
                             End If
 
                             i = i + 1
+                            ' The column keeps its own type: a value taken as a date below is converted as one.
+                            Dim TypeOfColumn As String = TypeAccess(i)
 
                             ' if field type is a date or time, check for valid date
                             If glbSUBS.ChangeTimestamp2TextColumnFormat = True And TypeAccess(i) <> 121 And TypeAccess(i) <> 122 And TypeAccess(i) <> 123 And TypeAccess(i) <> 124 And TypeAccess(i) <> 7 And TypeAccess(i) <> 135 Then
@@ -1033,7 +1041,7 @@ ExitSub:
                                 ElseIf TypeAccess(i) = 124 Then
                                     strADO1 = Replace(strADO1, "/", ".")
                                     strADO1 = DateRemoveGarbage(strADO1)
-                                    strADO1 = Format(CDate(strADO1), 0)
+                                    strADO1 = Format(CDate(strADO1), DateTimeFormatSQLServer)
                                 ElseIf TypeAccess(i) = 125 Then
                                     strADO1 = Replace(strADO1, "/", ".")
                                     strADO1 = DateRemoveGarbage(strADO1)
@@ -1041,6 +1049,7 @@ ExitSub:
                                 End If
 
                             End If
+                            TypeAccess(i) = TypeOfColumn
 
                         End If
 
@@ -1094,10 +1103,10 @@ ExitSub:
                                     strSQL2 = strSQL2 & MariaDBName(glbSUBS.AllowSpecialChars, glbSUBS.AllowSpaces, dt.Columns(iCol).ColumnName)
                                 End If
 
-                                If TypeAccess(i) = 11 Then
+                                If TypeAccess(i) = 11 And Not IsDBNull(dr(dc, DataRowVersion.Current)) Then
                                     ' BOOLEAN
                                     strSQL3 = strSQL3 & strADO1.Trim
-                                ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Then
+                                ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Or IsDBNull(dr(dc, DataRowVersion.Current)) And Not bMultipleMapping Then
                                     If strADO1.Trim.Length > 0 Then
                                         strSQL3 = strSQL3 & "'" & strADO1.Trim
                                     Else
@@ -1132,9 +1141,9 @@ ExitSub:
                                     strSQL2 = strSQL2 & ")"
 
                                     ' Insert Values Statement
-                                    If TypeAccess(i) = 11 Then
+                                    If TypeAccess(i) = 11 And Not IsDBNull(dr(dc, DataRowVersion.Current)) Then
                                         strSQL3 = strSQL3 & ")"
-                                    ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Then
+                                    ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Or IsDBNull(dr(dc, DataRowVersion.Current)) And Not bMultipleMapping Then
                                         If strADO1.Trim.Length > 0 Then
                                             strSQL3 = strSQL3 & "')"
                                         Else
@@ -1148,9 +1157,9 @@ ExitSub:
                                     strSQL2 = strSQL2 & ","
 
                                     ' Insert Values Statement
-                                    If TypeAccess(i) = 11 Then
+                                    If TypeAccess(i) = 11 And Not IsDBNull(dr(dc, DataRowVersion.Current)) Then
                                         strSQL3 = SQLaddString(strSQL3, ",")
-                                    ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Then
+                                    ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Or IsDBNull(dr(dc, DataRowVersion.Current)) And Not bMultipleMapping Then
                                         If strADO1.Trim.Length > 0 Then
                                             strSQL3 = SQLaddString(strSQL3, "',")
                                         Else
@@ -1166,6 +1175,7 @@ ExitSub:
                         End If
 
                     Catch ex As Exception
+                        Throw
                     End Try
                 Next iCol
             End With

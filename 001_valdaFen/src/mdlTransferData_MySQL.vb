@@ -245,16 +245,18 @@ SubReturn:
                                             ValueToInsert = NonNull(.Fields(count1).Value())
                                             'make sure that the value of the field is allowed.
                                             If ValueToInsert <> "" Then
-                                                ValueToInsert = Replace(ValueToInsert, "'", "_")
+                                                ValueToInsert = Replace(ValueToInsert, "'", "''")
                                                 ValueToInsert = Replace(ValueToInsert, Chr(18), " ")
                                                 ValueToInsert = Replace(ValueToInsert, vbNullChar, "")
-                                                ValueToInsert = Replace(ValueToInsert, ",", ".") 'str="(4,5)" ok=Replace(str,",",".")
+                                                If Not TypeOf .Fields(count1).Value() Is String Then ValueToInsert = Replace(ValueToInsert, ",", ".") 'str="(4,5)" ok=Replace(str,",",".")
                                             End If
                                         End If
                                         If InStr(ValueToInsert, "\") > 0 Then
                                             ValueToInsert = Replace(ValueToInsert, "\", "\\")
                                         End If
                                         count1 = count1 + 1
+                                        ' The column keeps its own type: a value taken as a date below is converted as one.
+                                        Dim TypeOfColumn As String = TypeAccess(count1)
                                         If ChangeTimestamp2TextColumnFormat And Not (TypeAccess(count1) = 121 Or TypeAccess(count1) = 122 Or TypeAccess(count1) = 123 Or TypeAccess(count1) = 124 Or TypeAccess(count1) = 7 Or TypeAccess(count1) = 135) Then
                                             If DateTime.TryParse(Convert.ToString(ValueToInsert), Nothing) Then
                                                 TypeAccess(count1) = 122
@@ -280,13 +282,14 @@ SubReturn:
                                             ElseIf TypeAccess(count1) = 124 Then
                                                 ValueToInsert = Replace(ValueToInsert, "/", ".")
                                                 ValueToInsert = DateRemoveGarbage(ValueToInsert)
-                                                ValueToInsert = Format(CDate(ValueToInsert), CStr(0))
+                                                ValueToInsert = Format(CDate(ValueToInsert), SourceDateTimeFormat)
                                             ElseIf TypeAccess(count1) = 125 Then
                                                 ValueToInsert = Replace(ValueToInsert, "/", ".")
                                                 ValueToInsert = DateRemoveGarbage(ValueToInsert)
                                                 ValueToInsert = Format(CDate(ValueToInsert), DestinationDateTimeFormat)
                                             End If
                                         End If
+                                        TypeAccess(count1) = TypeOfColumn
 
                                     End If
                                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", cultureinfo.CultureInfo)
@@ -331,9 +334,9 @@ SubReturn:
                                             Else 'all other normal cases
                                                 Fieldnames = Fieldnames & MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, accessRstIn.Fields(count1 - 1).Name)
                                             End If
-                                            If .Fields(count1 - 1).Type = DataTypeEnum.adBoolean Then
+                                            If .Fields(count1 - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(.Fields(count1 - 1).Value) Then
                                                 Fieldvalues &= ValueToInsert.Trim
-                                            ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = 135 Then
+                                            ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = 135 Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
                                                 If ValueToInsert.Trim.Length > 0 Then
                                                     Fieldvalues &= "'" & ValueToInsert.Trim
                                                 Else
@@ -378,9 +381,9 @@ SubReturn:
                                                 'Last record, so don't add a comma
                                                 If Right(Fieldnames, 1) = "`" Then Fieldnames = Mid(Fieldnames, 1, Fieldnames.Length - 1)
                                                 Fieldnames &= "`)"
-                                                If .Fields(count1 - 1).Type = DataTypeEnum.adBoolean Then
+                                                If .Fields(count1 - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(.Fields(count1 - 1).Value) Then
                                                     Fieldvalues &= ")"
-                                                ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = 135 Then
+                                                ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = 135 Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
                                                     If ValueToInsert.Trim.Length > 0 Then
                                                         Fieldvalues &= "')"
                                                     Else
@@ -392,9 +395,9 @@ SubReturn:
                                             Else
                                                 If Right(Fieldnames, 1) = "`" Then Fieldnames = Mid(Fieldnames, 1, Fieldnames.Length - 1)
                                                 Fieldnames &= "`,"
-                                                If .Fields(count1 - 1).Type = DataTypeEnum.adBoolean Then
+                                                If .Fields(count1 - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(.Fields(count1 - 1).Value) Then
                                                     Fieldvalues = SQLaddString(Fieldvalues, ",")
-                                                ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = 135 Then
+                                                ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = 135 Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
                                                     If ValueToInsert.Trim.Length > 0 Then
                                                         Fieldvalues = SQLaddString(Fieldvalues, "',")
                                                     Else
@@ -410,15 +413,18 @@ SubReturn:
                                     End If
                                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message47", cultureinfo.CultureInfo)
                                     frmDBConverter.txtStatus.Text &= "   " & count1 & msg & vbCrLf
-                                    If IsNull Then Exit For
+                                    If sCleanRowContentTable <> sCleanRowContentEnd And sCleanRowContentEnd <> "" Then Exit For
                                 Catch ex As Exception
-                                    GoTo CopyNextRecord
+                                    Throw
                                 End Try
                             Next acField
                         Loop Until IsNull = False
 CopyNextRecord:
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message48", cultureinfo.CultureInfo)
                         frmDBConverter.txtStatus.Text &= "SQL-String OK!" & vbCrLf & msg & vbCrLf
+                        ' A last field left out of the mapping leaves both lists open after a comma.
+                        If Right(Fieldnames, 1) = "," Then Fieldnames = Left(Fieldnames, Fieldnames.Length - 1) & ")"
+                        If Right(Fieldvalues, 1) = "," Then Fieldvalues = Left(Fieldvalues, Fieldvalues.Length - 1) & ")"
                         sql = sqlTarget & Fieldnames & Fieldvalues & ";"
                         'Statement for debugging purposes only
                         Debug.WriteLine(sql)
@@ -445,10 +451,10 @@ CopyNextRecord:
                     frmDBConverter.txtStatus.Text &= msg & vbCrLf & vbCrLf & "Total : " & (RecNum - 1) & " record copied." & vbCrLf
                 End With
             End If
-            If frmDBConverter.optDataDelete.Checked Then
+            If frmDBConverter.optDataDelete.Checked And accessRstIn.EOF Then
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message39", cultureinfo.CultureInfo)
                 frmDBConverter.txtStatus.Text &= msg & vbCrLf & "-------------" & vbCrLf
-                Value = "Delete * from " & MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
+                Value = Replace(retrieveDataFromSourceTable("*", SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
                 '******************************************************
                 If (SimulateConversion = False) Then
                     StoreDebugInfo("SUB:  CopyTableData_MySQL - SQL: ", Value)
@@ -756,23 +762,25 @@ SubReturn:
                         Loop
                     End If
                     Try
-                        If IsDBNull(RowData) Then
+                        If IsDBNull(Dr(Dc, DataRowVersion.Current)) Then
                             RowData = ""
                             count1 = count1 + 1
                         Else
                             RowData = NonNull(RowData)
                             'make sure that the value of the field is allowed.
                             If RowData <> "" Then
-                                RowData = Replace(RowData, "'", "_")
+                                RowData = Replace(RowData, "'", "''")
                                 RowData = Replace(RowData, Chr(18), " ")
                                 RowData = Replace(RowData, vbNullChar, "")
-                                RowData = Replace(RowData, ",", ".") 'str="(4,5)" ok=Replace(str,",",".")
+                                If Not TypeOf Dr(Dc, DataRowVersion.Current) Is String Then RowData = Replace(RowData, ",", ".") 'str="(4,5)" ok=Replace(str,",",".")
                             End If
                             If InStr(RowData, "\") > 0 Then
                                 RowData = Replace(RowData, "\", "\\")
                             End If
 
                             count1 = count1 + 1
+                            ' The column keeps its own type: a value taken as a date below is converted as one.
+                            Dim TypeOfColumn As String = TypeAccess(count1)
                             If ChangeTimestamp2TextColumnFormat And Not (TypeAccess(count1) = 121 Or TypeAccess(count1) = 122 Or TypeAccess(count1) = 123 Or TypeAccess(count1) = 124 Or TypeAccess(count1) = 7 Or TypeAccess(count1) = 135) Then
                                 If DateTime.TryParse(Convert.ToString(RowData), Nothing) Then
                                     TypeAccess(count1) = 122
@@ -798,13 +806,14 @@ SubReturn:
                                 ElseIf TypeAccess(count1) = 124 Then
                                     RowData = Replace(RowData, "/", ".")
                                     RowData = DateRemoveGarbage(RowData)
-                                    RowData = Format(CDate(RowData), CStr(0))
+                                    RowData = Format(CDate(RowData), SourceDateTimeFormat)
                                 ElseIf TypeAccess(count1) = 125 Then
                                     RowData = Replace(RowData, "/", ".")
                                     RowData = DateRemoveGarbage(RowData)
                                     RowData = Format(CDate(RowData), DestinationDateTimeFormat)
                                 End If
                             End If
+                            TypeAccess(count1) = TypeOfColumn
                         End If
 
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", cultureinfo.CultureInfo)
@@ -849,9 +858,9 @@ SubReturn:
                                 Else 'all other normal cases
                                     Fieldnames = Fieldnames & MySQLName(AllowSpecialChars, AllowSpaces, Dt.Columns(value1).ColumnName)
                                 End If
-                                If TypeAccess(count1) = 11 Then
+                                If TypeAccess(count1) = 11 And Not IsDBNull(Dr(Dc, DataRowVersion.Current)) Then
                                     Fieldvalues = Fieldvalues & RowData.Trim
-                                ElseIf TypeAccess(count1) = 7 Or TypeAccess(count1) = 122 Then
+                                ElseIf TypeAccess(count1) = 7 Or TypeAccess(count1) = 122 Or IsDBNull(Dr(Dc, DataRowVersion.Current)) And Not bCommaFound Then
                                     If RowData.Trim.Length > 0 Then
                                         Fieldvalues = Fieldvalues & "'" & RowData.Trim
                                     Else
@@ -883,9 +892,9 @@ SubReturn:
                                 If count1 = Dt.Columns.Count Then
                                     'Last record, so don't add a comma
                                     Fieldnames = Fieldnames & ")"
-                                    If TypeAccess(count1) = 11 Then
+                                    If TypeAccess(count1) = 11 And Not IsDBNull(Dr(Dc, DataRowVersion.Current)) Then
                                         Fieldvalues = Fieldvalues & ")"
-                                    ElseIf TypeAccess(count1) = 7 Or TypeAccess(count1) = 122 Then
+                                    ElseIf TypeAccess(count1) = 7 Or TypeAccess(count1) = 122 Or IsDBNull(Dr(Dc, DataRowVersion.Current)) And Not bCommaFound Then
                                         If RowData.Trim.Length > 0 Then
                                             Fieldvalues = Fieldvalues & "')"
                                         Else
@@ -896,9 +905,9 @@ SubReturn:
                                     End If
                                 Else
                                     Fieldnames = Fieldnames & ","
-                                    If TypeAccess(count1) = 11 Then
+                                    If TypeAccess(count1) = 11 And Not IsDBNull(Dr(Dc, DataRowVersion.Current)) Then
                                         Fieldvalues = SQLaddString(Fieldvalues, ",")
-                                    ElseIf TypeAccess(count1) = 7 Or TypeAccess(count1) = 122 Then
+                                    ElseIf TypeAccess(count1) = 7 Or TypeAccess(count1) = 122 Or IsDBNull(Dr(Dc, DataRowVersion.Current)) And Not bCommaFound Then
                                         If RowData.Trim.Length > 0 Then
                                             Fieldvalues = SQLaddString(Fieldvalues, "',")
                                         Else
@@ -913,7 +922,7 @@ SubReturn:
                         End If
 
                     Catch ex As Exception
-                        GoTo SkipToNextRecord
+                        Throw
                     End Try
 SkipToNextRecord:
                 Next value1

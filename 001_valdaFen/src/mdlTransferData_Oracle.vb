@@ -543,20 +543,21 @@ Module mdlTransferData_Oracle
 
                                             ' ersetzen von Begrenzern
                                             If value0 <> "" Then
-                                                ' Quotes become underscores so that no value can end
-                                                ' its literal early. Commas become points, which
-                                                ' also changes commas inside plain text.
-                                                value0 = Replace(value0, "'", "_")
+                                                ' Quotes are doubled so that no value can end its
+                                                ' literal early. Commas become points in numbers
+                                                ' only, whose text may carry a decimal comma.
+                                                value0 = Replace(value0, "'", "''")
                                                 value0 = Replace(value0, Chr(18), " ")
                                                 value0 = Replace(value0, vbNullChar, "")
-                                                value0 = Replace(value0, ",", ".")
+                                                If Not TypeOf strTemp Is String Then value0 = Replace(value0, ",", ".")
                                             End If
                                         End If
 
-                                        If InStr(value0, "\") > 0 Then value0 = Replace(value0, "\", "\\")
                                         ' From here on i is 1-based like TypeAccess, and the
                                         ' current field is Fields(i - 1).
                                         i = i + 1
+                                        ' The column keeps its own type: a value taken as a date below is converted as one.
+                                        Dim TypeOfColumn As String = TypeAccess(i)
 
                                         ' wenn gewünscht, werden TEXT-basierte Felder, die ein gültiges Datum enthalten, 
                                         ' als TIMESTAMP behandelt
@@ -567,8 +568,8 @@ Module mdlTransferData_Oracle
                                             Not (TypeAccess(i) = 124) And
                                             Not (TypeAccess(i) = 7) And
                                             Not (TypeAccess(i) = 135) Then
-                                            ' A match rewrites TypeAccess(i) to 122 for good, so
-                                            ' every later row treats this column as a timestamp.
+                                            ' A match rewrites TypeAccess(i) to 122 for this value
+                                            ' only, which is converted as a timestamp.
                                             ' TryParse follows the current culture; with a
                                             ' day.month culture even a short number such as 1.5
                                             ' may count as a date. Since commas were turned into
@@ -607,7 +608,7 @@ Module mdlTransferData_Oracle
                                             ElseIf TypeAccess(i) = 124 Then
                                                 value0 = Replace(value0, "/", ".")
                                                 value0 = DateRemoveGarbage(value0)
-                                                value0 = Format(CDate(value0), 0)
+                                                value0 = Format(CDate(value0), strDatefmt_MySQL)
                                             ElseIf TypeAccess(i) = 125 Then
                                                 value0 = Replace(value0, "/", ".")
                                                 value0 = DateRemoveGarbage(value0)
@@ -631,6 +632,7 @@ Module mdlTransferData_Oracle
                                             End If
                                             ' ################################
                                         End If
+                                        TypeAccess(i) = TypeOfColumn
 
                                     End If
                                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", DBLanguage.CultureInfo)
@@ -688,7 +690,7 @@ Module mdlTransferData_Oracle
                                             ' Code 11 values go in without quotes. Every other
                                             ' code is opened with a quote here and closed at the
                                             ' separator step below.
-                                            If TypeAccess(i) = 11 Then
+                                            If TypeAccess(i) = 11 And Not IsDBNull(.Fields(i - 1).Value) Then
                                                 strSQLValues = strSQLValues & value0.Trim
                                             ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Then
                                                 If value0.Trim.Length > 0 Then
@@ -722,7 +724,7 @@ Module mdlTransferData_Oracle
                                             If i = .Fields.Count Then
                                                 If Right(strSQLFields, 1) = "`" Then strSQLFields = Mid(strSQLFields, 1, strSQLFields.Length - 1)
                                                 strSQLFields = strSQLFields & ")"
-                                                If TypeAccess(i) = 11 Then
+                                                If TypeAccess(i) = 11 And Not IsDBNull(.Fields(i - 1).Value) Then
                                                     strSQLValues = strSQLValues & ")"
                                                 ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Then
                                                     If value0.Trim.Length > 0 Then
@@ -736,7 +738,7 @@ Module mdlTransferData_Oracle
                                             Else
                                                 If Right(strSQLFields, 1) = "`" Then strSQLFields = Mid(strSQLFields, 1, strSQLFields.Length - 1)
                                                 strSQLFields = strSQLFields & ","
-                                                If TypeAccess(i) = 11 Then
+                                                If TypeAccess(i) = 11 And Not IsDBNull(.Fields(i - 1).Value) Then
                                                     strSQLValues = SQLaddString(strSQLValues, ",")
                                                 ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Then
                                                     If value0.Trim.Length > 0 Then
@@ -755,15 +757,15 @@ Module mdlTransferData_Oracle
                                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message47", DBLanguage.CultureInfo)
                                     frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & "   " & i & glbSUBS.msg & vbCrLf
 
-                                    If CBool(boolComma) = True Then
+                                    If Not strSourceFieldtableName = strTargetFieldtableName And Not strTargetFieldtableName = "" Then
                                         Exit For
                                     End If
 
                                 Catch Expression8 As Exception
-                                    ' Any error while building a field ends the field loop for
-                                    ' this row. The INSERT below is still sent with whatever was
-                                    ' built up to that point.
-                                    Exit Do
+                                    ' Any error while building a field ends the copy of the
+                                    ' table with its message; the row's INSERT, built only in
+                                    ' part, is not sent.
+                                    Throw
                                 End Try
                             Next
 
@@ -771,6 +773,9 @@ Module mdlTransferData_Oracle
                         glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message48", DBLanguage.CultureInfo)
                         frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & "SQL-String OK!" & vbCrLf & glbSUBS.msg & vbCrLf
 
+                        ' A last field left out of the mapping leaves both lists open after a comma.
+                        If Right(strSQLFields, 1) = "," Then strSQLFields = Left(strSQLFields, strSQLFields.Length - 1) & ")"
+                        If Right(strSQLValues, 1) = "," Then strSQLValues = Left(strSQLValues, strSQLValues.Length - 1) & ")"
                         strSQL = strSQL & strSQLFields & strSQLValues & ";"
                         System.Diagnostics.Debug.WriteLine(strSQL)
 
@@ -820,14 +825,13 @@ Module mdlTransferData_Oracle
 
             End If
 
-            ' Runs on the source connection cnn after the row loop. It also runs when the license
-            ' limit stopped the copy after the first row, and when the source table had no rows.
-            ' The table name gets the same double-quote wrapping and _c suffix as destination
-            ' names, and no schema prefix.
-            If frmDBConverter.optDataDelete.Checked Then
+            ' Runs on the source connection cnn after the row loop, once every row was copied (not
+            ' when the license limit stopped the copy after the first row), and when the source table
+            ' had no rows. The table is named as the source's own SELECT names it, with its schema.
+            If frmDBConverter.optDataDelete.Checked And rsAccess.EOF Then
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message39", DBLanguage.CultureInfo)
                 frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbCrLf & "-------------" & vbCrLf
-                strSQL = "Delete * from " & OracleName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
+                strSQL = Replace(retrieveDataFromSourceTable("*", glbSUBS.SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
 
                 If glbSUBS.SimulateConversion = False Then
 
@@ -1042,7 +1046,8 @@ Module mdlTransferData_Oracle
 
                         rso = cnn2.Execute(CommandText:=strSQL)
 
-                        rso.Close()
+                        ' A statement without rows gives back a closed recordset.
+                        If rso.State <> ADODB.ObjectStateEnum.adStateClosed Then rso.Close()
 
                     Else
 
@@ -1064,9 +1069,10 @@ Module mdlTransferData_Oracle
                     StoreDebugInfo("Function:  CreateDB_Oracle - Message   : ", glbSUBS.msg, "https://docs-oracle-com.translate.goog/en/database/oracle/oracle-database/19/sqlrf/CREATE-DATABASE.html?_x_tr_sl=en&_x_tr_tl=de&_x_tr_hl=de&_x_tr_pto=sge#:~:text=To%20create%20a%20database%2C%20you,be%20in%20STARTUP%20NOMOUNT%20mode.&text=Specify%20the%20name%20of%20the,of%20the%20DB_NAME%20initialization%20parameter.", "Syntax: CREATE DATABASE <Datenbankname> USER SYS IDENTIFIED BY <Passwort> USER SYSTEM IDENTIFIED BY <Passwort> DATAFILE '<Pfad_zur_Datenfile>' SIZE <Größe> LOGFILE '<Pfad_zum_Logfile>' SIZE <Größe>;")
                     StoreDebugInfo("Function:  CreateDB_Oracle - Message   : ", ex.Message)
                     If glbSUBS.ShowErrorMsgboxes Then MsgBox(glbSUBS.msg & vbCrLf & "https://docs-oracle-com.translate.goog/en/database/oracle/oracle-database/19/sqlrf/CREATE-DATABASE.html?_x_tr_sl=en&_x_tr_tl=de&_x_tr_hl=de&_x_tr_pto=sge#:~:text=To%20create%20a%20database%2C%20you,be%20in%20STARTUP%20NOMOUNT%20mode.&text=Specify%20the%20name%20of%20the,of%20the%20DB_NAME%20initialization%20parameter." & vbCrLf & "CREATE DATABASE <Datenbankname> USER SYS IDENTIFIED BY <Passwort> USER SYSTEM IDENTIFIED BY <Passwort> DATAFILE '<Pfad_zur_Datenfile>' SIZE <Größe> LOGFILE '<Pfad_zum_Logfile>' SIZE <Größe>;" & vbCrLf & " Beschreibung: " & ex.Message, MsgBoxStyle.Critical, Nothing)
+                    Exit Function
                 End Try
 
-                ' Disconnect and reconnect follow whether CREATE DATABASE succeeded or not; only a
+                ' Disconnect and reconnect follow a CREATE DATABASE that succeeded; a failure, a
                 ' stop request or a simulation skips them. Type, DSN and password are saved
                 ' first and written back after the disconnect, so the reconnect gets the same
                 ' values whatever the disconnect handler does to these fields.
@@ -1226,8 +1232,8 @@ Module mdlTransferData_Oracle
                 For i2 = 0 To dt.Columns.Count - 1
                     dRow = dt.Rows(.gridData.CurrentRowIndex)
                     dColumn = dt.Columns(i2)
-                    ' ToString turns a DBNull cell into an empty string, so the IsDBNull branch
-                    ' below is never taken and empty cells run through the normal path.
+                    ' ToString turns a DBNull cell into an empty string, so the IsDBNull test below
+                    ' looks at the cell itself.
                     value0 = dRow(dColumn, DataRowVersion.Current).ToString
                     If CBool(boolComma) = True Then
                         strArray = strSourceTableFieldMapping
@@ -1246,22 +1252,24 @@ Module mdlTransferData_Oracle
                             strSourceTableFieldMapping = Replace(strSourceTableFieldMapping, strArray, "XXX")
                         Loop
                     End If
-                    ' An error in one column is swallowed and the loop goes on with the next
-                    ' column. CopyTableData_Oracle instead ends the row at the first error.
+                    ' An error in one column ends the copy of the row with its message, as
+                    ' CopyTableData_Oracle ends the copy of the table.
                     Try
-                        If IsDBNull(value0) Then
+                        If IsDBNull(dRow(dColumn, DataRowVersion.Current)) Then
                             value0 = ""
                             i = i + 1
                         Else
                             strTemp = value0
                             value0 = NonNull(strTemp)
                             If value0 <> "" Then
-                                value0 = Replace(value0, "'", "_")
+                                value0 = Replace(value0, "'", "''")
                                 value0 = Replace(value0, Chr(18), " ")
                                 value0 = Replace(value0, vbNullChar, "")
-                                value0 = Replace(value0, ",", ".")
+                                If Not TypeOf dRow(dColumn, DataRowVersion.Current) Is String Then value0 = Replace(value0, ",", ".")
                             End If
                             i = i + 1
+                            ' The column keeps its own type: a value taken as a date below is converted as one.
+                            Dim TypeOfColumn As String = TypeAccess(i)
                             Dim datTestDatumWert As Date
                             If glbSUBS.ChangeTimestamp2TextColumnFormat = True And
                                 Not (TypeAccess(i) = 121) And
@@ -1294,7 +1302,7 @@ Module mdlTransferData_Oracle
                                 ElseIf TypeAccess(i) = 124 Then
                                     value0 = Replace(value0, "/", ".")
                                     value0 = DateRemoveGarbage(value0)
-                                    value0 = Format(CDate(value0), 0)
+                                    value0 = Format(CDate(value0), strDatefmt_MySQL)
                                 ElseIf TypeAccess(i) = 125 Then
                                     value0 = Replace(value0, "/", ".")
                                     value0 = DateRemoveGarbage(value0)
@@ -1307,6 +1315,7 @@ Module mdlTransferData_Oracle
                                 End If
 
                             End If
+                            TypeAccess(i) = TypeOfColumn
                         End If
 
                         glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", DBLanguage.CultureInfo)
@@ -1351,7 +1360,7 @@ Module mdlTransferData_Oracle
                                     strSQLFields = strSQLFields & OracleName(glbSUBS.AllowSpecialChars, glbSUBS.AllowSpaces, dt.Columns(i2).ColumnName)
                                 End If
 
-                                If TypeAccess(i) = 11 Then
+                                If TypeAccess(i) = 11 And Not IsDBNull(dRow(dColumn, DataRowVersion.Current)) Then
                                     strSQLValues = strSQLValues & value0.Trim
                                 ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Then
                                     If value0.Trim.Length > 0 Then
@@ -1369,7 +1378,7 @@ Module mdlTransferData_Oracle
                                     If value0.Trim.Length > 0 Then
                                         strSQLValues = strSQLValues & " " & value0.Trim
                                     Else
-                                        strSQLValues = strSQLValues & "'"
+                                        strSQLValues = strSQLValues & " "
                                     End If
                                 Else
                                     strSQLValues = strSQLValues & " " & value0.Trim
@@ -1379,7 +1388,7 @@ Module mdlTransferData_Oracle
                                 shortMultiplemapping = 0
                                 If i = dt.Columns.Count Then
                                     strSQLFields = strSQLFields & ")"
-                                    If TypeAccess(i) = 11 Then
+                                    If TypeAccess(i) = 11 And Not IsDBNull(dRow(dColumn, DataRowVersion.Current)) Then
                                         strSQLValues = strSQLValues & ")"
                                     ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Then
                                         If value0.Trim.Length > 0 Then
@@ -1392,7 +1401,7 @@ Module mdlTransferData_Oracle
                                     End If
                                 Else
                                     strSQLFields = strSQLFields & ","
-                                    If TypeAccess(i) = 11 Then
+                                    If TypeAccess(i) = 11 And Not IsDBNull(dRow(dColumn, DataRowVersion.Current)) Then
                                         strSQLValues = SQLaddString(strSQLValues, ",")
                                     ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Then
                                         If value0.Trim.Length > 0 Then
@@ -1408,6 +1417,7 @@ Module mdlTransferData_Oracle
                         End If
 
                     Catch Expression8 As Exception
+                        Throw
                     End Try
                 Next
             End With

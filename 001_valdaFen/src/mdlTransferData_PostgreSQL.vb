@@ -328,18 +328,16 @@ Module mdlTransferData_PostgreSQL
                                             StrToWrite = NonNull((.Fields(i).Value))
 
                                             If StrToWrite <> "" Then
-                                                StrToWrite = Replace(StrToWrite, Chr(39), "_")
+                                                StrToWrite = Replace(StrToWrite, Chr(39), "''")
                                                 StrToWrite = Replace(StrToWrite, Chr(18), " ")
                                                 StrToWrite = Replace(StrToWrite, Chr(0), "")
-                                                StrToWrite = Replace(StrToWrite, ",", ".")
+                                                If Not TypeOf .Fields(i).Value Is String Then StrToWrite = Replace(StrToWrite, ",", ".")
                                             End If
                                         End If
 
-                                        If InStr(StrToWrite, "\", vbBinaryCompare) > 0 Then
-                                            StrToWrite = Replace(StrToWrite, "\", "\\")
-                                        End If
-
                                         i = i + 1
+                                        ' The column keeps its own type: a value taken as a date below is converted as one.
+                                        Dim TypeOfColumn As String = TypeAccess(i)
 
                                         'Convert from valid source formats to valid target formats for date fields
                                         If ChangeTimestamp2TextColumnFormat = True And (TypeAccess(i) <> 121 And TypeAccess(i) <> 122 And TypeAccess(i) <> 123 And TypeAccess(i) <> 124 And TypeAccess(i) <> 7 And TypeAccess(i) <> 135) Then
@@ -387,7 +385,7 @@ Module mdlTransferData_PostgreSQL
                                                 StrToWrite = Replace(StrToWrite, "/", ".")
                                                 StrToWrite = DateRemoveGarbage(StrToWrite)
 
-                                                StrToWrite = Format(CDate(StrToWrite), 0)
+                                                StrToWrite = Format(CDate(StrToWrite), DateLongFromSource)
 
                                             ElseIf TypeAccess(i) = 125 Then
 
@@ -398,6 +396,7 @@ Module mdlTransferData_PostgreSQL
 
                                             End If
                                         End If
+                                        TypeAccess(i) = TypeOfColumn
                                     End If
 
                                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", mySelectedCultureTable.CultureInfo)
@@ -435,9 +434,9 @@ Module mdlTransferData_PostgreSQL
                                             Else
                                                 strFieldList = strFieldList & PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, .Fields(i - 1).Name)
                                             End If
-                                            If .Fields(i - 1).Type = 11 Then
+                                            If .Fields(i - 1).Type = 11 And Not IsDBNull(.Fields(i - 1).Value) Then
                                                 strValues = strValues & StrToWrite.Trim
-                                            ElseIf .Fields(i - 1).Type = 7 Or .Fields(i - 1).Type = 135 Then
+                                            ElseIf .Fields(i - 1).Type = 7 Or .Fields(i - 1).Type = 135 Or IsDBNull(.Fields(i - 1).Value) And Not MultiMap Then
                                                 If StrToWrite.Trim.Length > 0 Then
                                                     strValues = strValues & "'" & StrToWrite.Trim
                                                 Else
@@ -486,9 +485,9 @@ Module mdlTransferData_PostgreSQL
                                                 If Right(strFieldList, 1) = Chr(34) Then strFieldList = Mid(strFieldList, 1, strFieldList.Length - 1)
 
                                                 strFieldList = strFieldList & Chr(34) & ")"
-                                                If .Fields(i - 1).Type = 11 Then
+                                                If .Fields(i - 1).Type = 11 And Not IsDBNull(.Fields(i - 1).Value) Then
                                                     strValues = strValues & ")"
-                                                ElseIf .Fields(i - 1).Type = 7 Or .Fields(i - 1).Type = 135 Then
+                                                ElseIf .Fields(i - 1).Type = 7 Or .Fields(i - 1).Type = 135 Or IsDBNull(.Fields(i - 1).Value) And Not MultiMap Then
                                                     If StrToWrite.Trim.Length > 0 Then
                                                         strValues = strValues & "')"
                                                     Else
@@ -501,9 +500,9 @@ Module mdlTransferData_PostgreSQL
                                                 If Right(strFieldList, 1) = Chr(34) Then strFieldList = Mid(strFieldList, 1, strFieldList.Length - 1)
 
                                                 strFieldList = strFieldList & Chr(34) & ","
-                                                If .Fields(i - 1).Type = 11 Then
+                                                If .Fields(i - 1).Type = 11 And Not IsDBNull(.Fields(i - 1).Value) Then
                                                     strValues = SQLaddString(strValues, ",")
-                                                ElseIf .Fields(i - 1).Type = 7 Or .Fields(i - 1).Type = 135 Then
+                                                ElseIf .Fields(i - 1).Type = 7 Or .Fields(i - 1).Type = 135 Or IsDBNull(.Fields(i - 1).Value) And Not MultiMap Then
                                                     If StrToWrite.Trim.Length > 0 Then
                                                         strValues = SQLaddString(strValues, "',")
                                                     Else
@@ -520,12 +519,12 @@ Module mdlTransferData_PostgreSQL
                                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message47", mySelectedCultureTable.CultureInfo)
                                     frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & "   " & i & msg & vbCrLf
 
-                                    If blnInserted Then
+                                    If TblA <> Tbl And Tbl <> "" Then
                                         Exit For
                                     End If
 
                                 Catch ex As Exception
-                                    Exit Do
+                                    Throw
                                 End Try
 
                             Next Field
@@ -535,6 +534,9 @@ Module mdlTransferData_PostgreSQL
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message48", mySelectedCultureTable.CultureInfo)
                         frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & "SQL-String OK!" & vbCrLf & msg & vbCrLf
 
+                        ' A last field left out of the mapping leaves both lists open after a comma.
+                        If Right(strFieldList, 1) = "," Then strFieldList = Left(strFieldList, strFieldList.Length - 1) & ")"
+                        If Right(strValues, 1) = "," Then strValues = Left(strValues, strValues.Length - 1) & ")"
                         strSQL = strInto & strFieldList & strValues & ";"
 
                         Debug.WriteLine(strSQL)
@@ -578,10 +580,10 @@ Module mdlTransferData_PostgreSQL
             End If
 
             'Delete inserted data out of source table if user has selected this option
-            If frmDBConverter.optDataDelete.Checked = True Then
+            If frmDBConverter.optDataDelete.Checked = True And rs.EOF Then
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message39", mySelectedCultureTable.CultureInfo)
                 frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & msg & vbCrLf & "-------------" & vbCrLf
-                strSQL = "Delete * from " & PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
+                strSQL = Replace(retrieveDataFromSourceTable("*", SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
 
                 If SimulateConversion = False Then
                     StoreDebugInfo("SUB:  CopyTableData_PostgreSQL - SQL: ", strSQL)
@@ -942,23 +944,21 @@ Module mdlTransferData_PostgreSQL
                         End While
                     End If
                     Try
-                        If IsDBNull(objCol) Then
+                        If IsDBNull(dr.Item(col, DataRowVersion.Current)) Then
                             objCol = ""
                             i = i + 1
                         Else
                             objCol = NonNull(objCol)
                             If objCol <> "" Then
-                                objCol = Replace(objCol, Chr(39), "_")
+                                objCol = Replace(objCol, Chr(39), "''")
                                 objCol = Replace(objCol, Chr(18), " ")
                                 objCol = Replace(objCol, Chr(0), "")
-                                objCol = Replace(objCol, ",", ".")
-                            End If
-
-                            If InStr(objCol, "\", vbBinaryCompare) > 0 Then
-                                objCol = Replace(objCol, "\", "\\")
+                                If Not TypeOf dr.Item(col, DataRowVersion.Current) Is String Then objCol = Replace(objCol, ",", ".")
                             End If
 
                             i = i + 1
+                            ' The column keeps its own type: a value taken as a date below is converted as one.
+                            Dim TypeOfColumn As String = TypeAccess(i)
 
                             Dim date1 As DateTime
                             If ChangeTimestamp2TextColumnFormat = True And (TypeAccess(i) <> 121 And TypeAccess(i) <> 122 And TypeAccess(i) <> 123 And TypeAccess(i) <> 124 And TypeAccess(i) <> 7 And TypeAccess(i) <> 135) Then
@@ -1001,7 +1001,7 @@ Module mdlTransferData_PostgreSQL
 
                                     objCol = Replace(objCol, "/", ".")
                                     objCol = DateRemoveGarbage(objCol)
-                                    objCol = Format(CDate(objCol), 0)
+                                    objCol = Format(CDate(objCol), DateLongFromSource)
 
                                 ElseIf TypeAccess(i) = 125 Then
 
@@ -1011,6 +1011,7 @@ Module mdlTransferData_PostgreSQL
 
                                 End If
                             End If
+                            TypeAccess(i) = TypeOfColumn
                         End If
 
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", mySelectedCultureTable.CultureInfo)
@@ -1049,9 +1050,9 @@ Module mdlTransferData_PostgreSQL
                                     strFieldList = strFieldList & PostgreSQLName(AllowSpecialChars, AllowSpaces, dt.Columns(FldCnt).ColumnName)
                                 End If
 
-                                If TypeAccess(i) = 11 Then ' Boolean
+                                If TypeAccess(i) = 11 And Not IsDBNull(dr.Item(col, DataRowVersion.Current)) Then ' Boolean
                                     strValues = strValues & objCol.Trim
-                                ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Then
+                                ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Or IsDBNull(dr.Item(col, DataRowVersion.Current)) And Not MultiMap Then
                                     If objCol.Trim.Length > 0 Then
                                         strValues = strValues & "'" & objCol.Trim
                                     Else
@@ -1080,9 +1081,9 @@ Module mdlTransferData_PostgreSQL
                                 ArrFldCnt = 0
                                 If i = dt.Columns.Count Then
                                     strFieldList = strFieldList & ")"
-                                    If TypeAccess(i) = 11 Then 'Datatype Boolean
+                                    If TypeAccess(i) = 11 And Not IsDBNull(dr.Item(col, DataRowVersion.Current)) Then 'Datatype Boolean
                                         strValues = strValues & ")"
-                                    ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Then
+                                    ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Or IsDBNull(dr.Item(col, DataRowVersion.Current)) And Not MultiMap Then
                                         If objCol.Trim.Length > 0 Then
                                             strValues = strValues & "')"
                                         Else
@@ -1093,9 +1094,9 @@ Module mdlTransferData_PostgreSQL
                                     End If
                                 Else
                                     strFieldList = strFieldList & ","
-                                    If TypeAccess(i) = 11 Then 'Datatype Boolean
+                                    If TypeAccess(i) = 11 And Not IsDBNull(dr.Item(col, DataRowVersion.Current)) Then 'Datatype Boolean
                                         strValues = SQLaddString(strValues, ",")
-                                    ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Then
+                                    ElseIf TypeAccess(i) = 7 Or TypeAccess(i) = 122 Or IsDBNull(dr.Item(col, DataRowVersion.Current)) And Not MultiMap Then
                                         If objCol.Trim.Length > 0 Then
                                             strValues = SQLaddString(strValues, "',")
                                         Else
@@ -1109,6 +1110,7 @@ Module mdlTransferData_PostgreSQL
                         End If
 
                     Catch ex As Exception
+                        Throw
                     End Try
                 Next FldCnt
             End With

@@ -363,9 +363,8 @@ Module mdlTransferData_SQLServer
                                     SplitCopyTableDestination1 = Replace(SplitCopyTableDestination1, CopyColumnsLastPart, "XXX")
                                 Loop
                             End If
-                            ' Any failure while handling a field jumps to isnull. The remaining
-                            ' fields of this row are not added, and the statement built so far is
-                            ' still executed.
+                            ' Any failure while handling a field ends the copy of the table with
+                            ' its message; the statement, built only in part, is not executed.
                             Try
                                 ' Here ToBeIgnored is the 0-based field position, and both
                                 ' branches advance it. After that, ToBeIgnored - 1 addresses the
@@ -385,25 +384,22 @@ Module mdlTransferData_SQLServer
                                         Temp = NonNull(rs1.Fields(ToBeIgnored).Value)
                                         If Temp <> "" Then
                                             ' Values are inlined between single quotes, so a quote
-                                            ' would end the literal. It is replaced with an
-                                            ' underscore rather than doubled. Every comma becomes
-                                            ' a dot, which changes ordinary text as well as
-                                            ' decimal separators.
-                                            Temp = Replace(Temp, "'", "_")
+                                            ' would end the literal. It is doubled. A comma
+                                            ' becomes a dot in numbers only, whose text may
+                                            ' carry the culture's decimal comma.
+                                            Temp = Replace(Temp, "'", "''")
                                             Temp = Replace(Temp, ChrW(18), " ")
                                             Temp = Replace(Temp, vbNullChar, "")
-                                            Temp = Replace(Temp, ",", ".")
+                                            If Not TypeOf rs1.Fields(ToBeIgnored).Value Is String Then Temp = Replace(Temp, ",", ".")
                                         End If
-                                    End If
-                                    If InStr(Temp, "\") > 0 Then
-                                        Temp = Replace(Temp, "\", "\\")
                                     End If
                                     ToBeIgnored = ToBeIgnored + 1
                                     ' With ChangeTimestamp2TextColumnFormat set, a value in a
                                     ' non-date column that DateTime.TryParse accepts under the
                                     ' current culture rewrites that column's entry in the shared
-                                    ' TypeAccess array to 122. Later rows and later calls then
-                                    ' treat the column as a date too.
+                                    ' TypeAccess array to 122 for this value; the column's own
+                                    ' code is put back after the conversion, for the next row.
+                                    Dim TypeOfColumn As String = TypeAccess(ToBeIgnored)
                                     If ChangeTimestamp2TextColumnFormat And (TypeAccess(ToBeIgnored) <> 121 And TypeAccess(ToBeIgnored) <> 122 And TypeAccess(ToBeIgnored) <> 123 And TypeAccess(ToBeIgnored) <> 124 And TypeAccess(ToBeIgnored) <> 7 And TypeAccess(ToBeIgnored) <> 135) Then
                                         Dim dateValue As DateTime
                                         If DateTime.TryParse(Convert.ToString(Temp), dateValue) Then
@@ -440,7 +436,7 @@ Module mdlTransferData_SQLServer
                                             'Datum groß
                                             Temp = Replace(Temp, "/", ".")
                                             Temp = DateRemoveGarbage(Temp)
-                                            Temp = Format$(CDate(Temp), 0)
+                                            Temp = Format$(CDate(Temp), dateformat_access)
                                         ElseIf TypeAccess(ToBeIgnored) = 125 Then
                                             'Datum groß
                                             Temp = Replace(Temp, "/", ".")
@@ -448,6 +444,7 @@ Module mdlTransferData_SQLServer
                                             Temp = Format$(CDate(Temp), timestampformat_access)
                                         End If
                                     End If
+                                    TypeAccess(ToBeIgnored) = TypeOfColumn
                                 End If
                                 ' Unless the Expression7 entry is selected, the current field name
                                 ' is searched with InStr in each destination entry up to the first
@@ -504,12 +501,12 @@ Module mdlTransferData_SQLServer
 
                                         ' Every value except an empty date is written as a quoted
                                         ' literal, numbers and booleans included, and relies on
-                                        ' SQL Server converting the string to the column type. An
-                                        ' empty date becomes an unquoted NULL and an empty
+                                        ' SQL Server converting the string to the column type. A
+                                        ' NULL or an empty date becomes an unquoted NULL and an empty
                                         ' adInteger becomes '0.
-                                        If rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adBoolean Then
+                                        If rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(rs1.Fields(ToBeIgnored - 1).Value) Then
                                             SqlStrInsTable3 = SqlStrInsTable3 & "'" & Temp.Trim
-                                        ElseIf rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adDate Then
+                                        ElseIf rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adDate Or IsDBNull(rs1.Fields(ToBeIgnored - 1).Value) And Not SplitCopyTableActualColumnStarted Then
                                             If Temp.Trim.Length > 0 Then
                                                 SqlStrInsTable3 = SqlStrInsTable3 & "'" & Temp.Trim
                                             Else
@@ -551,9 +548,9 @@ Module mdlTransferData_SQLServer
                                         i = 0
                                         If ToBeIgnored = rs1.Fields.Count Then
                                             SqlStrInsTable2 = SqlStrInsTable2 & ")"
-                                            If rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adBoolean Then
+                                            If rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(rs1.Fields(ToBeIgnored - 1).Value) Then
                                                 SqlStrInsTable3 = SqlStrInsTable3 & "')"
-                                            ElseIf rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adDate Then
+                                            ElseIf rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adDate Or IsDBNull(rs1.Fields(ToBeIgnored - 1).Value) And Not SplitCopyTableActualColumnStarted Then
                                                 ' An empty date was written as a bare NULL, so it
                                                 ' gets no closing quote.
                                                 If Temp.Trim.Length > 0 Then
@@ -566,9 +563,9 @@ Module mdlTransferData_SQLServer
                                             End If
                                         Else
                                             SqlStrInsTable2 = SqlStrInsTable2 & ","
-                                            If rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adBoolean Then
+                                            If rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(rs1.Fields(ToBeIgnored - 1).Value) Then
                                                 SqlStrInsTable3 = SQLaddString(SqlStrInsTable3, "',")
-                                            ElseIf rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adDate Then
+                                            ElseIf rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adDate Or IsDBNull(rs1.Fields(ToBeIgnored - 1).Value) And Not SplitCopyTableActualColumnStarted Then
                                                 If Temp.Trim.Length > 0 Then
                                                     SqlStrInsTable3 = SQLaddString(SqlStrInsTable3, "',")
                                                 Else
@@ -591,11 +588,11 @@ Module mdlTransferData_SQLServer
                                 ' position, so values follow the order of CopyColumnsNewName, not
                                 ' rs1.Fields. Fld is never read; fields are addressed by
                                 ' ToBeIgnored.
-                                If CBool(SplitCopyTableLastColumn) Then
+                                If SplitCopyTableNewName <> CopyColumnsNewName And CopyColumnsNewName <> "" Then
                                     Exit For
                                 End If
                             Catch ex2 As Exception
-                                GoTo isnull
+                                Throw
                             End Try
                         Next Fld   ' get next field in current record
                     Loop Until SplitCopyTableLastColumn = False
@@ -605,6 +602,9 @@ isnull:
                     With frmDBConverter
                         .txtStatus.Text = .txtStatus.Text & "SQL-String OK!" & vbCrLf & msg & vbCrLf
                     End With
+                    ' A last field left out of the mapping leaves both lists open after a comma.
+                    If Right(SqlStrInsTable2, 1) = "," Then SqlStrInsTable2 = Left(SqlStrInsTable2, SqlStrInsTable2.Length - 1) & ")"
+                    If Right(SqlStrInsTable3, 1) = "," Then SqlStrInsTable3 = Left(SqlStrInsTable3, SqlStrInsTable3.Length - 1) & ")"
                     SqlStrInsTable = SqlStrInsTable1 & SqlStrInsTable2 & SqlStrInsTable3 & ";"
                     Debug.WriteLine(SqlStrInsTable)
                     If Not SimulateConversion Then
@@ -655,15 +655,15 @@ isnull:
             End If
 
             ' The delete runs on cnn, the source connection, against the source table named in
-            ' cmbAccessTables. It is reached whenever the copy loop finishes, including after the
-            ' trial limit stopped it at one row, and when the source had no rows. A stop request
-            ' or an exception returns before it; simulation only logs it.
-            If frmDBConverter.optDataDelete.Checked Then
+            ' cmbAccessTables, named as its own SELECT names it. It is reached once every row was
+            ' copied (not when the trial limit stopped the loop at one row), and when the source
+            ' had no rows. A stop request or an exception returns before it; simulation only logs it.
+            If frmDBConverter.optDataDelete.Checked And rs1.EOF Then
                 msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message39", cultureInfoDisplayItem.CultureInfo))
                 With frmDBConverter
                     .txtStatus.Text = .txtStatus.Text & msg & vbCrLf & "-------------" & vbCrLf
                 End With
-                SqlStrInsTable4 = "Delete * from " & SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
+                SqlStrInsTable4 = Replace(retrieveDataFromSourceTable("*", SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
                 If Not SimulateConversion Then
                     StoreDebugInfo("SUB:  CopyTableData_SQLServer - SQL: ", SqlStrInsTable4, "", "", "", "")
                     rs1 = cnn.Execute(SqlStrInsTable4)
@@ -1033,8 +1033,8 @@ isnull:
                 For j = 0 To dt.Columns.Count - 1
                     Dim dr As DataRow = dt.Rows(.gridData.CurrentRowIndex)
                     Dim dataColumns As DataColumn = dt.Columns.Item(j)
-                    ' ToString turns DBNull into an empty string. IsDBNull(Temp) below is
-                    ' therefore never true, and null cells take the non-null path as "".
+                    ' ToString turns DBNull into an empty string, so the IsDBNull test below
+                    ' looks at the cell itself.
                     Temp = dr.Item(dataColumns, DataRowVersion.Current).ToString()
 
                     If CBool(SplitCopyTableLastColumn) Then
@@ -1058,18 +1058,20 @@ isnull:
                         Loop
                     End If
                     Try
-                        If IsDBNull(Temp) Then
+                        If IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) Then
                             Temp = "" 'field contains no value
                             ToBeIgnored = ToBeIgnored + 1
                         Else
                             Temp = NonNull(Temp)
                             If Temp <> "" Then
-                                Temp = Replace(Temp, "'", "_")
+                                Temp = Replace(Temp, "'", "''")
                                 Temp = Replace(Temp, ChrW(18), " ")
                                 Temp = Replace(Temp, vbNullChar, "")
-                                Temp = Replace(Temp, ",", ".")
+                                If Not TypeOf dr.Item(dataColumns, DataRowVersion.Current) Is String Then Temp = Replace(Temp, ",", ".")
                             End If
                             ToBeIgnored = ToBeIgnored + 1
+                            ' The column keeps its own type: a value taken as a date below is converted as one.
+                            Dim TypeOfColumn As String = TypeAccess(ToBeIgnored)
                             If ChangeTimestamp2TextColumnFormat And (TypeAccess(ToBeIgnored) <> 121 And TypeAccess(ToBeIgnored) <> 122 And TypeAccess(ToBeIgnored) <> 123 And TypeAccess(ToBeIgnored) <> 124 And TypeAccess(ToBeIgnored) <> 7 And TypeAccess(ToBeIgnored) <> 135) Then
                                 Dim dateValue As Date
                                 If DateTime.TryParse(Convert.ToString(Temp), dateValue) Then
@@ -1100,7 +1102,7 @@ isnull:
                                     'Datum groß
                                     Temp = Replace(Temp, "/", ".")
                                     Temp = DateRemoveGarbage(Temp)
-                                    Temp = Format$(CDate(Temp), 0)
+                                    Temp = Format$(CDate(Temp), dateformat_access)
                                 ElseIf TypeAccess(ToBeIgnored) = 125 Then
                                     'Datum groß
                                     Temp = Replace(Temp, "/", ".")
@@ -1108,6 +1110,7 @@ isnull:
                                     Temp = Format$(CDate(Temp), timestampformat_access)
                                 End If
                             End If
+                            TypeAccess(ToBeIgnored) = TypeOfColumn
                         End If
                         msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", cultureInfoDisplayItem.CultureInfo))
                         If .cmbMappingName.Text <> msg Then
@@ -1146,9 +1149,9 @@ isnull:
                                 Else
                                     SqlStrInsTable2 = SqlStrInsTable2 & SQLServerName(AllowSpecialChars, AllowSpaces, dt.Columns.Item(j).ColumnName)
                                 End If
-                                If TypeAccess(ToBeIgnored) = 11 Then
+                                If TypeAccess(ToBeIgnored) = 11 And Not IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) Then
                                     SqlStrInsTable3 = SqlStrInsTable3 & "'" & Temp.Trim
-                                ElseIf TypeAccess(ToBeIgnored) = 7 Or TypeAccess(ToBeIgnored) = 122 Then
+                                ElseIf TypeAccess(ToBeIgnored) = 7 Or TypeAccess(ToBeIgnored) = 122 Or IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) And Not SplitCopyTableActualColumnStarted Then
                                     If Temp.Trim.Length > 0 Then
                                         SqlStrInsTable3 = SqlStrInsTable3 & "'" & Temp.Trim
                                     Else
@@ -1176,9 +1179,9 @@ isnull:
                                 If ToBeIgnored = dt.Columns.Count Then
                                     If Right(SqlStrInsTable2, 1) = "]" Then SqlStrInsTable2 = Mid(SqlStrInsTable2, 1, SqlStrInsTable2.Length - 1)
                                     SqlStrInsTable2 = SqlStrInsTable2 & "])"
-                                    If TypeAccess(ToBeIgnored) = 11 Then
+                                    If TypeAccess(ToBeIgnored) = 11 And Not IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) Then
                                         SqlStrInsTable3 = SqlStrInsTable3 & "')"
-                                    ElseIf TypeAccess(ToBeIgnored) = 7 Or TypeAccess(ToBeIgnored) = 122 Then
+                                    ElseIf TypeAccess(ToBeIgnored) = 7 Or TypeAccess(ToBeIgnored) = 122 Or IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) And Not SplitCopyTableActualColumnStarted Then
                                         If Temp.Trim.Length > 0 Then
                                             SqlStrInsTable3 = SqlStrInsTable3 & "')"
                                         Else
@@ -1190,9 +1193,9 @@ isnull:
                                 Else
                                     If Right(SqlStrInsTable2, 1) = "]" Then SqlStrInsTable2 = Mid(SqlStrInsTable2, 1, SqlStrInsTable2.Length - 1)
                                     SqlStrInsTable2 = SqlStrInsTable2 & "],"
-                                    If TypeAccess(ToBeIgnored) = 11 Then
+                                    If TypeAccess(ToBeIgnored) = 11 And Not IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) Then
                                         SqlStrInsTable3 = SQLaddString(SqlStrInsTable3, "',")
-                                    ElseIf TypeAccess(ToBeIgnored) = 7 Or TypeAccess(ToBeIgnored) = 122 Then
+                                    ElseIf TypeAccess(ToBeIgnored) = 7 Or TypeAccess(ToBeIgnored) = 122 Or IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) And Not SplitCopyTableActualColumnStarted Then
                                         If Temp.Trim.Length > 0 Then
                                             SqlStrInsTable3 = SQLaddString(SqlStrInsTable3, "',")
                                         Else
@@ -1205,6 +1208,7 @@ isnull:
                             End If
                         End If
                     Catch ex2 As Exception
+                        Throw
                     End Try
                 Next
             End With  'frmDBConverter

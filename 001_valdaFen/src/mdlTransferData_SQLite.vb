@@ -314,18 +314,16 @@ Module mdlTransferData_SQLite
                                         Else
                                             Temp = NonNull(rsAccess.Fields(j).Value)
                                             If Temp <> "" Then
-                                                Temp = Replace(Temp, "'", "_")
+                                                Temp = Replace(Temp, "'", "''")
                                                 Temp = Replace(Temp, Chr(18), " ")
                                                 Temp = Replace(Temp, Chr(0), "")
-                                                Temp = Replace(Temp, ",", ".")
+                                                If Not TypeOf rsAccess.Fields(j).Value Is String Then Temp = Replace(Temp, ",", ".")
                                             End If
                                         End If
 
-                                        If InStr(Temp, "\") > 0 Then
-                                            Temp = Replace(Temp, "\", "\\")
-                                        End If
-
                                         j += 1
+                                        ' The column keeps its own type: a value taken as a date below is converted as one.
+                                        Dim TypeOfColumn As String = TypeAccess(j)
 
                                         If ChangeTimestamp2TextColumnFormat And (TypeAccess(j) <> 121 And TypeAccess(j) <> 122 And
                                            TypeAccess(j) <> 123 And TypeAccess(j) <> 124 And
@@ -362,7 +360,7 @@ Module mdlTransferData_SQLite
                                             ElseIf TypeAccess(j) = 124 Then
                                                 Temp = Replace(Temp, "/", ".")
                                                 Temp = DateRemoveGarbage(Temp)
-                                                Temp = Format(CDate(Temp), 0)
+                                                Temp = Format(CDate(Temp), TimestampFormat)
 
                                             ElseIf TypeAccess(j) = 125 Then
                                                 Temp = Replace(Temp, "/", ".")
@@ -370,6 +368,7 @@ Module mdlTransferData_SQLite
                                                 Temp = Format(CDate(Temp), DateTimeFormat)
                                             End If
                                         End If
+                                        TypeAccess(j) = TypeOfColumn
                                     End If
 
                                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", cci2.CultureInfo)
@@ -417,10 +416,10 @@ Module mdlTransferData_SQLite
                                                     frmDBConverter.chkAllowSpaces.Checked, rsAccess.Fields(j - 1).Name)
                                             End If
 
-                                            If rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adBoolean Then
+                                            If rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adBoolean And Not IsDBNull(rsAccess.Fields(j - 1).Value) Then
                                                 SQLString4 &= Temp.Trim
                                             ElseIf rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adDate _
-                                               Or rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adDBTimeStamp Then
+                                               Or rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adDBTimeStamp Or IsDBNull(rsAccess.Fields(j - 1).Value) And Not MappingvalueUsed Then
                                                 If (Temp.Trim.Length > 0) Then
                                                     SQLString4 &= "'" & Temp.Trim
                                                 Else
@@ -465,10 +464,10 @@ Module mdlTransferData_SQLite
                                                     SQLString3 = Mid(SQLString3, 1, SQLString3.Length - 1)
                                                 End If
                                                 SQLString3 &= Chr(34) & ")"
-                                                If rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adBoolean Then
+                                                If rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adBoolean And Not IsDBNull(rsAccess.Fields(j - 1).Value) Then
                                                     SQLString4 &= ")"
                                                 ElseIf rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adDate _
-                                                    Or rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adDBTimeStamp Then
+                                                    Or rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adDBTimeStamp Or IsDBNull(rsAccess.Fields(j - 1).Value) And Not MappingvalueUsed Then
                                                     If (Temp.Trim.Length > 0) Then
                                                         SQLString4 &= "')"
                                                     Else
@@ -483,11 +482,11 @@ Module mdlTransferData_SQLite
                                                 End If
 
                                                 SQLString3 &= Chr(34) & ","
-                                                If rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adBoolean Then
+                                                If rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adBoolean And Not IsDBNull(rsAccess.Fields(j - 1).Value) Then
                                                     SQLString4 = SQLaddString(SQLString4, ",")
 
                                                 ElseIf rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adDate _
-                                                    Or rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adDBTimeStamp Then
+                                                    Or rsAccess.Fields(j - 1).Type = ADODB.DataTypeEnum.adDBTimeStamp Or IsDBNull(rsAccess.Fields(j - 1).Value) And Not MappingvalueUsed Then
                                                     If (Temp.Trim.Length > 0) Then
                                                         SQLString4 = SQLaddString(SQLString4, "',")
                                                     Else
@@ -503,18 +502,21 @@ Module mdlTransferData_SQLite
                                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message47", cci2.CultureInfo)
                                     frmDBConverter.txtStatus.Text &= "   " & j & msg & vbNewLine
 
-                                    If Flag Then
+                                    If MappingMatchSource <> MappingMatchDest And MappingMatchDest <> "" Then
                                         Exit For
                                     End If
 
                                 Catch ex As Exception
-                                    Exit Do
+                                    Throw
                                 End Try 'Exception handling for name attribute
                             Next
                         Loop Until Flag = False
 
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message48", cci2.CultureInfo)
                         frmDBConverter.txtStatus.Text &= "SQL-String OK!" & vbNewLine & msg & vbNewLine
+                        ' A last field left out of the mapping leaves both lists open after a comma.
+                        If Right(SQLString3, 1) = "," Then SQLString3 = Left(SQLString3, SQLString3.Length - 1) & ")"
+                        If Right(SQLString4, 1) = "," Then SQLString4 = Left(SQLString4, SQLString4.Length - 1) & ")"
                         SQLString2 &= SQLString3 & SQLString4 & ";"
                         Debug.WriteLine(SQLString2)
 
@@ -552,11 +554,11 @@ Module mdlTransferData_SQLite
             End If
 
             'Delete all records from source table
-            If frmDBConverter.optDataDelete.Checked Then
+            If frmDBConverter.optDataDelete.Checked And rsAccess.EOF Then
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message39", cci2.CultureInfo)
                 frmDBConverter.txtStatus.Text &= msg & vbNewLine & "-------------" & vbNewLine
-                SQLString5 = "Delete * from " & SQLiteName(frmDBConverter.chkAllowSpecialChars.Checked,
-                    frmDBConverter.chkAllowSpaces.Checked, frmDBConverter.cmbAccessTables.Text)
+                SQLString5 = Replace(retrieveDataFromSourceTable("*", SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text,
+                    frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
                 If Not SimulateConversion Then
                     StoreDebugInfo("SUB:  CopyTableData_SQLite - SQL: ", SQLString5, "", "", "", "")
                     rsAccess = cnn.Execute(SQLString5)
@@ -898,7 +900,7 @@ Module mdlTransferData_SQLite
                 End If
 
                 Try
-                    If IsDBNull(Temp) Then
+                    If IsDBNull(dtRow(dtColumn, DataRowVersion.Current)) Then
                         Temp = ""
                         j = j + 1
 
@@ -906,12 +908,14 @@ Module mdlTransferData_SQLite
 
                         Temp = NonNull(Temp)
                         If Temp <> "" Then
-                            Temp = Replace(Temp, "'", "_")
+                            Temp = Replace(Temp, "'", "''")
                             Temp = Replace(Temp, Chr(18), " ")
                             Temp = Replace(Temp, Chr(0), "")
-                            Temp = Replace(Temp, ",", ".")
+                            If Not TypeOf dtRow(dtColumn, DataRowVersion.Current) Is String Then Temp = Replace(Temp, ",", ".")
                         End If
                         j = j + 1
+                        ' The column keeps its own type: a value taken as a date below is converted as one.
+                        Dim TypeOfColumn As String = TypeAccess(j)
 
                         If ChangeTimestamp2TextColumnFormat And (TypeAccess(j) <> 121 And TypeAccess(j) <> 122 And
                             TypeAccess(j) <> 123 And TypeAccess(j) <> 124 And
@@ -944,7 +948,7 @@ Module mdlTransferData_SQLite
                             ElseIf TypeAccess(j) = 124 Then
                                 Temp = Replace(Temp, "/", ".")
                                 Temp = DateRemoveGarbage(Temp)
-                                Temp = Format(CDate(Temp), 0)
+                                Temp = Format(CDate(Temp), TimestampFormat)
                             ElseIf TypeAccess(j) = 125 Then
                                 Temp = Replace(Temp, "/", ".")
                                 Temp = DateRemoveGarbage(Temp)
@@ -952,6 +956,7 @@ Module mdlTransferData_SQLite
                             End If
 
                         End If
+                        TypeAccess(j) = TypeOfColumn
 
                     End If
 
@@ -996,9 +1001,9 @@ Module mdlTransferData_SQLite
                                 SQLString3 &= SQLiteName(AllowSpecialChars, AllowSpaces,
                                     dtTable.Columns(i).ColumnName)
                             End If
-                            If TypeAccess(j) = 11 Then
+                            If TypeAccess(j) = 11 And Not IsDBNull(dtRow(dtColumn, DataRowVersion.Current)) Then
                                 SQLString4 &= Temp.Trim
-                            ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Then
+                            ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dtRow(dtColumn, DataRowVersion.Current)) And Not MappingvalueUsed Then
                                 If Temp.Trim.Length > 0 Then
                                     SQLString4 &= "'" & Temp.Trim
                                 Else
@@ -1027,9 +1032,9 @@ Module mdlTransferData_SQLite
 
                             If j = dtTable.Columns.Count Then
                                 SQLString3 &= ")"
-                                If TypeAccess(j) = 11 Then
+                                If TypeAccess(j) = 11 And Not IsDBNull(dtRow(dtColumn, DataRowVersion.Current)) Then
                                     SQLString4 &= ")"
-                                ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Then
+                                ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dtRow(dtColumn, DataRowVersion.Current)) And Not MappingvalueUsed Then
                                     If Temp.Trim.Length > 0 Then
                                         SQLString4 &= "')"
                                     Else
@@ -1040,10 +1045,10 @@ Module mdlTransferData_SQLite
                                 End If
                             Else
                                 SQLString3 &= ","
-                                If TypeAccess(j) = 11 Then
+                                If TypeAccess(j) = 11 And Not IsDBNull(dtRow(dtColumn, DataRowVersion.Current)) Then
                                     SQLString4 = SQLaddString(SQLString4, ",")
 
-                                ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Then
+                                ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dtRow(dtColumn, DataRowVersion.Current)) And Not MappingvalueUsed Then
                                     If Temp.Trim.Length > 0 Then
                                         SQLString4 = SQLaddString(SQLString4, "',")
                                     Else
@@ -1058,6 +1063,7 @@ Module mdlTransferData_SQLite
 
 
                 Catch
+                    Throw
                 End Try
 
             Next 'Numberofel

@@ -72,6 +72,63 @@ Public Class ConvertTests
         Assert.Equal({"1"}, RowsOf(destDsn, "SELECT COUNT(*) FROM conv_kinds WHERE gone IS NULL"))
     End Sub
 
+    ''' <summary>
+    ''' Copying a table, then its second row shown in the grid: NULLs arrive as NULL, whatever the
+    ''' column's type, and text with a comma, an apostrophe and a backslash arrives as it is.
+    ''' </summary>
+    <Theory>
+    <InlineData("PostgreSQL", PostgreSQLDsn, "MariaDB", MariaDBDsn)>
+    <InlineData("PostgreSQL", PostgreSQLDsn, "MySQL", MariaDBDsn)>
+    <InlineData("PostgreSQL", PostgreSQLDsn, "SQLite", SQLiteDsn)>
+    <InlineData("PostgreSQL", PostgreSQLDsn, "MS Access", "valdaFen_SQLite_new")>
+    <InlineData("SQLite", SQLiteDsn, "PostgreSQL", PostgreSQLDsn)>
+    Public Sub CopyTableThenARow_NullsStayNull_AndTextArrivesAsItIs(ByVal srcType As String, ByVal srcDsn As String, ByVal destType As String, ByVal destDsn As String)
+        ExecuteOn(srcDsn, "DROP TABLE IF EXISTS conv_text", "CREATE TABLE conv_text (id INTEGER, price DECIMAL(10,2), ok BOOLEAN, note VARCHAR(40), memo VARCHAR(40))",
+                  "INSERT INTO conv_text VALUES (1, NULL, NULL, NULL, 'a, O''Neil C:\x')", "INSERT INTO conv_text VALUES (2, NULL, NULL, NULL, 'b, Bonn''s C:\y')")
+        ExecuteOn(destDsn, "DROP TABLE IF EXISTS conv_text")
+        Dim frm As frmDBConverter = StartMainForm()
+        ConnectSource(frm, srcType, srcDsn)
+        If destType = "MS Access" Then ConnectMSAccessDestination(frm) Else ConnectDestination(frm, destType, destDsn)
+        frm.cmbAccessTables.Text = "conv_text"
+
+        Start(frm, frm.rdoDbAction_0)
+        frm.gridData.CurrentRowIndex = 1
+        Start(frm, frm.rdoDbAction_3)
+        Assert.Equal({"1|a, O'Neil C:\x", "2|b, Bonn's C:\y"}, RowsOf(destDsn, "SELECT id, memo FROM conv_text ORDER BY id"))
+        Assert.Equal({"2"}, RowsOf(destDsn, "SELECT COUNT(*) FROM conv_text WHERE price IS NULL AND ok IS NULL AND note IS NULL"))
+    End Sub
+
+    ''' <summary>
+    ''' "Daten löschen" chosen: the source table is emptied after a copy of all its rows, and kept
+    ''' when the copy stopped after one row of two (unlicensed).
+    ''' </summary>
+    <Theory>
+    <InlineData("MariaDB", MariaDBDsn)>
+    <InlineData("MySQL", MariaDBDsn)>
+    <InlineData("PostgreSQL", PostgreSQLDsn)>
+    <InlineData("SQLite", SQLiteDsn)>
+    <InlineData("MS Access", "valdaFen_SQLite_new")>
+    Public Sub CopyTableWithDelete_EmptiesTheSourceOnlyOnceEveryRowIsCopied(ByVal destType As String, ByVal destDsn As String)
+        MakeSource("PostgreSQL", PostgreSQLDsn)
+        ExecuteOn(destDsn, "DROP TABLE IF EXISTS conv_kinds", "DROP TABLE IF EXISTS conv_more")
+        Dim frm As frmDBConverter = StartMainForm()
+        frm.txtExistingDBnameSource.Text = "conv_schema"
+        ConnectSource(frm, "PostgreSQL", PostgreSQLDsn)
+        If destType = "MS Access" Then ConnectMSAccessDestination(frm) Else ConnectDestination(frm, destType, destDsn)
+        frm.cmbAccessTables.Text = "conv_more"
+        frm.rdoDbAction_0.Checked = True
+        frm.optDataDelete.Checked = True
+
+        Start(frm, frm.rdoDbAction_0)
+        Assert.Equal({"1"}, RowsOf(destDsn, "SELECT * FROM conv_more"))
+        Assert.Empty(RowsOf(PostgreSQLDsn, "SELECT * FROM conv_schema.conv_more"))
+
+        frm.cmbAccessTables.Text = "conv_kinds"
+        Start(frm, frm.rdoDbAction_0)
+        Assert.Single(RowsOf(destDsn, "SELECT * FROM conv_kinds"))
+        Assert.Equal({"2"}, RowsOf(PostgreSQLDsn, "SELECT COUNT(*) FROM conv_schema.conv_kinds"))
+    End Sub
+
     <Fact>
     Public Sub CopyTableUnderANewName_CopiesIntoTheNewTable()
         ExecuteOn(MariaDBDsn, "DROP TABLE IF EXISTS conv_kinds_new")
