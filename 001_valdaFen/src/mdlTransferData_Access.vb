@@ -716,7 +716,7 @@ InsertRow:
             Case 5
                 AccessType = "DOUBLE"
             Case 72
-                AccessType = "INT"
+                AccessType = "CHAR(38)"
             Case 131
                 AccessType = "DOUBLE"
             Case 202

@@ -665,8 +665,8 @@ ExitSub:
                 MariaDBType = "FLOAT"
             Case 5                    ' Double
                 MariaDBType = "DOUBLE"
-            Case 72                   ' GUID  !!!!
-                MariaDBType = "INT"
+            Case 72                   ' GUID, as its text {...}
+                MariaDBType = "CHAR(38)"
             Case 131                  ' Numeric
                 MariaDBType = "DOUBLE"
             Case 202                  ' Text2

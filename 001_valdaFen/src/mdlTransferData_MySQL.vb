@@ -506,7 +506,7 @@ SubReturn:
             Case 5 'DOUBLE
                 MySQLType = "DOUBLE"
             Case 72
-                MySQLType = "INT" 'Guid
+                MySQLType = "CHAR(38)" 'Guid, as its text {...}
             Case 131 'DECIMAL (precision 28-38, scale 0-38.)
                 MySQLType = "DOUBLE"
             Case 202 'varchar

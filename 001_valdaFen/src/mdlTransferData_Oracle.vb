@@ -907,7 +907,7 @@ Module mdlTransferData_Oracle
             Case 8
                 Orty_pe = "LONG"
             Case 72
-                Orty_pe = "INT"
+                Orty_pe = "CHAR(38)"
             Case 131
                 Orty_pe = "FLOAT(126)"
             Case 202

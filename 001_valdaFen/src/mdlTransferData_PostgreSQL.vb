@@ -646,7 +646,7 @@ Module mdlTransferData_PostgreSQL
                 Return "float8"
 
             Case 72
-                Return "INT"
+                Return "CHAR(38)"
 
             Case 131
                 Return "float8"

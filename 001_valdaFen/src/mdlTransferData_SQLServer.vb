@@ -73,9 +73,9 @@ Module mdlTransferData_SQLServer
                 For i = 0 To .lstAccessTable.Items.Count - 1
                     Dim iTypeSQLServer As String = SQLServerType(CShort(TypeAccess(i + 1)), i + 1)
 
-                    If iTypeSQLServer = "LONGTEXT" Or iTypeSQLServer = "CLOB" Then
+                    If iTypeSQLServer = "NTEXT" Then
                         Dim j As Short
-                        For j = 0 To UBound(TypeOracleIndex)
+                        For j = 0 To UBound(TypeSQLServerIndex)
                             'ATTENTION: These 2 colums can also have other names
                             If InStr(TypeSQLServerIndex(j), CStr(.lstAccessTable.Items(i))) > 0 Then
                                 iTypeSQLServer = "VARCHAR(255)"
@@ -722,8 +722,8 @@ isnull:
                 SQLServerType = "FLOAT"
             Case 5 ' As Double
                 SQLServerType = "FLOAT"
-            Case 72 ' As String(16)
-                SQLServerType = "INT"
+            Case 72 ' GUID, as its text {...}
+                SQLServerType = "CHAR(38)"
             Case 131 ' As Double(19,4)
                 SQLServerType = "FLOAT"
             Case 202 ' As String (50)
@@ -1230,7 +1230,8 @@ isnull:
                 'Databases are inserted in MSSQLServer
                 StoreDebugInfo("SUB:  CopyRow_SQLServer - SQL: ", SqlStrInsTable1, "", "", "", "")
                 ' TblNameModifCreate starts False on each call. Each row is therefore passed to
-                ' is_identity_SQLServer_ON and runs here only if that call returns False.
+                ' is_identity_SQLServer_ON and runs here only if that call returns False. The
+                ' IDENTITY_INSERT that call may switch on is switched off again, as after a table.
                 If Not TblNameModifCreate Then
                     Move1 = is_identity_SQLServer_ON(cnn2, rs1, SqlStrInsTable1, TableSQLServerName)
                     TblNameModifCreate = True
@@ -1241,6 +1242,7 @@ isnull:
                     rs1 = cnn2.Execute(SqlStrInsTable1)
                     Move1 = False
                 End If
+                Move1 = is_identity_SQLServer_OFF(cnn2, rs1, TableSQLServerName)
             Else
                 msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo))
                 StoreDebugInfo("SUB:  CopyRow_SQLServer - Message   : ", msg & SqlStrInsTable1, "", "", "", "")

@@ -614,7 +614,7 @@ Module mdlTransferData_SQLite
             Case 5
                 SQLiteType = "float8"
             Case 72
-                SQLiteType = "INT"
+                SQLiteType = "CHAR(38)"
             Case 131
                 SQLiteType = "float8"
             Case 202
@@ -688,10 +688,11 @@ Module mdlTransferData_SQLite
         UBnd = UBound(TypeSQLiteIndex)
         For i = 1 To UBnd
             If InStr(TypeSQLiteIndex(i), "PRIMARY KEY (" & AttribName & ")") > 0 Then
+                ' The key names the column as CREATE TABLE names it.
                 If PrimaryKey.Length = 0 Then
-                    PrimaryKey = AttribName
+                    PrimaryKey = SQLiteName(AllowSpecialChars, AllowSpaces, AttribName)
                 Else
-                    PrimaryKey &= ", " & AttribName
+                    PrimaryKey &= ", " & SQLiteName(AllowSpecialChars, AllowSpaces, AttribName)
                 End If
 
             End If

@@ -132,7 +132,8 @@ Public Class Fields
 End Class
 
 ' Type and DefinedSize as ADO reports them for the ODBC SQL type; character types count as the
-' wide ones of a Unicode driver. Value is the current row's (DBNull for NULL).
+' wide ones of a Unicode driver. Value is the current row's (DBNull for NULL), a GUID as ADO gives
+' it: the text "{XXXXXXXX-XXXX-XXXX-XXXX-XXXXXXXXXXXX}".
 Public Class Field
     Private ReadOnly Owner As Recordset
     Private ReadOnly Ordinal As Integer
@@ -170,7 +171,8 @@ Public Class Field
     Public ReadOnly Property Value As Object
         Get
             If Owner.EOF Then Throw Recordset.NoCurrentRecord()
-            Return Owner.Rows(Owner.Position)(Ordinal)
+            Dim v As Object = Owner.Rows(Owner.Position)(Ordinal)
+            Return If(TypeOf v Is Guid, DirectCast(v, Guid).ToString("B").ToUpperInvariant(), v)
         End Get
     End Property
 End Class

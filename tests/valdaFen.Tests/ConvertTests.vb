@@ -99,6 +99,82 @@ Public Class ConvertTests
     End Sub
 
     ''' <summary>
+    ''' "Zeitstempel als Text" on: a text that reads as a date is converted in its row only, so the
+    ''' next row's plain text, copied from the grid, arrives as it is.
+    ''' </summary>
+    <Theory>
+    <InlineData("PostgreSQL", PostgreSQLDsn, "MariaDB", MariaDBDsn)>
+    <InlineData("PostgreSQL", PostgreSQLDsn, "SQLite", SQLiteDsn)>
+    <InlineData("SQLite", SQLiteDsn, "PostgreSQL", PostgreSQLDsn)>
+    Public Sub CopyTableThenARow_WithTimestampsAsText_TheNextRowsTextStaysText(ByVal srcType As String, ByVal srcDsn As String, ByVal destType As String, ByVal destDsn As String)
+        ExecuteOn(srcDsn, "DROP TABLE IF EXISTS conv_stamps", "CREATE TABLE conv_stamps (id INTEGER, note VARCHAR(20))",
+                  "INSERT INTO conv_stamps VALUES (1, '2024-01-05')", "INSERT INTO conv_stamps VALUES (2, 'hello')")
+        ExecuteOn(destDsn, "DROP TABLE IF EXISTS conv_stamps")
+        Dim frm As frmDBConverter = StartMainForm()
+        ConnectSource(frm, srcType, srcDsn)
+        ConnectDestination(frm, destType, destDsn)
+        frm.cmbAccessTables.Text = "conv_stamps"
+        frm.chkChangeTimestamp2TextColumnFormat.Checked = True
+
+        Start(frm, frm.rdoDbAction_0)
+        frm.gridData.CurrentRowIndex = 1
+        Start(frm, frm.rdoDbAction_3)
+        Assert.Equal({"1|2024-01-05 00:00:00", "2|hello"}, RowsOf(destDsn, "SELECT id, note FROM conv_stamps ORDER BY id"))
+    End Sub
+
+    ''' <summary>
+    ''' Simulated copies of a table, then of its second row, into MS SQL Server and Oracle, whose
+    ''' engines can't be had here (a MariaDB DSN stands in, and the statements are only logged): an
+    ''' indexed text column is made VARCHAR(255) with the program's note, a GUID CHAR(38), and the
+    ''' values go in as the destination reads them.
+    ''' </summary>
+    <Theory>
+    <InlineData("MS SQL Server", "Create Table valdafen_test.dbo.[conv_sim] ([id] INT, [ok] BIT, [g] CHAR(38), [memo] VARCHAR(255));",
+                "values ('1',NULL,'{A0EEBC99-9C0B-4EF8-BB6D-6BB9BD380A11}','a, O''Neil C:\x');|values ('2','True',NULL,NULL);")>
+    <InlineData("Oracle", "Create Table VALDAFEN.""conv_sim"" (""id"" INT, ""ok"" NUMBER(1,0), ""g"" CHAR(38), ""memo"" VARCHAR(255));",
+                "values ('1','','{A0EEBC99-9C0B-4EF8-BB6D-6BB9BD380A11}','a, O''Neil C:\x');|values ('2',1,'','');")>
+    Public Sub SimulatedCopyTableThenARow_LogsTheStatements(ByVal destType As String, ByVal table As String, ByVal rows As String)
+        ExecuteOn(PostgreSQLDsn, "DROP TABLE IF EXISTS conv_sim", "CREATE TABLE conv_sim (id INTEGER, ok BOOLEAN, g UUID, memo TEXT)", "CREATE INDEX ix_conv_sim_memo ON conv_sim (memo)",
+                  "INSERT INTO conv_sim VALUES (1, NULL, 'a0eebc99-9c0b-4ef8-bb6d-6bb9bd380a11', 'a, O''Neil C:\x')", "INSERT INTO conv_sim VALUES (2, TRUE, NULL, NULL)")
+        Dim frm As frmDBConverter = StartMainForm()
+        ConnectSource(frm, "PostgreSQL", PostgreSQLDsn)
+        ConnectDestination(frm, destType, MariaDBDsn)
+        frm.cmbAccessTables.Text = "conv_sim"
+        DebugOutputOn = True
+        File.Delete(DebugOutputFile)
+        frm.chkSimulateConversion.Checked = True
+
+        frm.rdoDbAction_0.Checked = True
+        Dim boxes As List(Of String) = MessageBoxesOf(Sub() frm.btnStart.PerformClick())
+        frm.gridData.CurrentRowIndex = 1
+        Start(frm, frm.rdoDbAction_3)
+        Dim log As String = File.ReadAllText(DebugOutputFile)
+        Assert.StartsWith("Hinweis: Ein LONGTEXT/CLOB-Feld in einem Index", boxes.Single)
+        Assert.Contains(table, log)
+        Assert.All(rows.Split("|"c), Sub(row) Assert.Contains(row, log))
+    End Sub
+
+    ''' <summary>
+    ''' A GUID column arrives as the GUID's text.
+    ''' </summary>
+    <Theory>
+    <InlineData("MariaDB", MariaDBDsn)>
+    <InlineData("MySQL", MariaDBDsn)>
+    <InlineData("SQLite", SQLiteDsn)>
+    <InlineData("MS Access", "valdaFen_SQLite_new")>
+    Public Sub CopyTable_AGuidColumn_ArrivesAsItsText(ByVal destType As String, ByVal destDsn As String)
+        ExecuteOn(PostgreSQLDsn, "DROP TABLE IF EXISTS conv_guid", "CREATE TABLE conv_guid (id INTEGER, g UUID)", "INSERT INTO conv_guid VALUES (1, 'a0eebc99-9c0b-4ef8-bb6d-6bb9bd380a11')")
+        ExecuteOn(destDsn, "DROP TABLE IF EXISTS conv_guid")
+        Dim frm As frmDBConverter = StartMainForm()
+        ConnectSource(frm, "PostgreSQL", PostgreSQLDsn)
+        If destType = "MS Access" Then ConnectMSAccessDestination(frm) Else ConnectDestination(frm, destType, destDsn)
+        frm.cmbAccessTables.Text = "conv_guid"
+
+        Start(frm, frm.rdoDbAction_0)
+        Assert.Equal({"1|{A0EEBC99-9C0B-4EF8-BB6D-6BB9BD380A11}"}, RowsOf(destDsn, "SELECT * FROM conv_guid"))
+    End Sub
+
+    ''' <summary>
     ''' "Daten löschen" chosen: the source table is emptied after a copy of all its rows, and kept
     ''' when the copy stopped after one row of two (unlicensed).
     ''' </summary>
@@ -230,6 +306,25 @@ Public Class ConvertTests
 
         Start(frm, frm.rdoDbAction_0)
         Assert.Equal({"apple"}, RowsOf(MariaDBDsn, "SELECT name FROM conv_kinds"))
+    End Sub
+
+    ''' <summary>
+    ''' A key on a column whose name has a space, copied into SQLite: the key names the column as the
+    ''' table does.
+    ''' </summary>
+    <Fact>
+    Public Sub CopyTable_AKeyOnAColumnWithASpace_IntoSQLite_KeepsTheKey()
+        ExecuteOn(MariaDBDsn, "DROP TABLE IF EXISTS conv_pk", "CREATE TABLE conv_pk (`my id` INTEGER PRIMARY KEY, name VARCHAR(10))", "INSERT INTO conv_pk VALUES (1, 'Anna')")
+        ExecuteOn(SQLiteDsn, "DROP TABLE IF EXISTS conv_pk")
+        Dim frm As frmDBConverter = StartMainForm()
+        ConnectSource(frm, "MariaDB", MariaDBDsn)
+        ConnectDestination(frm, "SQLite", SQLiteDsn)
+        frm.cmbAccessTables.Text = "conv_pk"
+        frm.chkCreateIndexMySQL.Checked = False
+
+        Start(frm, frm.rdoDbAction_0)
+        Assert.Equal({"my_id"}, RowsOf(SQLiteDsn, "SELECT name FROM pragma_table_info('conv_pk') WHERE pk = 1"))
+        Assert.Equal({"1|Anna"}, RowsOf(SQLiteDsn, "SELECT * FROM conv_pk"))
     End Sub
 
     <Theory>
