@@ -52,6 +52,19 @@ Public Class ConvertTests
     End Sub
 
     ''' <summary>
+    ''' The main window with both sides connected (MS Access through the second SQLite DSN) and the
+    ''' table chosen on the left; the destination's table of that name is dropped first.
+    ''' </summary>
+    Private Shared Function StartWithTable(ByVal srcType As String, ByVal srcDsn As String, ByVal destType As String, ByVal destDsn As String, ByVal table As String) As frmDBConverter
+        ExecuteOn(destDsn, "DROP TABLE IF EXISTS " & table)
+        Dim frm As frmDBConverter = StartMainForm()
+        ConnectSource(frm, srcType, srcDsn)
+        If destType = "MS Access" Then ConnectMSAccessDestination(frm) Else ConnectDestination(frm, destType, destDsn)
+        frm.cmbAccessTables.Text = table
+        Return frm
+    End Function
+
+    ''' <summary>
     ''' Rows as RowsOf reads them, a CHAR column's padding cut.
     ''' </summary>
     Private Shared Function Rows(ByVal dsn As String, ByVal sql As String) As IEnumerable(Of String)
@@ -85,11 +98,7 @@ Public Class ConvertTests
     Public Sub CopyTableThenARow_NullsStayNull_AndTextArrivesAsItIs(ByVal srcType As String, ByVal srcDsn As String, ByVal destType As String, ByVal destDsn As String)
         ExecuteOn(srcDsn, "DROP TABLE IF EXISTS conv_text", "CREATE TABLE conv_text (id INTEGER, price DECIMAL(10,2), ok BOOLEAN, note VARCHAR(40), memo VARCHAR(40))",
                   "INSERT INTO conv_text VALUES (1, NULL, NULL, NULL, 'a, O''Neil C:\x')", "INSERT INTO conv_text VALUES (2, NULL, NULL, NULL, 'b, Bonn''s C:\y')")
-        ExecuteOn(destDsn, "DROP TABLE IF EXISTS conv_text")
-        Dim frm As frmDBConverter = StartMainForm()
-        ConnectSource(frm, srcType, srcDsn)
-        If destType = "MS Access" Then ConnectMSAccessDestination(frm) Else ConnectDestination(frm, destType, destDsn)
-        frm.cmbAccessTables.Text = "conv_text"
+        Dim frm As frmDBConverter = StartWithTable(srcType, srcDsn, destType, destDsn, "conv_text")
 
         Start(frm, frm.rdoDbAction_0)
         frm.gridData.CurrentRowIndex = 1
@@ -109,11 +118,7 @@ Public Class ConvertTests
     Public Sub CopyTableThenARow_WithTimestampsAsText_TheNextRowsTextStaysText(ByVal srcType As String, ByVal srcDsn As String, ByVal destType As String, ByVal destDsn As String)
         ExecuteOn(srcDsn, "DROP TABLE IF EXISTS conv_stamps", "CREATE TABLE conv_stamps (id INTEGER, note VARCHAR(20))",
                   "INSERT INTO conv_stamps VALUES (1, '2024-01-05')", "INSERT INTO conv_stamps VALUES (2, 'hello')")
-        ExecuteOn(destDsn, "DROP TABLE IF EXISTS conv_stamps")
-        Dim frm As frmDBConverter = StartMainForm()
-        ConnectSource(frm, srcType, srcDsn)
-        ConnectDestination(frm, destType, destDsn)
-        frm.cmbAccessTables.Text = "conv_stamps"
+        Dim frm As frmDBConverter = StartWithTable(srcType, srcDsn, destType, destDsn, "conv_stamps")
         frm.chkChangeTimestamp2TextColumnFormat.Checked = True
 
         Start(frm, frm.rdoDbAction_0)
@@ -136,10 +141,7 @@ Public Class ConvertTests
     Public Sub SimulatedCopyTableThenARow_LogsTheStatements(ByVal destType As String, ByVal table As String, ByVal rows As String)
         ExecuteOn(PostgreSQLDsn, "DROP TABLE IF EXISTS conv_sim", "CREATE TABLE conv_sim (id INTEGER, ok BOOLEAN, g UUID, memo TEXT)", "CREATE INDEX ix_conv_sim_memo ON conv_sim (memo)",
                   "INSERT INTO conv_sim VALUES (1, NULL, 'a0eebc99-9c0b-4ef8-bb6d-6bb9bd380a11', 'a, O''Neil C:\x')", "INSERT INTO conv_sim VALUES (2, TRUE, NULL, NULL)")
-        Dim frm As frmDBConverter = StartMainForm()
-        ConnectSource(frm, "PostgreSQL", PostgreSQLDsn)
-        ConnectDestination(frm, destType, MariaDBDsn)
-        frm.cmbAccessTables.Text = "conv_sim"
+        Dim frm As frmDBConverter = StartWithTable("PostgreSQL", PostgreSQLDsn, destType, MariaDBDsn, "conv_sim")
         DebugOutputOn = True
         File.Delete(DebugOutputFile)
         frm.chkSimulateConversion.Checked = True
@@ -164,11 +166,7 @@ Public Class ConvertTests
     <InlineData("MS Access", "valdaFen_SQLite_new")>
     Public Sub CopyTable_AGuidColumn_ArrivesAsItsText(ByVal destType As String, ByVal destDsn As String)
         ExecuteOn(PostgreSQLDsn, "DROP TABLE IF EXISTS conv_guid", "CREATE TABLE conv_guid (id INTEGER, g UUID)", "INSERT INTO conv_guid VALUES (1, 'a0eebc99-9c0b-4ef8-bb6d-6bb9bd380a11')")
-        ExecuteOn(destDsn, "DROP TABLE IF EXISTS conv_guid")
-        Dim frm As frmDBConverter = StartMainForm()
-        ConnectSource(frm, "PostgreSQL", PostgreSQLDsn)
-        If destType = "MS Access" Then ConnectMSAccessDestination(frm) Else ConnectDestination(frm, destType, destDsn)
-        frm.cmbAccessTables.Text = "conv_guid"
+        Dim frm As frmDBConverter = StartWithTable("PostgreSQL", PostgreSQLDsn, destType, destDsn, "conv_guid")
 
         Start(frm, frm.rdoDbAction_0)
         Assert.Equal({"1|{A0EEBC99-9C0B-4EF8-BB6D-6BB9BD380A11}"}, RowsOf(destDsn, "SELECT * FROM conv_guid"))
@@ -315,11 +313,7 @@ Public Class ConvertTests
     <Fact>
     Public Sub CopyTable_AKeyOnAColumnWithASpace_IntoSQLite_KeepsTheKey()
         ExecuteOn(MariaDBDsn, "DROP TABLE IF EXISTS conv_pk", "CREATE TABLE conv_pk (`my id` INTEGER PRIMARY KEY, name VARCHAR(10))", "INSERT INTO conv_pk VALUES (1, 'Anna')")
-        ExecuteOn(SQLiteDsn, "DROP TABLE IF EXISTS conv_pk")
-        Dim frm As frmDBConverter = StartMainForm()
-        ConnectSource(frm, "MariaDB", MariaDBDsn)
-        ConnectDestination(frm, "SQLite", SQLiteDsn)
-        frm.cmbAccessTables.Text = "conv_pk"
+        Dim frm As frmDBConverter = StartWithTable("MariaDB", MariaDBDsn, "SQLite", SQLiteDsn, "conv_pk")
         frm.chkCreateIndexMySQL.Checked = False
 
         Start(frm, frm.rdoDbAction_0)
