@@ -256,17 +256,19 @@ Module mdlAcces
                         IdxName = IndexName
                         If PrimKey = True Then
                             ' Every primary-key column of the table is used, whatever IndexName
-                            ' is. One column A in index PK gives "UNIQUE PK (A), ADD PRIMARY KEY
-                            ' (A);".
+                            ' is. Columns A and B in index PK give "UNIQUE PK (A,B), ADD PRIMARY
+                            ' KEY (A,B);".
                             TypeAccessIndex(UBound(TypeAccessIndex)) = "UNIQUE " & IndexName & " "
                             Debug.WriteLine("consists of the following columns:")
+                            Dim PrimColumnList As String = String.Empty
                             For i = 0 To colcntPrimIdx
-                                TypeAccessIndex(UBound(TypeAccessIndex)) = TypeAccessIndex(UBound(TypeAccessIndex)) & "(" & PrimColumnName(i) & "), ADD PRIMARY KEY (" & PrimColumnName(i)
+                                PrimColumnList = PrimColumnList & PrimColumnName(i)
                                 'Check if this is the last column in the list. If not then add a ", "
                                 If i < colcntPrimIdx Then
-                                    TypeAccessIndex(UBound(TypeAccessIndex)) = TypeAccessIndex(UBound(TypeAccessIndex)) & "),"
+                                    PrimColumnList = PrimColumnList & ","
                                 End If
                             Next
+                            TypeAccessIndex(UBound(TypeAccessIndex)) = TypeAccessIndex(UBound(TypeAccessIndex)) & "(" & PrimColumnList & "), ADD PRIMARY KEY (" & PrimColumnList
                             If Right(TypeAccessIndex(UBound(TypeAccessIndex)), 1) = "," Then
                                 TypeAccessIndex(UBound(TypeAccessIndex)) = Left(TypeAccessIndex(UBound(TypeAccessIndex)), TypeAccessIndex(UBound(TypeAccessIndex)).Length - 1)
                             End If
@@ -275,17 +277,17 @@ Module mdlAcces
                             TypeAccessIndex(UBound(TypeAccessIndex)) = Replace(TypeAccessIndex(UBound(TypeAccessIndex)), "));", ");")
                         Else
                             ' Every non-primary index, unique or not, is written as INDEX. Only
-                            ' columns whose index name matches are added. Example: IX on C gives
-                            ' "INDEX IX (C),". The comma is trimmed, ");" is added, and "));"
-                            ' becomes ");", which yields "INDEX IX (C);".
-                            TypeAccessIndex(UBound(TypeAccessIndex)) = "INDEX " & IndexName & " "
+                            ' columns whose index name matches are added. Example: IX on C and D
+                            ' gives "INDEX IX (C,D,". The comma is trimmed and ");" is added,
+                            ' which yields "INDEX IX (C,D);".
+                            TypeAccessIndex(UBound(TypeAccessIndex)) = "INDEX " & IndexName & " ("
                             Debug.WriteLine("consists of the following columns:")
                             For i = 0 To colcntIdx
                                 If IdxIndexName(i) = IndexName Then
-                                    TypeAccessIndex(UBound(TypeAccessIndex)) = TypeAccessIndex(UBound(TypeAccessIndex)) & "(" & IdxColumnName(i)
+                                    TypeAccessIndex(UBound(TypeAccessIndex)) = TypeAccessIndex(UBound(TypeAccessIndex)) & IdxColumnName(i)
                                     'Check if this is the last column in the list. If not then add a ", "
                                     If i < colcntIdx Then
-                                        TypeAccessIndex(UBound(TypeAccessIndex)) = TypeAccessIndex(UBound(TypeAccessIndex)) & "),"
+                                        TypeAccessIndex(UBound(TypeAccessIndex)) = TypeAccessIndex(UBound(TypeAccessIndex)) & ","
                                     End If
                                 End If
                             Next
