@@ -242,7 +242,7 @@ Module mdlOracle
                             rs2.ActiveConnection = cnn
                             ' The column list is rebuilt for every index row.
                             strIndexColumnList = String.Empty
-                            If .Fields("Index_name").Value = "UNIQUE" Then
+                            If .Fields("Uniqueness").Value = "UNIQUE" Then
                                 'unique or primary
                                 If .Fields("Index_name").Value <> strIndexName Then
                                     'add new unique index
