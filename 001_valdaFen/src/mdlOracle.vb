@@ -192,7 +192,7 @@ Module mdlOracle
     ''' <summary>
     ''' Builds one string per index in the module array TypeOracleIndex, starting at entry 1. For an
     ''' index X on columns a and b the result is "INDEX X (a,b);". In the unique branch it is
-    ''' "UNIQUE X (a,b), ADD PRIMARY KEY (a,b);".
+    ''' "UNIQUE X (a,b);", and "UNIQUE X (a,b), ADD PRIMARY KEY (a,b);" for the primary key's index.
     ''' </summary>
     Public Sub MakeIndexList_Oracle(ByRef cnn As ADODB.Connection, ByVal SrcDBtype As ComboBox, ByVal txtSrcDBName As TextBox, ByVal cmbSrcTables As ComboBox)
         Dim strIndexName As String, strSQL As String
@@ -265,8 +265,15 @@ Module mdlOracle
                                 ' rows the list is empty, Left receives -1, and the error ends in
                                 ' the Catch.
                                 strIndexColumnList = Left(strIndexColumnList, strIndexColumnList.Length - 1)
-                                TypeOracleIndex(UBound(TypeOracleIndex)) = TypeOracleIndex(UBound(TypeOracleIndex)) & strIndexColumnList &
-                                                                           "), " & "ADD PRIMARY KEY (" & strIndexColumnList
+                                TypeOracleIndex(UBound(TypeOracleIndex)) = TypeOracleIndex(UBound(TypeOracleIndex)) & strIndexColumnList
+                                ' Only the index of the table's primary key constraint (type P) adds
+                                ' the key; another unique index stays "UNIQUE X (a,b);".
+                                Dim cmdKey As New ADODB.Command
+                                cmdKey.ActiveConnection = cnn
+                                cmdKey.CommandText = "SELECT constraint_name FROM ALL_CONSTRAINTS WHERE constraint_type = 'P' AND index_owner = ? AND index_name = ?"
+                                cmdKey.Parameters.Append(cmdKey.CreateParameter("INDEX_OWNER", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 128, .Fields("Owner").Value))
+                                cmdKey.Parameters.Append(cmdKey.CreateParameter("INDEX_NAME", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 128, .Fields("Index_name").Value))
+                                If Not cmdKey.Execute().EOF Then TypeOracleIndex(UBound(TypeOracleIndex)) = TypeOracleIndex(UBound(TypeOracleIndex)) & "), " & "ADD PRIMARY KEY (" & strIndexColumnList
                             Else
                                 'no primary-key
                                 If .Fields("Index_name").Value <> strIndexName Then

@@ -214,9 +214,10 @@ Module mdlSQLServer
             If rs1.Fields("index_name").Value <> key_name Then
               TypeSQLServerIndex(UBound(TypeSQLServerIndex)) = "UNIQUE " & rs1.Fields("index_name").Value & " ("
             End If
-            ' Unique index UQ_a on keys "a, b" ends up as "UNIQUE UQ_a (a, b), ADD PRIMARY KEY (a,
-            ' b);".
-            TypeSQLServerIndex(UBound(TypeSQLServerIndex)) &= rs1.Fields("index_keys").Value & "), ADD PRIMARY KEY (" & rs1.Fields("index_keys").Value
+            ' Unique index UQ_a on keys "a, b" ends up as "UNIQUE UQ_a (a, b);", and the primary
+            ' key's index PK_t as "UNIQUE PK_t (a, b), ADD PRIMARY KEY (a, b);".
+            TypeSQLServerIndex(UBound(TypeSQLServerIndex)) &= rs1.Fields("index_keys").Value
+            If InStr(UCase(rs1.Fields("index_description").Value), "PRIMARY KEY") > 0 Then TypeSQLServerIndex(UBound(TypeSQLServerIndex)) &= "), ADD PRIMARY KEY (" & rs1.Fields("index_keys").Value
           Else
             If rs1.Fields("index_name").Value <> key_name Then
               TypeSQLServerIndex(UBound(TypeSQLServerIndex)) = "INDEX " & rs1.Fields("index_name").Value & " ("
