@@ -79,7 +79,7 @@ Module mdlAcces
             Dim sFieldname As String
             Dim SQL As String
             Dim fld As ADODB.Field
-            Dim i As Short
+            Dim i As Integer
             Dim found As Boolean
 
             ' With no table selected, nothing is cleared or read.

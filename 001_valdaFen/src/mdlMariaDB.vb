@@ -24,7 +24,7 @@ Module mdlMariaDB
          If Left(cmbSrcTables.Text, 4) <> "MSys" Then
             Cursor.Current = Cursors.WaitCursor
 
-            Dim i As Short
+            Dim i As Integer
             ' Items are removed from the end so each removal does not shift the indexes still to
             ' be visited.
             For i = lstSrcTable.Items.Count - 1 To 0 Step -1

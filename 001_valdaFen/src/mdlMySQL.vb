@@ -28,7 +28,7 @@ Module mdlMySQL
     ''' </summary>
     Public Sub MakeFieldList_MySQL(ByRef cnn As Connection, ByVal cmbSrcDBtype As ComboBox, ByVal cmbSrcTables As ComboBox, ByVal lstSrcTable As ListBox, ByRef TypeMySQL() As String, ByRef TypeMySQLLength() As Integer, ByRef TypeMySQLNullable() As String, ByVal SchemaName As String)
         Dim NoRecords As Boolean
-        Dim n As Short
+        Dim n As Integer
         Dim FieldName As String
         Dim SQL As String
         Dim fld As Field

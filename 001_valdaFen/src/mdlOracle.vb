@@ -20,7 +20,7 @@ Module mdlOracle
     ''' </summary>
     Public Sub MakeFieldList_Oracle(ByRef cnn As ADODB.Connection, ByVal SrcDBtype As ComboBox, ByVal cmbSrcTables As ComboBox, ByVal lstSrcTable As ListBox, ByRef TypeOracle() As String, ByRef TypeOracleLength() As Integer, ByRef TypeOracleNullable() As String, ByVal SchemaName As String)
         Dim fieldName As String, strFields As String
-        Dim fld As ADODB.Field, intColumn As Short, intColumnCount As Short
+        Dim fld As ADODB.Field, intColumn As Integer, intColumnCount As Short
         Dim blnDateTime As Boolean
         'init var
         blnDateTime = False

@@ -72,7 +72,7 @@ Module mdlPostgreSQL
                         ReDim Preserve TypePostgreSQLLength(UBound(TypePostgreSQLLength) + 1)
                         ReDim Preserve TypePostgreSQLNullable(UBound(TypePostgreSQLNullable) + 1)
 
-                        Dim i2 As Short
+                        Dim i2 As Integer
                         ' 7 is adDate; only these columns get their format guessed from the data.
                         If fld.Type = 7 Then
                             If rs1.EOF Then

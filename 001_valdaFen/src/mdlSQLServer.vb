@@ -83,7 +83,7 @@ Module mdlSQLServer
               ' decides the code. Matches depend on the current culture's date and time patterns.
               Checktype = False
               rs1.MoveFirst()
-              For j As Int16 = 1 To rs1.RecordCount
+              For j As Integer = 1 To rs1.RecordCount
                 If rs1.EOF Then Exit For
                 If IsDBNull(rd.Value) Then
                   rs1.MoveNext()

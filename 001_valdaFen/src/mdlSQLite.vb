@@ -34,7 +34,7 @@ Module mdlSQLite
         Dim field As Field
         Dim sFieldname As String
         Dim sSQL As String
-        Dim iCount As Short
+        Dim iCount As Integer
         Try
             If cmbSrcTables.Text = "" Then Exit Sub
             ' Tables whose names start with "MSys" are skipped, and the list and arrays are left
