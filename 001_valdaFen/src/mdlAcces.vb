@@ -142,7 +142,7 @@ Module mdlAcces
                                         found = True
                                         Exit For
                                     End If
-                                    If Format(rs1.Fields(sFieldname).Value, 2) = rs1.Fields(sFieldname).Value Then
+                                    If FormatDateTime(CDate(rs1.Fields(sFieldname).Value), DateFormat.ShortDate) = rs1.Fields(sFieldname).Value Then
                                         TypeAccess(UBound(TypeAccess)) = 121
                                         TypeAccessLength(UBound(TypeAccessLength)) = 0
                                         found = True

@@ -84,7 +84,7 @@ Module mdlMariaDB
                               TypeMariaDBLength(UBound(TypeMariaDBLength)) = 0
                               FoundANumber = True
                               Exit For
-                           ElseIf Format(rs1.Fields(FieldName).Value, 2) = rs1.Fields(FieldName).Value Then
+                           ElseIf FormatDateTime(CDate(rs1.Fields(FieldName).Value), DateFormat.ShortDate) = rs1.Fields(FieldName).Value Then
                               TypeMariaDB(UBound(TypeMariaDB)) = 121     'Short Date
                               TypeMariaDBLength(UBound(TypeMariaDBLength)) = 0
                               FoundANumber = True

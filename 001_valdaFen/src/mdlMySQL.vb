@@ -104,7 +104,7 @@ Module mdlMySQL
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = 0
                                             NoRecords = True
                                             Exit For
-                                        ElseIf Format(rs1.Fields(FieldName).Value, CStr(2)) = rs1.Fields(FieldName).Value Then
+                                        ElseIf FormatDateTime(CDate(rs1.Fields(FieldName).Value), DateFormat.ShortDate) = rs1.Fields(FieldName).Value Then
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(121)
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = 0
                                             NoRecords = True

@@ -110,7 +110,7 @@ Module mdlOracle
                                             blnDateTime = True
                                             Exit For
                                         End If
-                                        If Format(rs1.Fields(fieldName).Value, CStr(2)) = rs1.Fields(fieldName).Value Then
+                                        If FormatDateTime(CDate(rs1.Fields(fieldName).Value), DateFormat.ShortDate) = rs1.Fields(fieldName).Value Then
                                             TypeOracle(UBound(TypeOracle)) = 121
                                             TypeOracleLength(UBound(TypeOracleLength)) = 0
                                             ' It's Date!!

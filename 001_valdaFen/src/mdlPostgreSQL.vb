@@ -100,7 +100,7 @@ Module mdlPostgreSQL
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = 0
                                         bFirst = True
                                         Exit For
-                                    ElseIf Format(rs1.Fields(sFld).Value, CStr(2)) = rs1.Fields(sFld).Value Then
+                                    ElseIf FormatDateTime(CDate(rs1.Fields(sFld).Value), DateFormat.ShortDate) = rs1.Fields(sFld).Value Then
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(121)
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = 0
                                         bFirst = True

@@ -100,7 +100,7 @@ Module mdlSQLServer
                     Checktype = True
                     Exit For
                   End If
-                  If Format(rs1.Fields(fieldname).Value, 2) = rs1.Fields(fieldname).Value Then
+                  If FormatDateTime(CDate(rs1.Fields(fieldname).Value), DateFormat.ShortDate) = rs1.Fields(fieldname).Value Then
                     TypeSQLServer(UBound(TypeSQLServer)) = 121
                     TypeSQLServerLength(UBound(TypeSQLServerLength)) = 0
                     Checktype = True

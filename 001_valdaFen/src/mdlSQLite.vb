@@ -101,7 +101,7 @@ Module mdlSQLite
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = 0
                                             LongDateFormat = True
                                             Exit For
-                                        ElseIf Format(rs1.Fields(sFieldname).Value, 2) = rs1.Fields(sFieldname).Value Then
+                                        ElseIf FormatDateTime(CDate(rs1.Fields(sFieldname).Value), DateFormat.ShortDate) = rs1.Fields(sFieldname).Value Then
                                             TypeSQLite(UBound(TypeSQLite)) = 121
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = 0
                                             LongDateFormat = True
