@@ -419,7 +419,7 @@ Module mdlAcces
             Case 3, 900 : Return "Long Integer"
             Case 4 : Return "Single"
             Case 5 : Return "Double"
-            Case 21 : Return "Big Integer"
+            Case 20, 21 : Return "Big Integer"
             Case 72 : Return "Replication ID"
             Case 131 : Return "Decimal"
             Case 202 : Return "Text"

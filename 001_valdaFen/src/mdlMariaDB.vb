@@ -354,7 +354,7 @@ Module mdlMariaDB
             Return "Single"
          Case DataTypeEnum.adDouble
             Return "Double"
-         Case DataTypeEnum.adUnsignedBigInt
+         Case DataTypeEnum.adBigInt, DataTypeEnum.adUnsignedBigInt
             Return "Big Integer"
          Case DataTypeEnum.adGUID
             Return "Replication ID"

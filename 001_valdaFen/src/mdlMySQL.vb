@@ -378,7 +378,7 @@ Module mdlMySQL
                 FieldTypeName_MySQL = "Single"
             Case 5
                 FieldTypeName_MySQL = "Double"
-            Case 21
+            Case 20, 21
                 FieldTypeName_MySQL = "Big Integer"
             Case 72
                 FieldTypeName_MySQL = "Replication ID"

@@ -481,7 +481,7 @@ Module mdlOracle
                 FieldTypeName_Oracle = "Single"
             Case 5
                 FieldTypeName_Oracle = "Double"
-            Case 21
+            Case 20, 21
                 FieldTypeName_Oracle = "Big Integer"
             Case 72
                 FieldTypeName_Oracle = "Replication ID"

@@ -424,7 +424,7 @@ Module mdlPostgreSQL
             Case 5 ' dbdouble Double,
                 Return "Double"
 
-            Case 21 ' dbbigint Int, 'never tested
+            Case 20, 21 ' dbbigint Int,
                 Return "Big Integer"
 
             Case 72 ' dbAutoNumber Int, 'never tested

@@ -405,7 +405,7 @@ Module mdlSQLServer
         functionReturnValue = "Single"
       Case DataTypeEnum.adDouble
         functionReturnValue = "Double"
-      Case DataTypeEnum.adUnsignedBigInt
+      Case DataTypeEnum.adBigInt, DataTypeEnum.adUnsignedBigInt
         functionReturnValue = "Big Integer"
       Case DataTypeEnum.adGUID
         functionReturnValue = "Replication ID"

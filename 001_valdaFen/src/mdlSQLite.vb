@@ -448,7 +448,7 @@ Module mdlSQLite
             Case DataTypeEnum.adDouble
                 Return "Double"
 
-            Case DataTypeEnum.adUnsignedBigInt
+            Case DataTypeEnum.adBigInt, DataTypeEnum.adUnsignedBigInt
                 Return "Big Integer"
 
             Case DataTypeEnum.adGUID

@@ -100,4 +100,21 @@ Public Class BrowseTests
         Assert.Equal(1, frm.gridData.CurrentRowIndex)
     End Sub
 
+    ''' <summary>
+    ''' A BIGINT column chosen in the source's column list shows its type as Big Integer.
+    ''' </summary>
+    <Theory>
+    <InlineData("PostgreSQL", PostgreSQLDsn)>
+    <InlineData("MariaDB", MariaDBDsn)>
+    <InlineData("MySQL", MariaDBDsn)>
+    Public Sub ABigintColumn_ShowsBigInteger(ByVal dbType As String, ByVal dsn As String)
+        ExecuteOn(dsn, "DROP TABLE IF EXISTS h2_bigs", "CREATE TABLE h2_bigs (id BIGINT)", "INSERT INTO h2_bigs VALUES (5000000000)")
+        Dim frm As frmDBConverter = StartMainForm()
+        ConnectSource(frm, dbType, dsn)
+
+        frm.cmbAccessTables.Text = "h2_bigs"
+        Assert.Equal("id", frm.lstAccessTable.Text)
+        Assert.Equal("Big Integer", frm.txtFieldTypeAccess.Text)
+    End Sub
+
 End Class
