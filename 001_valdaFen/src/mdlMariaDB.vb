@@ -246,7 +246,7 @@ Module mdlMariaDB
          Call ClearDataGrid(gridData)
          gridData.DataSource = Nothing
 
-         Dim strSQL As String = "SELECT * FROM " & AddTableBrackets(SrcDBtype.Text, cmbSrcTables.Text) & ";"
+         Dim strSQL As String = "SELECT * FROM " & SchemaName & "." & AddTableBrackets(SrcDBtype.Text, cmbSrcTables.Text) & ";"
 
          StoreDebugInfo("SUB:  LoadData_MariaDB - SQL: ", strSQL)
 

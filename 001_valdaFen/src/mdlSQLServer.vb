@@ -281,8 +281,8 @@ Module mdlSQLServer
     Try
       ClearDataGrid(gridData)
       gridData.DataSource = Nothing
-      ' Unlike the field list, no schema name is prefixed here.
-      sqlstring = "SELECT * FROM " & AddTableBrackets(SrcDBtype.Text, cmbSrcTables.Text) & ";"
+      ' As in the field list, the schema name is prefixed.
+      sqlstring = "SELECT * FROM " & SchemaName & "." & AddTableBrackets(SrcDBtype.Text, cmbSrcTables.Text) & ";"
       StoreDebugInfo("SUB:  " & "LoadData_SQLServer - SQL: ", sqlstring, "", "", "", "")
       OpenTable = RecordsetOpen(cnn, rs, sqlstring, 1, 0)
 

@@ -117,4 +117,22 @@ Public Class BrowseTests
         Assert.Equal("Big Integer", frm.txtFieldTypeAccess.Text)
     End Sub
 
+    ''' <summary>
+    ''' A MariaDB table chosen with a schema typed for the source (another database that holds a
+    ''' table of the same name): its rows are read from that schema, as its columns are.
+    ''' </summary>
+    <Fact>
+    Public Sub ATableOfTheTypedSchema_ShowsItsRows()
+        ExecuteOn(MariaDBDsn, "DROP TABLE IF EXISTS h2_rows", "CREATE TABLE h2_rows (name VARCHAR(20))", "INSERT INTO h2_rows VALUES ('fig'), ('lime')",
+                  "CREATE DATABASE IF NOT EXISTS h2_schema", "DROP TABLE IF EXISTS h2_schema.h2_rows",
+                  "CREATE TABLE h2_schema.h2_rows (name VARCHAR(20))", "INSERT INTO h2_schema.h2_rows VALUES ('kiwi')")
+        Dim frm As frmDBConverter = StartMainForm()
+        frm.txtExistingDBnameSource.Text = "h2_schema"
+        ConnectSource(frm, "MariaDB", MariaDBDsn)
+
+        frm.cmbAccessTables.Text = "h2_rows"
+        Assert.Equal("1", frm.lblRecordCountAccess.Text)
+        Assert.Equal("kiwi", RowsShown(frm.gridData).Rows(0)("name"))
+    End Sub
+
 End Class
