@@ -24,7 +24,7 @@ Module mdlMariaDB
          If Left(cmbSrcTables.Text, 4) <> "MSys" Then
             Cursor.Current = Cursors.WaitCursor
 
-            Dim i As Short
+            Dim i As Integer
             ' Items are removed from the end so each removal does not shift the indexes still to
             ' be visited.
             For i = lstSrcTable.Items.Count - 1 To 0 Step -1
@@ -84,7 +84,7 @@ Module mdlMariaDB
                               TypeMariaDBLength(UBound(TypeMariaDBLength)) = 0
                               FoundANumber = True
                               Exit For
-                           ElseIf Format(rs1.Fields(FieldName).Value, 2) = rs1.Fields(FieldName).Value Then
+                           ElseIf FormatDateTime(CDate(rs1.Fields(FieldName).Value), DateFormat.ShortDate) = rs1.Fields(FieldName).Value Then
                               TypeMariaDB(UBound(TypeMariaDB)) = 121     'Short Date
                               TypeMariaDBLength(UBound(TypeMariaDBLength)) = 0
                               FoundANumber = True
@@ -246,7 +246,7 @@ Module mdlMariaDB
          Call ClearDataGrid(gridData)
          gridData.DataSource = Nothing
 
-         Dim strSQL As String = "SELECT * FROM " & AddTableBrackets(SrcDBtype.Text, cmbSrcTables.Text) & ";"
+         Dim strSQL As String = "SELECT * FROM " & SchemaName & "." & AddTableBrackets(SrcDBtype.Text, cmbSrcTables.Text) & ";"
 
          StoreDebugInfo("SUB:  LoadData_MariaDB - SQL: ", strSQL)
 
@@ -354,7 +354,7 @@ Module mdlMariaDB
             Return "Single"
          Case DataTypeEnum.adDouble
             Return "Double"
-         Case DataTypeEnum.adUnsignedBigInt
+         Case DataTypeEnum.adBigInt, DataTypeEnum.adUnsignedBigInt
             Return "Big Integer"
          Case DataTypeEnum.adGUID
             Return "Replication ID"

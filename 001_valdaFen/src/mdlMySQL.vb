@@ -28,7 +28,7 @@ Module mdlMySQL
     ''' </summary>
     Public Sub MakeFieldList_MySQL(ByRef cnn As Connection, ByVal cmbSrcDBtype As ComboBox, ByVal cmbSrcTables As ComboBox, ByVal lstSrcTable As ListBox, ByRef TypeMySQL() As String, ByRef TypeMySQLLength() As Integer, ByRef TypeMySQLNullable() As String, ByVal SchemaName As String)
         Dim NoRecords As Boolean
-        Dim n As Short
+        Dim n As Integer
         Dim FieldName As String
         Dim SQL As String
         Dim fld As Field
@@ -104,7 +104,7 @@ Module mdlMySQL
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = 0
                                             NoRecords = True
                                             Exit For
-                                        ElseIf Format(rs1.Fields(FieldName).Value, CStr(2)) = rs1.Fields(FieldName).Value Then
+                                        ElseIf FormatDateTime(CDate(rs1.Fields(FieldName).Value), DateFormat.ShortDate) = rs1.Fields(FieldName).Value Then
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(121)
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = 0
                                             NoRecords = True
@@ -378,7 +378,7 @@ Module mdlMySQL
                 FieldTypeName_MySQL = "Single"
             Case 5
                 FieldTypeName_MySQL = "Double"
-            Case 21
+            Case 20, 21
                 FieldTypeName_MySQL = "Big Integer"
             Case 72
                 FieldTypeName_MySQL = "Replication ID"

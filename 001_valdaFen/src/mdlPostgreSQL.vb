@@ -72,7 +72,7 @@ Module mdlPostgreSQL
                         ReDim Preserve TypePostgreSQLLength(UBound(TypePostgreSQLLength) + 1)
                         ReDim Preserve TypePostgreSQLNullable(UBound(TypePostgreSQLNullable) + 1)
 
-                        Dim i2 As Short
+                        Dim i2 As Integer
                         ' 7 is adDate; only these columns get their format guessed from the data.
                         If fld.Type = 7 Then
                             If rs1.EOF Then
@@ -100,7 +100,7 @@ Module mdlPostgreSQL
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = 0
                                         bFirst = True
                                         Exit For
-                                    ElseIf Format(rs1.Fields(sFld).Value, CStr(2)) = rs1.Fields(sFld).Value Then
+                                    ElseIf FormatDateTime(CDate(rs1.Fields(sFld).Value), DateFormat.ShortDate) = rs1.Fields(sFld).Value Then
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(121)
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = 0
                                         bFirst = True
@@ -424,7 +424,7 @@ Module mdlPostgreSQL
             Case 5 ' dbdouble Double,
                 Return "Double"
 
-            Case 21 ' dbbigint Int, 'never tested
+            Case 20, 21 ' dbbigint Int,
                 Return "Big Integer"
 
             Case 72 ' dbAutoNumber Int, 'never tested

@@ -71,9 +71,9 @@ Module mdlSQLServer
           ReDim Preserve TypeSQLServer(UBound(TypeSQLServer) + 1)
           ReDim Preserve TypeSQLServerLength(UBound(TypeSQLServerLength) + 1)
           ReDim Preserve TypeSQLServerNullable(UBound(TypeSQLServerNullable) + 1)
-          ' Type 7 is adDate. Such columns get a finer date/time code taken from the first
-          ' non-null value.
-          If rd.Type = 7 Then
+          ' Type 7 is adDate; the provider hands datetime columns out as adDBTimeStamp (135). Such
+          ' columns get a finer date/time code taken from the first non-null value.
+          If rd.Type = 7 Or rd.Type = DataTypeEnum.adDBTimeStamp Then
             'Diese DBWerte werden als Datumsfelder exportiert
             If rs1.EOF Then
               TypeSQLServer(UBound(TypeSQLServer)) = rd.Type
@@ -83,7 +83,7 @@ Module mdlSQLServer
               ' decides the code. Matches depend on the current culture's date and time patterns.
               Checktype = False
               rs1.MoveFirst()
-              For j As Int16 = 1 To rs1.RecordCount
+              For j As Integer = 1 To rs1.RecordCount
                 If rs1.EOF Then Exit For
                 If IsDBNull(rd.Value) Then
                   rs1.MoveNext()
@@ -100,7 +100,7 @@ Module mdlSQLServer
                     Checktype = True
                     Exit For
                   End If
-                  If Format(rs1.Fields(fieldname).Value, 2) = rs1.Fields(fieldname).Value Then
+                  If FormatDateTime(CDate(rs1.Fields(fieldname).Value), DateFormat.ShortDate) = rs1.Fields(fieldname).Value Then
                     TypeSQLServer(UBound(TypeSQLServer)) = 121
                     TypeSQLServerLength(UBound(TypeSQLServerLength)) = 0
                     Checktype = True
@@ -214,9 +214,10 @@ Module mdlSQLServer
             If rs1.Fields("index_name").Value <> key_name Then
               TypeSQLServerIndex(UBound(TypeSQLServerIndex)) = "UNIQUE " & rs1.Fields("index_name").Value & " ("
             End If
-            ' Unique index UQ_a on keys "a, b" ends up as "UNIQUE UQ_a (a, b), ADD PRIMARY KEY (a,
-            ' b);".
-            TypeSQLServerIndex(UBound(TypeSQLServerIndex)) &= rs1.Fields("index_keys").Value & "), ADD PRIMARY KEY (" & rs1.Fields("index_keys").Value
+            ' Unique index UQ_a on keys "a, b" ends up as "UNIQUE UQ_a (a, b);", and the primary
+            ' key's index PK_t as "UNIQUE PK_t (a, b), ADD PRIMARY KEY (a, b);".
+            TypeSQLServerIndex(UBound(TypeSQLServerIndex)) &= rs1.Fields("index_keys").Value
+            If InStr(UCase(rs1.Fields("index_description").Value), "PRIMARY KEY") > 0 Then TypeSQLServerIndex(UBound(TypeSQLServerIndex)) &= "), ADD PRIMARY KEY (" & rs1.Fields("index_keys").Value
           Else
             If rs1.Fields("index_name").Value <> key_name Then
               TypeSQLServerIndex(UBound(TypeSQLServerIndex)) = "INDEX " & rs1.Fields("index_name").Value & " ("
@@ -280,8 +281,8 @@ Module mdlSQLServer
     Try
       ClearDataGrid(gridData)
       gridData.DataSource = Nothing
-      ' Unlike the field list, no schema name is prefixed here.
-      sqlstring = "SELECT * FROM " & AddTableBrackets(SrcDBtype.Text, cmbSrcTables.Text) & ";"
+      ' As in the field list, the schema name is prefixed.
+      sqlstring = "SELECT * FROM " & SchemaName & "." & AddTableBrackets(SrcDBtype.Text, cmbSrcTables.Text) & ";"
       StoreDebugInfo("SUB:  " & "LoadData_SQLServer - SQL: ", sqlstring, "", "", "", "")
       OpenTable = RecordsetOpen(cnn, rs, sqlstring, 1, 0)
 
@@ -404,7 +405,7 @@ Module mdlSQLServer
         functionReturnValue = "Single"
       Case DataTypeEnum.adDouble
         functionReturnValue = "Double"
-      Case DataTypeEnum.adUnsignedBigInt
+      Case DataTypeEnum.adBigInt, DataTypeEnum.adUnsignedBigInt
         functionReturnValue = "Big Integer"
       Case DataTypeEnum.adGUID
         functionReturnValue = "Replication ID"

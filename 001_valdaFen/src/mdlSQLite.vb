@@ -34,7 +34,7 @@ Module mdlSQLite
         Dim field As Field
         Dim sFieldname As String
         Dim sSQL As String
-        Dim iCount As Short
+        Dim iCount As Integer
         Try
             If cmbSrcTables.Text = "" Then Exit Sub
             ' Tables whose names start with "MSys" are skipped, and the list and arrays are left
@@ -101,7 +101,7 @@ Module mdlSQLite
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = 0
                                             LongDateFormat = True
                                             Exit For
-                                        ElseIf Format(rs1.Fields(sFieldname).Value, 2) = rs1.Fields(sFieldname).Value Then
+                                        ElseIf FormatDateTime(CDate(rs1.Fields(sFieldname).Value), DateFormat.ShortDate) = rs1.Fields(sFieldname).Value Then
                                             TypeSQLite(UBound(TypeSQLite)) = 121
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = 0
                                             LongDateFormat = True
@@ -448,7 +448,7 @@ Module mdlSQLite
             Case DataTypeEnum.adDouble
                 Return "Double"
 
-            Case DataTypeEnum.adUnsignedBigInt
+            Case DataTypeEnum.adBigInt, DataTypeEnum.adUnsignedBigInt
                 Return "Big Integer"
 
             Case DataTypeEnum.adGUID

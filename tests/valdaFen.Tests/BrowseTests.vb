@@ -100,4 +100,39 @@ Public Class BrowseTests
         Assert.Equal(1, frm.gridData.CurrentRowIndex)
     End Sub
 
+    ''' <summary>
+    ''' A BIGINT column chosen in the source's column list shows its type as Big Integer.
+    ''' </summary>
+    <Theory>
+    <InlineData("PostgreSQL", PostgreSQLDsn)>
+    <InlineData("MariaDB", MariaDBDsn)>
+    <InlineData("MySQL", MariaDBDsn)>
+    Public Sub ABigintColumn_ShowsBigInteger(ByVal dbType As String, ByVal dsn As String)
+        ExecuteOn(dsn, "DROP TABLE IF EXISTS h2_bigs", "CREATE TABLE h2_bigs (id BIGINT)", "INSERT INTO h2_bigs VALUES (5000000000)")
+        Dim frm As frmDBConverter = StartMainForm()
+        ConnectSource(frm, dbType, dsn)
+
+        frm.cmbAccessTables.Text = "h2_bigs"
+        Assert.Equal("id", frm.lstAccessTable.Text)
+        Assert.Equal("Big Integer", frm.txtFieldTypeAccess.Text)
+    End Sub
+
+    ''' <summary>
+    ''' A MariaDB table chosen with a schema typed for the source (another database that holds a
+    ''' table of the same name): its rows are read from that schema, as its columns are.
+    ''' </summary>
+    <Fact>
+    Public Sub ATableOfTheTypedSchema_ShowsItsRows()
+        ExecuteOn(MariaDBDsn, "DROP TABLE IF EXISTS h2_rows", "CREATE TABLE h2_rows (name VARCHAR(20))", "INSERT INTO h2_rows VALUES ('fig'), ('lime')",
+                  "CREATE DATABASE IF NOT EXISTS h2_schema", "DROP TABLE IF EXISTS h2_schema.h2_rows",
+                  "CREATE TABLE h2_schema.h2_rows (name VARCHAR(20))", "INSERT INTO h2_schema.h2_rows VALUES ('kiwi')")
+        Dim frm As frmDBConverter = StartMainForm()
+        frm.txtExistingDBnameSource.Text = "h2_schema"
+        ConnectSource(frm, "MariaDB", MariaDBDsn)
+
+        frm.cmbAccessTables.Text = "h2_rows"
+        Assert.Equal("1", frm.lblRecordCountAccess.Text)
+        Assert.Equal("kiwi", RowsShown(frm.gridData).Rows(0)("name"))
+    End Sub
+
 End Class
