@@ -140,7 +140,7 @@ Friend Module mdlTransferData_Access
                             Dim PrimaryKeyColumnList As String = String.Empty
                             ' Parsing the Mysql Index Strings and extract the information of interest
                             ParseCreateIndexRemark = TypeAccessIndex(i)
-                            If Left(ParseCreateIndexRemark, 7) = "UNIQUE " Then ' First type of MySQL Index expression: CreateIndexRemark = "UNIQUE INDEX Name (column1, column2)"
+                            If Left(ParseCreateIndexRemark, 7) = "UNIQUE " Then ' First type of MySQL Index expression: CreateIndexRemark = "UNIQUE Name (column1, column2)"
                                 IsUnique = True
                                 ParseCreateIndexRemark = Mid(ParseCreateIndexRemark, 8)
                                 ' The name is the first word after "UNIQUE ". Everything after
@@ -155,8 +155,8 @@ Friend Module mdlTransferData_Access
                                 ParseCreateIndexRemark = Mid(ParseCreateIndexRemark, InStr(ParseCreateIndexRemark, " (") + 2) ' "(column)"
                             End If
 
-                            ' Special changes to RePrimaryKeys addendum
-                            If InStr(ParseCreateIndexRemark, "),") > 0 And IsUnique = True Then
+                            ' Special changes to RePrimaryKeys addendum, unique or not: "(a,b), ADD PRIMARY KEY (a,b);"
+                            If InStr(ParseCreateIndexRemark, "), ") > 0 Then
                                 ColumnList = Left(ParseCreateIndexRemark, InStr(ParseCreateIndexRemark, "),") - 1)
                                 ColumnList = Replace(ColumnList, "(", "")
                                 ParseCreateIndexRemark = Mid(ParseCreateIndexRemark, InStr(ParseCreateIndexRemark, "), ") + 3)

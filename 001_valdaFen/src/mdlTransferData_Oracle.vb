@@ -175,7 +175,8 @@ Module mdlTransferData_Oracle
 
                             ' anstelle alle Stringzeichenketten auszulesen, wir hier nur die ersten bis zum ersten Auftreten sowie allen
                             ' Zeichen von "), " erfasst und aufgelistet (Multispaltige Indexe)
-                            If InStr(iIndexText, "),") > 0 And (boolUnique = True) Then
+                            ' A key's addendum, unique or not: "(a,b), ADD PRIMARY KEY (a,b);".
+                            If InStr(iIndexText, "), ") > 0 Then
                                 strFeldnamen = Left(iIndexText, InStr(iIndexText, "),") - 1)
                                 strFeldnamen = Replace(strFeldnamen, "(", "")
                                 iIndexText = Mid(iIndexText, InStr(iIndexText, "), ") + 3)

@@ -157,6 +157,25 @@ Public Class ConvertTests
     End Sub
 
     ''' <summary>
+    ''' A plain index on SQLite's key column, which its index list gives with the key's addendum,
+    ''' simulated into MS Access, MS SQL Server and Oracle: the index names its column only.
+    ''' </summary>
+    <Theory>
+    <InlineData("MS Access", "CREATE INDEX ix_id ON [conv_sidx] (id) WITH PRIMARY;")>
+    <InlineData("MS SQL Server", "CREATE INDEX ix_id ON valdafen_test.dbo.[conv_sidx] (""id"");")>
+    <InlineData("Oracle", "CREATE INDEX ix_id ON ""conv_sidx"" (""id"");")>
+    Public Sub SimulatedCopyTable_AnIndexOnSQLitesKey_NamesItsColumn(ByVal destType As String, ByVal index As String)
+        ExecuteOn(SQLiteDsn, "DROP TABLE IF EXISTS conv_sidx", "CREATE TABLE conv_sidx (id INTEGER PRIMARY KEY, name TEXT)", "CREATE INDEX ix_conv_sidx_id ON conv_sidx (id)", "INSERT INTO conv_sidx VALUES (1, 'Anna')")
+        Dim frm As frmDBConverter = StartWithTable("SQLite", SQLiteDsn, destType, If(destType = "MS Access", "valdaFen_SQLite_new", MariaDBDsn), "conv_sidx")
+        DebugOutputOn = True
+        File.Delete(DebugOutputFile)
+        frm.chkSimulateConversion.Checked = True
+
+        Start(frm, frm.rdoDbAction_0)
+        Assert.Contains(index, File.ReadAllText(DebugOutputFile))
+    End Sub
+
+    ''' <summary>
     ''' A GUID column arrives as the GUID's text.
     ''' </summary>
     <Theory>
