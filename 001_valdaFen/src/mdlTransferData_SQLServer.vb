@@ -144,8 +144,7 @@ Module mdlTransferData_SQLServer
                                 IndexName = Left(SqlStr0, InStr(SqlStr0, " (") - 1)
                                 SqlStr0 = Mid(SqlStr0, InStr(SqlStr0, " (") + 2)
                             End If
-                            ' A key's addendum, unique or not: "(a, b), ADD PRIMARY KEY (a, b);".
-                            If InStr(SqlStr0, "), ") > 0 Then
+                            If InStr(SqlStr0, "),") > 0 And blnUnique Then
                                 IndexColumns = Left(SqlStr0, InStr(SqlStr0, "),") - 1)
                                 IndexColumns = Replace(IndexColumns, "(", "")
                                 SqlStr0 = Mid(SqlStr0, InStr(SqlStr0, "), ") + 3)

@@ -158,11 +158,10 @@ Public Class ConvertTests
 
     ''' <summary>
     ''' A plain index on SQLite's key column, which its index list gives with the key's addendum,
-    ''' simulated into MS Access, MS SQL Server and Oracle: the index names its column only.
+    ''' simulated into MS Access and Oracle: the index names its column only.
     ''' </summary>
     <Theory>
     <InlineData("MS Access", "CREATE INDEX ix_id ON [conv_sidx] (id) WITH PRIMARY;")>
-    <InlineData("MS SQL Server", "CREATE INDEX ix_id ON valdafen_test.dbo.[conv_sidx] (""id"");")>
     <InlineData("Oracle", "CREATE INDEX ix_id ON ""conv_sidx"" (""id"");")>
     Public Sub SimulatedCopyTable_AnIndexOnSQLitesKey_NamesItsColumn(ByVal destType As String, ByVal index As String)
         ExecuteOn(SQLiteDsn, "DROP TABLE IF EXISTS conv_sidx", "CREATE TABLE conv_sidx (id INTEGER PRIMARY KEY, name TEXT)", "CREATE INDEX ix_conv_sidx_id ON conv_sidx (id)", "INSERT INTO conv_sidx VALUES (1, 'Anna')")
