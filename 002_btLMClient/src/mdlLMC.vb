@@ -117,10 +117,16 @@ L0:
                 logger.WriteLog(DbgMsg, EventLogEntryType.SuccessAudit)
             End If
         Catch ex As Exception
+            ' A failure while this handler logs a failure is not handled again: StoreDebugInfo
+            ' writes through this routine, which fails the same way and would recurse without end.
+            Static Reporting As Boolean
+            If Reporting Then Exit Sub
+            Reporting = True
             Dim fullMessage As String = ex.Message & vbNewLine
             fullMessage += ex.StackTrace
             MsgBox(fullMessage, MsgBoxStyle.Critical)
             StoreDebugInfo("Source: " & ex.Source, "Message: " & ex.Message, "StackTrace: " & ex.StackTrace)
+            Reporting = False
         End Try
     End Sub
 End Module

@@ -41,6 +41,17 @@ Public Class LMClientHelpersTests
             Assert.Equal("Sub: GenLicence", lines(1))
             Assert.Equal("Infozeile 1: first", lines(2))
             Assert.Equal("Infozeile 3: third", lines(3))
+
+            ' A debug file in a missing folder: each line's failure is shown once (the timer ends
+            ' the output should the failures go on).
+            LICGEN1.DebugOutputFile = Path.Combine(log & ".missing", "debug.txt")
+            Dim stopper As New Timer With {.Interval = 5000}
+            AddHandler stopper.Tick, Sub() LICGEN1.DebugOutputOn = False
+            stopper.Start()
+            Dim boxes As List(Of String) = MessageBoxesOf(Sub() mdlLMC.StoreDebugInfo("Sub: GenLicence"))
+            stopper.Stop()
+            Assert.Equal(3, boxes.Count)
+            Assert.All(boxes, Sub(text) Assert.Contains(".missing", text))
         Finally
             LICGEN1.DebugOutputOn = False
         End Try
