@@ -20,16 +20,16 @@ Module mdlLMC
 
         Dim myINI As New INIhelper
         For SuchKeyValueAnzahl = 1 To MaxNoOfAttr
-            While (Left$(SuchKeyValue(SuchKeyValueAnzahl), 1) = "<" Or _
+            ' Each entry is read from a key built from KName plus its index, e.g. KName "Attr"
+            ' gives keys Attr1 to Attr400. The list ends at the first value that is empty or does
+            ' not start with "<", a letter, a digit or "\"; the slots after it stay empty.
+            SuchKeyValue(SuchKeyValueAnzahl) = myINI.ReadIniValue(sName, KName & SuchKeyValueAnzahl, Datei)
+            If SuchKeyValue(SuchKeyValueAnzahl) = "" OrElse Not (Left$(SuchKeyValue(SuchKeyValueAnzahl), 1) = "<" Or _
             (Asc(UCase(SuchKeyValue(SuchKeyValueAnzahl))) >= 65 And _
             Asc(UCase(SuchKeyValue(SuchKeyValueAnzahl))) <= 90) Or _
             (Asc(SuchKeyValue(SuchKeyValueAnzahl)) >= 48 And _
             Asc(SuchKeyValue(SuchKeyValueAnzahl)) <= 57) Or _
-            Asc(SuchKeyValue(SuchKeyValueAnzahl)) = 92)
-                ' Each entry is read from a key built from KName plus its index, e.g. KName "Attr"
-                ' gives keys Attr1 to Attr400.
-                SuchKeyValue(SuchKeyValueAnzahl) = myINI.ReadIniValue(sName, KName & SuchKeyValueAnzahl, Datei)
-            End While
+            Asc(SuchKeyValue(SuchKeyValueAnzahl)) = 92) Then Exit For
         Next
     End Sub
     '/////////////////////////////////////////////////////////////////////////////////////////////////////////

@@ -6,7 +6,7 @@ Imports btLMClient
 Public Class LMClientHelpersTests
 
     <Fact>
-    Public Sub PutKeyInSYSDirect_WritesAValueThatSucheKeyInSYSDirectReadsBack()
+    Public Sub PutKeyInSYSDirect_WritesValuesThatSucheKeyInSYSDirectAndSucheKeyInSYSReadBack()
         Dim ini As String = Path.GetTempFileName()
         File.Delete(ini)
         mdlLMC.PutKeyInSYSDirect("Licence", "ExecLimit", "999", ini)
@@ -21,6 +21,12 @@ Public Class LMClientHelpersTests
         mdlLMC.SucheKeyInSYSDirect("Other", "ExecLimit", values, ini)
         Assert.Equal("<Section not found!>", values(1))
         Assert.Equal(3, File.ReadAllLines(ini).Length)
+
+        ' A list KName1, KName2, … is read up to its end.
+        mdlLMC.PutKeyInSYSDirect("Tables", "Table1", "orders", ini)
+        mdlLMC.PutKeyInSYSDirect("Tables", "Table2", "2nd", ini)
+        mdlLMC.SucheKeyInSYS("Tables", "Table", values, ini)
+        Assert.Equal({"orders", "2nd", ""}, values.Skip(1).Take(3))
     End Sub
 
     <Fact>
