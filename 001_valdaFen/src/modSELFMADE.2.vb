@@ -150,11 +150,17 @@ Module modSELFMADE
                 logger.WriteLog(DbgMsg, EventLogEntryType.SuccessAudit)
             End If
         Catch ex As Exception
-            ' Logging errors are shown to the user and do not reach the caller.
+            ' Logging errors are shown to the user and do not reach the caller. A failure while
+            ' this handler reports one is not reported again: MsgBox2ScrnBox and StoreDebugInfo
+            ' write through this routine, which fails the same way and would recurse without end.
+            Static Reporting As Boolean
+            If Reporting Then Exit Sub
+            Reporting = True
             msg = ex.Message & vbCrLf
             msg &= ex.StackTrace
             MsgBox2ScrnBox(msg, MsgBoxStyle.Critical)
             StoreDebugInfo("Source: " & ex.Source, "Message: " & ex.Message, "StackTrace: " & ex.StackTrace)
+            Reporting = False
         End Try
     End Sub
 

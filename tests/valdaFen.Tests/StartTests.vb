@@ -72,4 +72,24 @@ Public Class StartTests
         Assert.Equal(Path.GetFullPath(Path.Combine(Application.StartupPath, "..", "..", "..")), GetHOMEPath())
     End Sub
 
+    <Fact>
+    Public Sub DebugOutputIntoAMissingFolder_ShowsEachLinesFailureOnce()
+        Dim debugFile As String = DebugOutputFile
+        DebugOutputFile = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString, "valdaFenDebug.txt")
+        DebugOutputOn = True
+        ' The timer ends the output should the failures go on.
+        Dim stopper As New Timer With {.Interval = 5000}
+        AddHandler stopper.Tick, Sub() DebugOutputOn = False
+        stopper.Start()
+        Try
+            Dim boxes As List(Of String) = MessageBoxesOf(Sub() StoreDebugInfo("Sub: Check4Update - Message   : ", "unreachable"))
+            Assert.Equal(4, boxes.Count)
+            Assert.All(boxes, Sub(text) Assert.Contains("valdaFenDebug.txt", text))
+        Finally
+            stopper.Stop()
+            DebugOutputOn = False
+            DebugOutputFile = debugFile
+        End Try
+    End Sub
+
 End Class
