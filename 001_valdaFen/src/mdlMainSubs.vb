@@ -17,8 +17,9 @@ Module mdlMainSubs
 		NonNull = String.Empty
 		Try
 			' Because of Or, both sides are evaluated. If g is Nothing, g.ToString throws, the
-			' error is logged, and the result stays empty.
-			If IsDBNull(g) = True Or (g = vbNullString And g.ToString.Length = 0) Then
+			' error is logged, and the result stays empty. g is compared as its text, so "" is not
+			' converted to the number, Boolean or date type of g, which throws.
+			If IsDBNull(g) = True Or (CStr(g) = vbNullString And g.ToString.Length = 0) Then
 				NonNull = ""
 			Else
 				If TypeOf g Is DateTime Then
