@@ -117,8 +117,13 @@ Module mdlMainSubs
 
 		Dim oDate As Date
 		Thread.CurrentThread.CurrentCulture = oInCulture
-		' With NoCurrentDateDefault, a time-only input gets the date 01.01.0001 instead of today.
-		oDate = Date.Parse(sDateTime, oInCulture, DateTimeStyles.NoCurrentDateDefault)
+		Try
+			' With NoCurrentDateDefault, a time-only input gets the date 01.01.0001 instead of today.
+			oDate = Date.Parse(sDateTime, oInCulture, DateTimeStyles.NoCurrentDateDefault)
+		Finally
+			' A value that is not a date throws to the caller, but the thread gets its culture back.
+			Thread.CurrentThread.CurrentCulture = oOldCulture
+		End Try
 		Thread.CurrentThread.CurrentCulture = oOutCulture
 		' The output uses the output culture's default pattern. For de-DE that is "dd.MM.yyyy
 		' HH:mm:ss".

@@ -280,4 +280,18 @@ Public Class ConvertTests
         Assert.Equal(expected, String.Join(" ", RowsOf(PostgreSQLDsn, "SELECT indexdef FROM pg_indexes WHERE tablename = 'conv_pair' ORDER BY 1")))
     End Sub
 
+    <Fact>
+    Public Sub IsValidDateExact_AValueThatIsNoDate_LeavesTheThreadsCulture()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        SourceCultureName = "en-US"
+        TargetCultureName = "de-DE"
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
+        Try
+            Assert.False(IsValidDateExact("no date"))
+            Assert.Equal("fr-FR", Threading.Thread.CurrentThread.CurrentCulture.Name)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
 End Class
