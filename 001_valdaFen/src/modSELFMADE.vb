@@ -59,9 +59,9 @@ Public Class cls_Check4Update
 
             objReader.Close()
 
-            Dim Versionsnummer As Integer = CInt(OnlineVersion.Replace(".", "").Substring(0, 4))
+            Dim Versionsnummer As New Version(OnlineVersion.Trim)
 
-            If Versionsnummer > CInt(Application.ProductVersion.Replace(".", "")) Then
+            If Versionsnummer > New Version(Application.ProductVersion) Then
                 MessageBox.Show("A new update is available for download." & Environment.NewLine & "Application version:" & Application.ProductVersion & Environment.NewLine & "Version from download portal: " & OnlineVersion, "Download update", MessageBoxButtons.OK)
                 Dim FBDSH As New FolderBrowserDialog
                 Dim result As DialogResult = FBDSH.ShowDialog()

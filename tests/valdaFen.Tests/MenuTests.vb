@@ -35,8 +35,11 @@ Public Class MenuTests
 
         Assert.StartsWith("There are currently no updates available.", MessageBoxesOf(Sub() frm.mnuCheck4Updates.PerformClick()).Single)
         Try
-            File.WriteAllText(versionFile, "3.0.1.0")
-            Assert.StartsWith("A new update is available for download.", MessageBoxesOf(Sub() frm.mnuCheck4Updates.PerformClick()).Single)
+            ' Higher versions, also with a part of two digits and with fewer than four digits.
+            For Each higher As String In {"3.0.1.0", "10.0.0.0", "3.1"}
+                File.WriteAllText(versionFile, higher)
+                Assert.StartsWith("A new update is available for download.", MessageBoxesOf(Sub() frm.mnuCheck4Updates.PerformClick()).Single)
+            Next
         Finally
             File.WriteAllText(versionFile, served)
         End Try
