@@ -229,7 +229,8 @@ Public Class ZipfileClass
 
             ElseIf LogFileExtension = ".GZ" Then
 
-                ReducedFilename = Replace(UCase(ZipFullSourceFilename), LogFileExtension, "")
+                ' The unpacked file goes into TargetFolderPath, named as the source file (upper-cased) without ".GZ".
+                ReducedFilename = Path.Combine(TargetFolderPath, Path.GetFileName(Replace(UCase(ZipFullSourceFilename), LogFileExtension, "")))
 
                 If IO.File.Exists(ReducedFilename) Then
                     IO.File.Delete(ReducedFilename)

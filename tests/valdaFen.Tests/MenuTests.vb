@@ -65,4 +65,19 @@ Public Class MenuTests
         File.Delete(zipFile)
     End Sub
 
+    <Fact>
+    Public Sub UnZipFile_fromFolder_UnpacksAGzFileIntoTheTargetFolder()
+        Dim source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)).FullName
+        Dim target As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)).FullName
+        Dim gzFile As String = Path.Combine(source, "VALDAFENDEBUG.TXT.GZ")
+        Using writer As New StreamWriter(New Compression.GZipStream(File.Create(gzFile), Compression.CompressionMode.Compress))
+            writer.Write("first line")
+        End Using
+
+        UnZipFile_fromFolder(gzFile, target, ".GZ")
+        Assert.Equal("first line", File.ReadAllText(Path.Combine(target, "VALDAFENDEBUG.TXT")))
+        Directory.Delete(source, True)
+        Directory.Delete(target, True)
+    End Sub
+
 End Class
