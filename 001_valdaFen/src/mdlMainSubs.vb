@@ -17,8 +17,9 @@ Module mdlMainSubs
 		NonNull = String.Empty
 		Try
 			' Because of Or, both sides are evaluated. If g is Nothing, g.ToString throws, the
-			' error is logged, and the result stays empty.
-			If IsDBNull(g) = True Or (g = vbNullString And g.ToString.Length = 0) Then
+			' error is logged, and the result stays empty. g is compared as its text, so "" is not
+			' converted to the number, Boolean or date type of g, which throws.
+			If IsDBNull(g) = True Or (CStr(g) = vbNullString And g.ToString.Length = 0) Then
 				NonNull = ""
 			Else
 				If TypeOf g Is DateTime Then
@@ -116,8 +117,13 @@ Module mdlMainSubs
 
 		Dim oDate As Date
 		Thread.CurrentThread.CurrentCulture = oInCulture
-		' With NoCurrentDateDefault, a time-only input gets the date 01.01.0001 instead of today.
-		oDate = Date.Parse(sDateTime, oInCulture, DateTimeStyles.NoCurrentDateDefault)
+		Try
+			' With NoCurrentDateDefault, a time-only input gets the date 01.01.0001 instead of today.
+			oDate = Date.Parse(sDateTime, oInCulture, DateTimeStyles.NoCurrentDateDefault)
+		Finally
+			' A value that is not a date throws to the caller, but the thread gets its culture back.
+			Thread.CurrentThread.CurrentCulture = oOldCulture
+		End Try
 		Thread.CurrentThread.CurrentCulture = oOutCulture
 		' The output uses the output culture's default pattern. For de-DE that is "dd.MM.yyyy
 		' HH:mm:ss".

@@ -6,7 +6,7 @@ Imports btLMClient
 Public Class LMClientHelpersTests
 
     <Fact>
-    Public Sub PutKeyInSYSDirect_WritesAValueThatSucheKeyInSYSDirectReadsBack()
+    Public Sub PutKeyInSYSDirect_WritesValuesThatSucheKeyInSYSDirectAndSucheKeyInSYSReadBack()
         Dim ini As String = Path.GetTempFileName()
         File.Delete(ini)
         mdlLMC.PutKeyInSYSDirect("Licence", "ExecLimit", "999", ini)
@@ -21,6 +21,12 @@ Public Class LMClientHelpersTests
         mdlLMC.SucheKeyInSYSDirect("Other", "ExecLimit", values, ini)
         Assert.Equal("<Section not found!>", values(1))
         Assert.Equal(3, File.ReadAllLines(ini).Length)
+
+        ' A list KName1, KName2, … is read up to its end.
+        mdlLMC.PutKeyInSYSDirect("Tables", "Table1", "orders", ini)
+        mdlLMC.PutKeyInSYSDirect("Tables", "Table2", "2nd", ini)
+        mdlLMC.SucheKeyInSYS("Tables", "Table", values, ini)
+        Assert.Equal({"orders", "2nd", ""}, values.Skip(1).Take(3))
     End Sub
 
     <Fact>
@@ -41,6 +47,17 @@ Public Class LMClientHelpersTests
             Assert.Equal("Sub: GenLicence", lines(1))
             Assert.Equal("Infozeile 1: first", lines(2))
             Assert.Equal("Infozeile 3: third", lines(3))
+
+            ' A debug file in a missing folder: each line's failure is shown once (the timer ends
+            ' the output should the failures go on).
+            LICGEN1.DebugOutputFile = Path.Combine(log & ".missing", "debug.txt")
+            Dim stopper As New Timer With {.Interval = 5000}
+            AddHandler stopper.Tick, Sub() LICGEN1.DebugOutputOn = False
+            stopper.Start()
+            Dim boxes As List(Of String) = MessageBoxesOf(Sub() mdlLMC.StoreDebugInfo("Sub: GenLicence"))
+            stopper.Stop()
+            Assert.Equal(3, boxes.Count)
+            Assert.All(boxes, Sub(text) Assert.Contains(".missing", text))
         Finally
             LICGEN1.DebugOutputOn = False
         End Try

@@ -35,8 +35,11 @@ Public Class MenuTests
 
         Assert.StartsWith("There are currently no updates available.", MessageBoxesOf(Sub() frm.mnuCheck4Updates.PerformClick()).Single)
         Try
-            File.WriteAllText(versionFile, "3.0.1.0")
-            Assert.StartsWith("A new update is available for download.", MessageBoxesOf(Sub() frm.mnuCheck4Updates.PerformClick()).Single)
+            ' Higher versions, also with a part of two digits and with fewer than four digits.
+            For Each higher As String In {"3.0.1.0", "10.0.0.0", "3.1"}
+                File.WriteAllText(versionFile, higher)
+                Assert.StartsWith("A new update is available for download.", MessageBoxesOf(Sub() frm.mnuCheck4Updates.PerformClick()).Single)
+            Next
         Finally
             File.WriteAllText(versionFile, served)
         End Try
@@ -60,6 +63,21 @@ Public Class MenuTests
             Assert.Contains("doc/valdaFen.html", zip.Entries.Select(Function(entry) entry.FullName))
         End Using
         File.Delete(zipFile)
+    End Sub
+
+    <Fact>
+    Public Sub UnZipFile_fromFolder_UnpacksAGzFileIntoTheTargetFolder()
+        Dim source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)).FullName
+        Dim target As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)).FullName
+        Dim gzFile As String = Path.Combine(source, "VALDAFENDEBUG.TXT.GZ")
+        Using writer As New StreamWriter(New Compression.GZipStream(File.Create(gzFile), Compression.CompressionMode.Compress))
+            writer.Write("first line")
+        End Using
+
+        UnZipFile_fromFolder(gzFile, target, ".GZ")
+        Assert.Equal("first line", File.ReadAllText(Path.Combine(target, "VALDAFENDEBUG.TXT")))
+        Directory.Delete(source, True)
+        Directory.Delete(target, True)
     End Sub
 
 End Class
