@@ -108,11 +108,11 @@ Public Class BrowseTests
     <InlineData("MariaDB", MariaDBDsn)>
     <InlineData("MySQL", MariaDBDsn)>
     Public Sub ABigintColumn_ShowsBigInteger(ByVal dbType As String, ByVal dsn As String)
-        ExecuteOn(dsn, "DROP TABLE IF EXISTS h2_bigs", "CREATE TABLE h2_bigs (id BIGINT)", "INSERT INTO h2_bigs VALUES (5000000000)")
+        ExecuteOn(dsn, "DROP TABLE IF EXISTS browse_bigs", "CREATE TABLE browse_bigs (id BIGINT)", "INSERT INTO browse_bigs VALUES (5000000000)")
         Dim frm As frmDBConverter = StartMainForm()
         ConnectSource(frm, dbType, dsn)
 
-        frm.cmbAccessTables.Text = "h2_bigs"
+        frm.cmbAccessTables.Text = "browse_bigs"
         Assert.Equal("id", frm.lstAccessTable.Text)
         Assert.Equal("Big Integer", frm.txtFieldTypeAccess.Text)
     End Sub
@@ -123,14 +123,14 @@ Public Class BrowseTests
     ''' </summary>
     <Fact>
     Public Sub ATableOfTheTypedSchema_ShowsItsRows()
-        ExecuteOn(MariaDBDsn, "DROP TABLE IF EXISTS h2_rows", "CREATE TABLE h2_rows (name VARCHAR(20))", "INSERT INTO h2_rows VALUES ('fig'), ('lime')",
-                  "CREATE DATABASE IF NOT EXISTS h2_schema", "DROP TABLE IF EXISTS h2_schema.h2_rows",
-                  "CREATE TABLE h2_schema.h2_rows (name VARCHAR(20))", "INSERT INTO h2_schema.h2_rows VALUES ('kiwi')")
+        ExecuteOn(MariaDBDsn, "DROP TABLE IF EXISTS browse_rows", "CREATE TABLE browse_rows (name VARCHAR(20))", "INSERT INTO browse_rows VALUES ('fig'), ('lime')",
+                  "CREATE DATABASE IF NOT EXISTS browse_schema", "DROP TABLE IF EXISTS browse_schema.browse_rows",
+                  "CREATE TABLE browse_schema.browse_rows (name VARCHAR(20))", "INSERT INTO browse_schema.browse_rows VALUES ('kiwi')")
         Dim frm As frmDBConverter = StartMainForm()
-        frm.txtExistingDBnameSource.Text = "h2_schema"
+        frm.txtExistingDBnameSource.Text = "browse_schema"
         ConnectSource(frm, "MariaDB", MariaDBDsn)
 
-        frm.cmbAccessTables.Text = "h2_rows"
+        frm.cmbAccessTables.Text = "browse_rows"
         Assert.Equal("1", frm.lblRecordCountAccess.Text)
         Assert.Equal("kiwi", RowsShown(frm.gridData).Rows(0)("name"))
     End Sub
