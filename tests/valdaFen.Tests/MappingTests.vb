@@ -114,6 +114,28 @@ Public Class MappingTests
         Assert.Equal({"1|Anna|Bonn"}, RowsOf(destDsn, "SELECT id, name, city FROM map_people"))
     End Sub
 
+    ''' <summary>
+    ''' A mapping typed with a source column in other letters than PostgreSQL hands the column back
+    ''' (NAME for name), so the last column read finds no entry: the columns found are copied.
+    ''' </summary>
+    <Theory>
+    <InlineData("MariaDB", MariaDBDsn)>
+    <InlineData("MySQL", MariaDBDsn)>
+    <InlineData("SQLite", SQLiteDsn)>
+    Public Sub ACopyWithAMappingWhoseLastColumnFindsNoEntry_CopiesTheColumnsFound(ByVal destType As String, ByVal destDsn As String)
+        Dim frm As frmDBConverter = StartConnected("PostgreSQL", PostgreSQLDsn, destType, destDsn)
+        Directory.CreateDirectory(Path.Combine(HOMEPath, "mappings"))
+        File.WriteAllLines(Path.Combine(HOMEPath, "mappings", "map_people.ini"), {"[SourceTableName]", "SourceTableName1=map_people", "[TargetTableName]", "TargetTableName1=map_target",
+                                                                                  "[Source_map_people]", "Attribute1=id", "Attribute2=NAME", "[Target_map_target]", "Attribute1=nr", "Attribute2=label"})
+        frm.cmbMappingName.Items.Add("map_people.ini")
+        frm.cmbMappingName.SelectedItem = "map_people.ini"
+        frm.cmbAccessTables.Text = "map_people"
+        frm.cmbMySQLTables.Text = "map_target"
+        frm.rdoDbAction_2.Checked = True
+        Assert.Empty(MessageBoxesOf(Sub() frm.btnStart.PerformClick()))
+        Assert.Equal({"1|"}, RowsOf(destDsn, "SELECT nr, label FROM map_target"))
+    End Sub
+
     <Fact>
     Public Sub RelationsSwitchedOn_AreMadeByClicksAndChecked_SwitchedOffNot()
         Dim frm As frmDBConverter = StartMainForm()
