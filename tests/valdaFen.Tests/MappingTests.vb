@@ -46,6 +46,17 @@ Public Class MappingTests
         frm.btnExitMappingFile.PerformClick()
     End Sub
 
+    ''' <summary>
+    ''' btnStart's action 2 (copy the content) from map_people into map_target with map_people.ini chosen.
+    ''' </summary>
+    Private Shared Sub CopyWithTheMapping(ByVal frm As frmDBConverter)
+        frm.cmbMappingName.SelectedItem = "map_people.ini"
+        frm.cmbAccessTables.Text = "map_people"
+        frm.cmbMySQLTables.Text = "map_target"
+        frm.rdoDbAction_2.Checked = True
+        Assert.Empty(MessageBoxesOf(Sub() frm.btnStart.PerformClick()))
+    End Sub
+
     <Fact>
     Public Sub AMappingBuiltFromTheDatabases_IsSavedListedShownAndReopenedToBeChanged()
         Dim frm As frmDBConverter = StartConnected("PostgreSQL", PostgreSQLDsn, "MariaDB", MariaDBDsn)
@@ -101,11 +112,7 @@ Public Class MappingTests
 
         ' btnStart's action 2 (copy the content) with the mapping chosen, then without it.
         frm.tabDBconnect.SelectedTab = frm.tabDBConverter
-        frm.cmbMappingName.SelectedItem = "map_people.ini"
-        frm.cmbAccessTables.Text = "map_people"
-        frm.cmbMySQLTables.Text = "map_target"
-        frm.rdoDbAction_2.Checked = True
-        Assert.Empty(MessageBoxesOf(Sub() frm.btnStart.PerformClick()))
+        CopyWithTheMapping(frm)
         Assert.Equal({"1|Anna"}, RowsOf(destDsn, "SELECT nr, label FROM map_target"))
 
         frm.cmbMappingName.SelectedIndex = 0
@@ -128,11 +135,7 @@ Public Class MappingTests
         File.WriteAllLines(Path.Combine(HOMEPath, "mappings", "map_people.ini"), {"[SourceTableName]", "SourceTableName1=map_people", "[TargetTableName]", "TargetTableName1=map_target",
                                                                                   "[Source_map_people]", "Attribute1=id", "Attribute2=NAME", "[Target_map_target]", "Attribute1=nr", "Attribute2=label"})
         frm.cmbMappingName.Items.Add("map_people.ini")
-        frm.cmbMappingName.SelectedItem = "map_people.ini"
-        frm.cmbAccessTables.Text = "map_people"
-        frm.cmbMySQLTables.Text = "map_target"
-        frm.rdoDbAction_2.Checked = True
-        Assert.Empty(MessageBoxesOf(Sub() frm.btnStart.PerformClick()))
+        CopyWithTheMapping(frm)
         Assert.Equal({"1|"}, RowsOf(destDsn, "SELECT nr, label FROM map_target"))
     End Sub
 
