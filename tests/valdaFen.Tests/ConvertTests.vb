@@ -43,6 +43,14 @@ Public Class ConvertTests
     End Sub
 
     ''' <summary>
+    ''' btnStart's action 3 (copy a row) on the second row of the source grid.
+    ''' </summary>
+    Private Shared Sub CopyTheSecondRow(ByVal frm As frmDBConverter)
+        frm.gridData.CurrentRowIndex = 1
+        Start(frm, frm.rdoDbAction_3)
+    End Sub
+
+    ''' <summary>
     ''' MS Access as the destination, through the second SQLite DSN typed as its database name (README).
     ''' </summary>
     Private Shared Sub ConnectMSAccessDestination(ByVal frm As frmDBConverter)
@@ -101,8 +109,7 @@ Public Class ConvertTests
         Dim frm As frmDBConverter = StartWithTable(srcType, srcDsn, destType, destDsn, "conv_text")
 
         Start(frm, frm.rdoDbAction_0)
-        frm.gridData.CurrentRowIndex = 1
-        Start(frm, frm.rdoDbAction_3)
+        CopyTheSecondRow(frm)
         Assert.Equal({"1|a, O'Neil C:\x", "2|b, Bonn's C:\y"}, RowsOf(destDsn, "SELECT id, memo FROM conv_text ORDER BY id"))
         Assert.Equal({"2"}, RowsOf(destDsn, "SELECT COUNT(*) FROM conv_text WHERE price IS NULL AND ok IS NULL AND note IS NULL"))
     End Sub
@@ -122,8 +129,7 @@ Public Class ConvertTests
         frm.chkChangeTimestamp2TextColumnFormat.Checked = True
 
         Start(frm, frm.rdoDbAction_0)
-        frm.gridData.CurrentRowIndex = 1
-        Start(frm, frm.rdoDbAction_3)
+        CopyTheSecondRow(frm)
         Assert.Equal({"1|2024-01-05 00:00:00", "2|hello"}, RowsOf(destDsn, "SELECT id, note FROM conv_stamps ORDER BY id"))
     End Sub
 
@@ -148,8 +154,7 @@ Public Class ConvertTests
 
         frm.rdoDbAction_0.Checked = True
         Dim boxes As List(Of String) = MessageBoxesOf(Sub() frm.btnStart.PerformClick())
-        frm.gridData.CurrentRowIndex = 1
-        Start(frm, frm.rdoDbAction_3)
+        CopyTheSecondRow(frm)
         Dim log As String = File.ReadAllText(DebugOutputFile)
         Assert.StartsWith("Hinweis: Ein LONGTEXT/CLOB-Feld in einem Index", boxes.Single)
         Assert.Contains(table, log)
@@ -244,8 +249,7 @@ Public Class ConvertTests
         Start(frm, frm.rdoDbAction_2)
         Assert.Equal({"apple|3|1.25|01/15/2024 13:05:00||1|red"}, RowsOf(MariaDBDsn, "SELECT * FROM conv_kinds"))
 
-        frm.gridData.CurrentRowIndex = 1
-        Start(frm, frm.rdoDbAction_3)
+        CopyTheSecondRow(frm)
         Assert.False(frm.optDataDelete.Enabled)
         Assert.Equal("pear|7|2.5|12/31/2023 23:59:59|02/01/2024 08:00:00|0|", RowsOf(MariaDBDsn, "SELECT * FROM conv_kinds WHERE qty = 7").Single)
     End Sub
