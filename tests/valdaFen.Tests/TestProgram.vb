@@ -14,6 +14,7 @@ Friend Module TestProgram
     ''' HOMEPath (kept as the last run left it with keepSettings, as on a restart) and without a Licence.INI.
     ''' </summary>
     Public Function StartMainForm(Optional ByVal keepSettings As Boolean = False) As frmDBConverter
+        ResetModules()
         Dim home As String = GetHOMEPath()
         If Not keepSettings Then File.Copy(Path.Combine(Application.StartupPath, "valdaFen.ini"), Path.Combine(home, "valdaFen.ini"), True)
         File.Delete(Path.Combine(home, "Licence.INI"))
@@ -22,6 +23,22 @@ Friend Module TestProgram
         Application.DoEvents()
         Return frm
     End Function
+
+    ''' <summary>
+    ''' Gives the modules of the program and of its licence library what a fresh start of the process
+    ''' gives them, as one test's settings (e.g. SimulateConversion from a simulated copy) stay in the
+    ''' modules of the test process: each field is emptied, then the module's initializers run again.
+    ''' </summary>
+    Private Sub ResetModules()
+        Dim programModules = {GetType(glbSUBS).Assembly, GetType(btLMClient.LICGEN1).Assembly}.SelectMany(Function(assembly) assembly.GetTypes) _
+            .Where(Function(type) type.IsDefined(GetType(CompilerServices.StandardModuleAttribute), False) AndAlso (type.Namespace = "valdaFen" OrElse type.Namespace = "btLMClient"))
+        For Each programModule As Type In programModules
+            For Each field As Reflection.FieldInfo In programModule.GetFields(Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic)
+                If Not field.IsLiteral AndAlso Not field.IsInitOnly Then field.SetValue(Nothing, If(field.FieldType.IsValueType, Activator.CreateInstance(field.FieldType), Nothing))
+            Next
+            If programModule.TypeInitializer IsNot Nothing Then programModule.TypeInitializer.Invoke(Nothing, Nothing)
+        Next
+    End Sub
 
     ''' <summary>
     ''' Closes the main window as a user does (its Closed handler saves the session and closes the
