@@ -49,7 +49,7 @@ Public Class MenuTests
     Public Sub TheNoInstallPackage_ZipsTheProgramsFilesFromHOMEPath()
         Dim frm As frmDBConverter = StartMainForm()
         ' The program's shipped files, beside the Licence.INI and valdaFen.ini of this start.
-        Dim programFolder As String = Path.Combine(HOMEPath, "..", "..", "001_valdaFen", "src")
+        Dim programFolder As String = Path.Combine(HOMEPath, "..", "..", "valdaFen")
         My.Computer.FileSystem.CopyDirectory(Path.Combine(programFolder, "doc"), Path.Combine(HOMEPath, "doc"), True)
         My.Computer.FileSystem.CopyDirectory(Path.Combine(programFolder, "images"), Path.Combine(HOMEPath, "images"), True)
         For Each name As String In {"Application Diary Book.txt", "EULA.rtf", "No_Install_Instructions.txt", "Readme.rtf"}
