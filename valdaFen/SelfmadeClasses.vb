@@ -29,16 +29,16 @@ Public Class cls_Check4Update
         Dim myWebSource As Stream
 
         Dim myReadBuffer As Byte()
-        ReDim myReadBuffer(Convert.ToInt32(100000))
+        ReDim myReadBuffer(100000)
         Dim bytesRead As Integer = myReadBuffer.Length
         Dim totBytesRead As Integer = 0
         Try
-            myWebRequest = CType(WebRequest.Create(sourceUri.ToString), HttpWebRequest)
+            myWebRequest = CType(WebRequest.Create(sourceUri), HttpWebRequest)
             myWebResponse = CType(myWebRequest.GetResponse(), HttpWebResponse)
             myWebSource = myWebResponse.GetResponseStream()
             ' Download external Version File from Site and Read in Version Number of each file
             While bytesRead > 0
-                Dim nRead As Integer = myWebSource.Read(myReadBuffer, totBytesRead, Convert.ToInt32(bytesRead))
+                Dim nRead As Integer = myWebSource.Read(myReadBuffer, totBytesRead, bytesRead)
 
                 If nRead = 0 Then
                     Exit While
@@ -47,14 +47,14 @@ Public Class cls_Check4Update
 
                 bytesRead -= nRead
             End While
-            Dim strPathAndQuery As String = Path.GetTempPath() & "version.txt"
-            Dim myWriteBuffer As New FileStream(strPathAndQuery, FileMode.Create, FileAccess.Write)
+            Dim versionFile As String = Path.GetTempPath() & "version.txt"
+            Dim myWriteBuffer As New FileStream(versionFile, FileMode.Create, FileAccess.Write)
 
             myWriteBuffer.Write(myReadBuffer, 0, totBytesRead)
             myWebSource.Close()
             myWriteBuffer.Close()
 
-            Dim objReader As New StreamReader(strPathAndQuery)
+            Dim objReader As New StreamReader(versionFile)
             Dim OnlineVersion As String = objReader.ReadToEnd()
 
             objReader.Close()
@@ -63,10 +63,10 @@ Public Class cls_Check4Update
 
             If Versionsnummer > New Version(Application.ProductVersion) Then
                 MessageBox.Show("A new update is available for download." & Environment.NewLine & "Application version:" & Application.ProductVersion & Environment.NewLine & "Version from download portal: " & OnlineVersion, "Download update", MessageBoxButtons.OK)
-                Dim FBDSH As New FolderBrowserDialog
-                Dim result As DialogResult = FBDSH.ShowDialog()
+                Dim fbd As New FolderBrowserDialog
+                Dim result As DialogResult = fbd.ShowDialog()
                 If result = DialogResult.OK Then
-                    Client.DownloadFile(Downuri, FBDSH.SelectedPath.ToString() + IO.Path.DirectorySeparatorChar + ProductFile)
+                    Client.DownloadFile(Downuri, fbd.SelectedPath + IO.Path.DirectorySeparatorChar + ProductFile)
                 End If
             Else
                 If NotifyOnNothing Then
@@ -190,20 +190,20 @@ End Class
 #Region "ZipFiles - Packaging files into a single ZIP file"
 Public Class ZipfileClass
 
-    Public Function CreateZipFromFolder(ZipFullSourceFilename As String, TargetFolderPath As String, Optimization As System.IO.Compression.CompressionLevel) As String
+    Public Function CreateZipFromFolder(SourceFolderPath As String, ZipFullTargetFilename As String, Optimization As System.IO.Compression.CompressionLevel) As String
 
         Try
 
-            If IO.File.Exists(TargetFolderPath) Then
-                IO.File.Delete(TargetFolderPath)
+            If IO.File.Exists(ZipFullTargetFilename) Then
+                IO.File.Delete(ZipFullTargetFilename)
             End If
-            System.IO.Compression.ZipFile.CreateFromDirectory(ZipFullSourceFilename, TargetFolderPath, Optimization, False)
+            System.IO.Compression.ZipFile.CreateFromDirectory(SourceFolderPath, ZipFullTargetFilename, Optimization, False)
 
         Catch ex As Exception
             Throw New Exception("ZipViaFramework45: ZipfileClass: ExtractZipToFolder: Error: " & ex.Message, ex)
         End Try
 
-        Return String.Format("Created zip file: {0} from folder {1}", ZipFullSourceFilename, TargetFolderPath)
+        Return String.Format("Created zip file: {0} from folder {1}", SourceFolderPath, ZipFullTargetFilename)
 
     End Function
 

@@ -7,11 +7,11 @@ Imports valdaFen.glbSUBS
 Public Class frmStatusReport
 
     Private Sub btnSaveReport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnSaveReport.Click
-        Dim rst As String
-        Dim fn As New OpenDialog
+        Dim fileName As String
+        Dim dialog As New OpenDialog
 
-        rst = fn.SaveFileName("", "Text Files (*.TXT)|*.TXT|All Files (*.*)|*.*")
-        If rst.Length > 0 Then File.WriteAllText(rst, txtStatus.Text)
+        fileName = dialog.SaveFileName("", "Text Files (*.TXT)|*.TXT|All Files (*.*)|*.*")
+        If fileName.Length > 0 Then File.WriteAllText(fileName, txtStatus.Text)
     End Sub
 
 	Private Sub btnOKButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOKButton.Click

@@ -8,7 +8,7 @@ Module mdl_ZipFiles
     ''' func 1 zips the whole folder; any other value zips only the matching top-level files.
     ''' Returns the archive file name without TargetFolder, even when zipping failed.
     ''' </summary>
-    Public Function BackupZIP(func As Short, ByVal SourceFolder As String, ByVal TargetFolder As String, ByVal CompressionLevel As String, Optional Excludepatern As String = "") As String
+    Public Function BackupZIP(func As Short, ByVal SourceFolder As String, ByVal TargetFolder As String, ByVal CompressionLevel As String, Optional IncludePattern As String = "") As String
         Dim TargetFile As String
 
         ' Takes the text after the last separator, so "C:\Data\Db" gives "Db". The ticks suffix
@@ -19,7 +19,7 @@ Module mdl_ZipFiles
         If func = 1 Then
             CreateZipFile_fromFolder(SourceFolder, TargetFolder, TargetFile, CompressionLevel)
         Else
-            CreateZipFile_fromFiles(SourceFolder, TargetFolder, TargetFile, CompressionLevel, Excludepatern)
+            CreateZipFile_fromFiles(SourceFolder, TargetFolder, TargetFile, CompressionLevel, IncludePattern)
         End If
 
         Return TargetFile
@@ -52,7 +52,7 @@ Module mdl_ZipFiles
 
         End Try
     End Sub
-    Private Sub CreateZipFile_fromFiles(ByVal SourceFolder As String, ByVal TargetFolder As String, ByVal TargetFile As String, ByVal CompressionLevel As String, Excludepatern As String)
+    Private Sub CreateZipFile_fromFiles(ByVal SourceFolder As String, ByVal TargetFolder As String, ByVal TargetFile As String, ByVal CompressionLevel As String, IncludePattern As String)
         Dim result As String = String.Empty
         Dim cLevel As IO.Compression.CompressionLevel
 
@@ -76,7 +76,7 @@ Module mdl_ZipFiles
                 For Each item As String In myFiles
                     ' A file is added only when its full path contains the pattern. Text that
                     ' appears in the folder path therefore matches every file.
-                    If InStr(item, Excludepatern) > 0 Then
+                    If InStr(item, IncludePattern) > 0 Then
                         ' Entries use the bare file name, so the archive has no folders.
                         sItem = Mid(item, InStrRev(item, Path.DirectorySeparatorChar) + 1)
                         ziparchive.CreateEntryFromFile(item, sItem, cLevel) 'This will add files to the zip archive
