@@ -32,7 +32,7 @@ Partial Public Class frmDBConverter
         FillDriverLists()
         cmbCultureDBtypeSource.Items.AddRange(DatabaseTypes)
         cmbCultureDBtypeTarget.Items.AddRange(DatabaseTypes)
-        LoadCutureSettings()
+        LoadCultureSettings()
 
         FillMappingNames()
 

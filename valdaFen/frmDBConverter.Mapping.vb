@@ -65,7 +65,7 @@ Partial Public Class frmDBConverter
     ''' </summary>
     Private Function MappingList(ByVal section As String, ByVal key As String) As String()
         SucheKeyInSYS(section, key, SuchKeyValue, MappingFile(cmbMappingNameGraphically.Text))
-        Return SuchKeyValue.Skip(1).TakeWhile(Function(value) value.Length > 0 AndAlso value <> "<Section not found!>").ToArray
+        Return SuchKeyValue.Skip(1).TakeWhile(Function(value) value.Length > 0 AndAlso value <> btINIhelper.INIhelper.SectionNotFound).ToArray
     End Function
 
     ''' <summary>

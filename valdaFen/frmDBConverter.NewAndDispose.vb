@@ -1,12 +1,11 @@
 Partial Public Class frmDBConverter
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
-
     Private rst As New ADODB.Recordset
     Private rstMySQL As New ADODB.Recordset
     Private rs As New Resizer
     Private correlations As New List(Of Tuple(Of Integer, Integer))
+    ' Diese Variable hält den obersten Index während der Scroll-Überwachung
     Private lastTopIndex1 As Integer = -1
     Private lastTopIndex2 As Integer = -1
 

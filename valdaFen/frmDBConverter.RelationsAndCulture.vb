@@ -8,8 +8,6 @@ Imports System.Globalization
 Partial Public Class frmDBConverter
     Inherits System.Windows.Forms.Form
 
-    ' Diese Variable hält den obersten Index während der Scroll-Überwachung
-
     Private Sub btnAZsort_SourceAttribute_Click(sender As Object, e As EventArgs) Handles btnAZsort_SourceAttribute.Click, btnAZsort_TargetAttribute.Click
 
         ' Tag "Source" selects the source list; any other tag acts on the target list.
@@ -313,11 +311,11 @@ Partial Public Class frmDBConverter
 
     End Sub
 
-    Private Sub cmbCultureNameInput_DropDown(sender As Object, e As EventArgs) Handles cmbCultureNameSource.DropDown
+    Private Sub cmbCultureNameSource_DropDown(sender As Object, e As EventArgs) Handles cmbCultureNameSource.DropDown
         ExpandComboBox(sender)
     End Sub
 
-    Private Sub cmbCultureNameOutput_DropDown(sender As Object, e As EventArgs) Handles cmbCultureNameTarget.DropDown
+    Private Sub cmbCultureNameTarget_DropDown(sender As Object, e As EventArgs) Handles cmbCultureNameTarget.DropDown
         ExpandComboBox(sender)
     End Sub
 
@@ -333,7 +331,7 @@ Partial Public Class frmDBConverter
         Dim g As Graphics = senderComboBox.CreateGraphics()
         Dim font As Font = senderComboBox.Font
 
-        For Each item As String In DirectCast(sender, ComboBox).Items
+        For Each item As String In senderComboBox.Items
             ' CInt rounds the measured width, so 120.6 becomes 121.
             Dim itemWidth As Integer = CInt((g.MeasureString(item, font).Width))
             If width < itemWidth Then
@@ -389,7 +387,7 @@ Partial Public Class frmDBConverter
 
     End Sub
 
-    Public Sub LoadCutureSettings()
+    Public Sub LoadCultureSettings()
 
         Dim tmpArray(0) As String
         Dim suchPath, suchKEY As String
@@ -402,7 +400,6 @@ Partial Public Class frmDBConverter
             cmbCultureNameTarget.Items.Add(tmpArray(i))
         Next
         ' Retrieve data saved from last run into ComboBox
-        suchPath = String.Empty
         suchPath = "RestoreLastSession"
 
         suchKEY = "SourceCultureName"
@@ -439,11 +436,9 @@ Partial Public Class frmDBConverter
             suchKey = "SourceCultureName"
             SucheKeyInSYSDirect(suchPath, suchKey, glbSUBS.SuchKeyValue, glbSUBS.INIfile)
             cmbCultureNameSource.Text = glbSUBS.SuchKeyValue(1)
-            ' The variable names are swapped here, but suchKey is passed first, so the section is
-            ' still "DateTimeFormat_Generic" and the key is "SourceDateTimeFormat".
-            suchKey = "DateTimeFormat_Generic"
-            suchPath = "SourceDateTimeFormat"
-            SucheKeyInSYSDirect(suchKey, suchPath, glbSUBS.SuchKeyValue, glbSUBS.INIfile)
+            suchPath = "DateTimeFormat_Generic"
+            suchKey = "SourceDateTimeFormat"
+            SucheKeyInSYSDirect(suchPath, suchKey, glbSUBS.SuchKeyValue, glbSUBS.INIfile)
             txtCultureDateFormatSource.Text = glbSUBS.SuchKeyValue(1)
 
             suchPath = "DateTimeFormat_Generic"
@@ -456,20 +451,18 @@ Partial Public Class frmDBConverter
             ' Empty DB type
             cmbCultureDBtypeTarget.Text = String.Empty
             ' Load generic settings
-            suchKey = "DateTimeFormat_Generic"
-            ' Swapped names again: the section passed is "DateTimeFormat_Generic" and the key is
-            ' "TargetCultureName".
-            suchPath = "TargetCultureName"
-            SucheKeyInSYSDirect(suchKey, suchPath, glbSUBS.SuchKeyValue, glbSUBS.INIfile)
+            suchPath = "DateTimeFormat_Generic"
+            suchKey = "TargetCultureName"
+            SucheKeyInSYSDirect(suchPath, suchKey, glbSUBS.SuchKeyValue, glbSUBS.INIfile)
             cmbCultureNameTarget.Text = glbSUBS.SuchKeyValue(1)
             suchPath = "DateTimeFormat_Generic"
             suchKey = "TargetDateTimeFormat"
             SucheKeyInSYSDirect(suchPath, suchKey, glbSUBS.SuchKeyValue, glbSUBS.INIfile)
             txtCultureDateFormatTarget.Text = glbSUBS.SuchKeyValue(1)
 
-            suchKey = "DateTimeFormat_Generic"
-            suchPath = "TargetDateTimeFormatFix"
-            SucheKeyInSYSDirect(suchKey, suchPath, glbSUBS.SuchKeyValue, glbSUBS.INIfile)
+            suchPath = "DateTimeFormat_Generic"
+            suchKey = "TargetDateTimeFormatFix"
+            SucheKeyInSYSDirect(suchPath, suchKey, glbSUBS.SuchKeyValue, glbSUBS.INIfile)
             chkFixDTformatTarget.Checked = glbSUBS.SuchKeyValue(1)
         Else
             ' enable dbtype selection
@@ -482,7 +475,7 @@ Partial Public Class frmDBConverter
     End Sub
 
     ''' <summary>
-    ''' Key names must match those read in RestoreLastSessionData and LoadCutureSettings. Booleans
+    ''' Key names must match those read in RestoreLastSessionData and LoadCultureSettings. Booleans
     ''' are written as "True" or "False" so they convert back on restore.
     ''' </summary>
     Public Sub SaveLastSessionData()
@@ -510,10 +503,6 @@ Partial Public Class frmDBConverter
 
     Public Sub RestoreLastSessionData()
         ' Retrieve data saved from last run into ComboBox
-        Dim suchPath As String
-
-        suchPath = "RestoreLastSession"
-
         ' retrieve Source
         SucheKeyInSYSDirect("RestoreLastSession", "SourceDBtype", glbSUBS.SuchKeyValue, glbSUBS.INIfile)
         cmbCultureDBtypeSource.Text = glbSUBS.SuchKeyValue(1)

@@ -22,7 +22,7 @@ Partial Public Class frmDBConverter
     Private DatabaseProvider As String
     Private NewDatabaseVersion As String
     ''' <summary>
-    ''' ds and rs start as Nothing and must be assigned before their first use.
+    ''' ds starts as Nothing and must be assigned before its first use.
     ''' </summary>
     Private ds As DataSet
     Private InitialLanguage As String
