@@ -56,10 +56,6 @@ Module glbSUBS
 	Public WorkFromSrcSide As Boolean
 	Public WorkFromDestSide As Boolean
 
-	''' <summary>
-	''' SuchKeyValue and SuchKeyValueTxt are sized with the literal 400, not this constant, so
-	''' change them together.
-	''' </summary>
 	Public Const MaxNoOfAttr As Short = 400 ' max no of attributes in tables 
 	Public Const MaxNoOfTbl As Short = 150
 
@@ -85,10 +81,10 @@ Module glbSUBS
 	Public IniMappingFilesName As String
 	Public SuchKey As String
 	''' <summary>
-	''' An upper bound of 400 gives 401 elements per array (indexes 0 to 400), one more than
-	''' MaxNoOfAttr. Both arrays are String.
+	''' An upper bound of MaxNoOfAttr gives 401 elements per array (indexes 0 to 400). Both arrays
+	''' are String.
 	''' </summary>
-	Public SuchKeyValue(400), SuchKeyValueTxt(400) As String     ' max no of attributes in tables 
+	Public SuchKeyValue(MaxNoOfAttr), SuchKeyValueTxt(MaxNoOfAttr) As String     ' max no of attributes in tables 
 	Public SuchLaenge As Short
 
 	Public SimulateConversion As Boolean        ' simulate all action steps, not only first 100 lines

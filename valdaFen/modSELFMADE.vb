@@ -99,35 +99,25 @@ Module modSELFMADE
         'ermittelt das (alternative) Basisverzeichnis für die Anwendung
         'preconditions: /BIN muss im App.Path enthalten sein
 
-        Dim HomePath As String = String.Empty
-
         ' "\BIN" is searched in the upper-cased startup path, so "\bin" also matches, but the path
         ' is cut from Application.StartupPath and keeps its case. Only the first "\BIN" counts:
         ' "C:\Prog\bin\Release" gives "C:\Prog". Without it, InStr gives 0, the length is -1 and
         ' Left throws.
-        HomePath = Left(Application.StartupPath, InStr(GetStartupPath(), Path.DirectorySeparatorChar & "BIN") - 1)
-
-        Return HomePath
+        Return Left(Application.StartupPath, InStr(GetStartupPath(), Path.DirectorySeparatorChar & "BIN") - 1)
     End Function
 
     Public Function GetAppDataPath() As String
 
         'ermittelt das (alternative) Basisverzeichnis für AppDaten
 
-        Dim AppDataPath As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & Path.DirectorySeparatorChar & Application.ProductName
-
-        Return AppDataPath
+        Return Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & Path.DirectorySeparatorChar & Application.ProductName
     End Function
 
     Public Function GetStartupPath() As String
 
         'ermittelt das Basisverzeichnis "Startup" für die Anwendung
 
-        Dim StartupPath As String = String.Empty
-
-        StartupPath = UCase(Application.StartupPath)
-
-        Return StartupPath
+        Return UCase(Application.StartupPath)
 
     End Function
 
@@ -228,11 +218,10 @@ StoreDebugInfo_Error:
         'preconditions: none
         'postconditions: message output
 
-        Dim Result As MsgBoxResult
         Dim DEB_Wohin As String
 
         ' The box is modal, so the log lines are only written after the user closes it.
-        Result = MsgBox(Message, Style)
+        MsgBox(Message, Style)
 
         DEB_Wohin = "======================== Start Message Output - " & Now.ToLongDateString() & " - " & Now.ToLongTimeString() & "=========================="
 
@@ -297,8 +286,8 @@ StoreDebugInfo_Error:
 
         SuchKeyValueAnzahl = 1
         ' This uses the module field as counter, so it is 401 afterwards. The array needs an upper
-        ' bound of at least 400. Index 0 is never touched and only slot 1 gets a value.
-        For SuchKeyValueAnzahl = 1 To 400
+        ' bound of at least MaxNoOfAttr. Index 0 is never touched and only slot 1 gets a value.
+        For SuchKeyValueAnzahl = 1 To MaxNoOfAttr
             SuchKeyValue(SuchKeyValueAnzahl) = ""
         Next SuchKeyValueAnzahl
 
@@ -317,7 +306,7 @@ StoreDebugInfo_Error:
         'preconditions: Name des Unterschlüssels (Unterschlüssel sind identisch zu den Klassen-Namen)
 
         SuchKeyValueAnzahl = 1
-        For SuchKeyValueAnzahl = 1 To 400
+        For SuchKeyValueAnzahl = 1 To MaxNoOfAttr
             SuchKeyValue(SuchKeyValueAnzahl) = ""
         Next SuchKeyValueAnzahl
 
@@ -326,7 +315,7 @@ StoreDebugInfo_Error:
         SuchKeyValueAnzahl = 1
         ' Reads KName1 to KName400, e.g. "Tab1" to "Tab400". Afterwards SuchKeyValueAnzahl is 401,
         ' not the number of keys found.
-        For SuchKeyValueAnzahl = 1 To 400
+        For SuchKeyValueAnzahl = 1 To MaxNoOfAttr
             SuchKeyValue(SuchKeyValueAnzahl) = inihlp.ReadIniValue(sName, KName & SuchKeyValueAnzahl, Datei)
         Next SuchKeyValueAnzahl
 
@@ -375,11 +364,9 @@ StoreDebugInfo_Error:
             AppPfad = AppDataPath & AppPfad
         End If
 
-        Dim retVal As String = AppPfad
-
         StoreDebugInfo("Function:  RemoveAppPath - ", "App path: " & AppPfad)
 
-        Return retVal
+        Return AppPfad
 
     End Function
 
@@ -426,9 +413,7 @@ StoreDebugInfo_Error:
         Dim keyPath As String = "Software"
         Dim subKey As String = "dorvito technology\btDatabase Converter"
         Dim valueName As String = "Version"
-        Dim retValue As String = rh.readValue(wertArt, keyPath, subKey, valueName)
-
-        Return retValue
+        Return rh.readValue(wertArt, keyPath, subKey, valueName)
     End Function
 
 End Module

@@ -31,8 +31,6 @@ Namespace My
             Get
                 
 #If _MyType = "WindowsForms" Then
-
-#If _MyType = "WindowsForms" Then
                If Not addedHandler Then
                     SyncLock addedHandlerLockObject
                         If Not addedHandler Then
@@ -41,7 +39,6 @@ Namespace My
                         End If
                     End SyncLock
                 End If
-#End If
 #End If
                 Return defaultInstance
             End Get
