@@ -30,7 +30,7 @@ Module mdlMariaDB
             For i = lstSrcTable.Items.Count - 1 To 0 Step -1
                lstSrcTable.Items.RemoveAt(i)
             Next
-            Dim FoundANumber As Boolean
+            Dim found As Boolean
             Dim FieldName As String
             rs1 = New ADODB.Recordset
             rs1.ActiveConnection = cnn
@@ -61,10 +61,10 @@ Module mdlMariaDB
                      TypeMariaDB(UBound(TypeMariaDB)) = oField.Type
                      TypeMariaDBLength(UBound(TypeMariaDBLength)) = oField.DefinedSize
                   Else
-                     FoundANumber = False
+                     found = False
                      rs1.MoveFirst()
                      ' The scan stops at the first non-null value. If every row is null,
-                     ' FoundANumber stays False and the auto-number check below decides the type.
+                     ' found stays False and the auto-number check below decides the type.
                      For i = 1 To rs1.RecordCount
                         If rs1.EOF Then Exit For
 
@@ -77,38 +77,38 @@ Module mdlMariaDB
                            If FormatDateTime(CDate((rs1.Fields(FieldName).Value)), DateFormat.LongTime) = rs1.Fields(FieldName).Value Then
                               TypeMariaDB(UBound(TypeMariaDB)) = 123     'Long Time
                               TypeMariaDBLength(UBound(TypeMariaDBLength)) = 0
-                              FoundANumber = True
+                              found = True
                               Exit For
                            ElseIf FormatDateTime(CDate((rs1.Fields(FieldName).Value)), DateFormat.GeneralDate) = rs1.Fields(FieldName).Value Then
                               TypeMariaDB(UBound(TypeMariaDB)) = 122     'General Date
                               TypeMariaDBLength(UBound(TypeMariaDBLength)) = 0
-                              FoundANumber = True
+                              found = True
                               Exit For
                            ElseIf FormatDateTime(CDate(rs1.Fields(FieldName).Value), DateFormat.ShortDate) = rs1.Fields(FieldName).Value Then
                               TypeMariaDB(UBound(TypeMariaDB)) = 121     'Short Date
                               TypeMariaDBLength(UBound(TypeMariaDBLength)) = 0
-                              FoundANumber = True
+                              found = True
                               Exit For
                            ElseIf FormatDateTime(CDate((rs1.Fields(FieldName).Value)), DateFormat.LongDate) = rs1.Fields(FieldName).Value Then
                               TypeMariaDB(UBound(TypeMariaDB)) = 124     'Long Date
                               TypeMariaDBLength(UBound(TypeMariaDBLength)) = 0
-                              FoundANumber = True
+                              found = True
                               Exit For
                            ElseIf FormatDateTime(CDate((rs1.Fields(FieldName).Value)), DateFormat.ShortTime) = rs1.Fields(FieldName).Value Then
                               TypeMariaDB(UBound(TypeMariaDB)) = 125     'Short Time
                               TypeMariaDBLength(UBound(TypeMariaDBLength)) = 0
-                              FoundANumber = True
+                              found = True
                               Exit For
                            Else
                               TypeMariaDB(UBound(TypeMariaDB)) = oField.Type
                               TypeMariaDBLength(UBound(TypeMariaDBLength)) = oField.DefinedSize
-                              FoundANumber = True
+                              found = True
                               Exit For
                            End If
                         End If
                      Next
                   End If
-                  If FoundANumber = False Then
+                  If found = False Then
                      ' 900 marks an auto-increment column. FieldTypeName_MariaDB reports it as
                      ' "Long Integer", the same as adInteger.
                      If Check4AutoNumberColType_MariaDB(cnn, SchemaName, cmbSrcTables.Text, FieldName) Then

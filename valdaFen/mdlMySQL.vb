@@ -27,7 +27,7 @@ Module mdlMySQL
     ''' per column. Slot 0 of each array is left empty, so column k of the result lands at index k.
     ''' </summary>
     Public Sub MakeFieldList_MySQL(ByRef cnn As Connection, ByVal cmbSrcDBtype As ComboBox, ByVal cmbSrcTables As ComboBox, ByVal lstSrcTable As ListBox, ByRef TypeMySQL() As String, ByRef TypeMySQLLength() As Integer, ByRef TypeMySQLNullable() As String, ByVal SchemaName As String)
-        Dim NoRecords As Boolean
+        Dim found As Boolean
         Dim n As Integer
         Dim FieldName As String
         Dim SQL As String
@@ -75,12 +75,12 @@ Module mdlMySQL
                                 TypeMySQL(UBound(TypeMySQL)) = fld.Type
                                 TypeMySQLLength(UBound(TypeMySQLLength)) = CInt(CStr(fld.DefinedSize))
                             Else
-                                NoRecords = False
+                                found = False
                                 ' Rewinds before each date column. An earlier date column's scan
                                 ' may have moved the cursor, and every date column is judged from
                                 ' the first row on.
                                 rs1.MoveFirst()
-                                ' If RecordCount is -1, the body never runs. NoRecords then stays
+                                ' If RecordCount is -1, the body never runs. found then stays
                                 ' False and the column goes to the auto-increment check below.
                                 For n = 1 To rs1.RecordCount
                                     If rs1.EOF Then Exit For
@@ -97,39 +97,39 @@ Module mdlMySQL
                                             ' always 0.
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(123)
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = 0
-                                            NoRecords = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(FieldName).Value), DateFormat.GeneralDate) = rs1.Fields(FieldName).Value Then
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(122)
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = 0
-                                            NoRecords = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(FieldName).Value), DateFormat.ShortDate) = rs1.Fields(FieldName).Value Then
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(121)
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = 0
-                                            NoRecords = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(FieldName).Value), DateFormat.LongDate) = rs1.Fields(FieldName).Value Then
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(124)
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = 0
-                                            NoRecords = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(FieldName).Value), DateFormat.ShortTime) = rs1.Fields(FieldName).Value Then
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(125)
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = 0
-                                            NoRecords = True
+                                            found = True
                                             Exit For
                                         Else
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(fld.Type)
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = CInt(CStr(fld.DefinedSize))
-                                            NoRecords = True
+                                            found = True
                                             Exit For
                                         End If
                                     End If
                                 Next n
                             End If
                             '
-                            If NoRecords = False Then
+                            If found = False Then
                                 If Check4AutoNumberColType_MySQL(cnn, SchemaName, cmbSrcTables.Text, FieldName) Then
                                     ' 900 marks an auto-increment column. FieldTypeName_MySQL
                                     ' names it the same as type 3.

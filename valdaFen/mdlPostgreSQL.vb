@@ -29,7 +29,7 @@ Module mdlPostgreSQL
                                         ByVal SchemaName As String)
         Dim sFld As String = String.Empty
         Dim sSql As String
-        Dim bFirst As Boolean
+        Dim found As Boolean
         Try
             If cmbSrcTables.Text = "" Then Exit Sub
             ' Table names beginning with MSys are skipped, and the column list keeps its previous
@@ -79,7 +79,7 @@ Module mdlPostgreSQL
                                 TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(fld.Type)
                                 TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = CStr(fld.DefinedSize)
                             Else
-                                bFirst = False
+                                found = False
                                 ' Each date column rescans from the first row, since an earlier
                                 ' column's scan leaves the cursor wherever it stopped.
                                 rs1.MoveFirst()
@@ -93,34 +93,34 @@ Module mdlPostgreSQL
                                     ElseIf FormatDateTime(CDate(rs1.Fields(sFld).Value), DateFormat.LongTime) = rs1.Fields(sFld).Value Then
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(123)
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = 0
-                                        bFirst = True
+                                        found = True
                                         Exit For
                                     ElseIf FormatDateTime(CDate(rs1.Fields(sFld).Value), DateFormat.GeneralDate) = rs1.Fields(sFld).Value Then
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(122)
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = 0
-                                        bFirst = True
+                                        found = True
                                         Exit For
                                     ElseIf FormatDateTime(CDate(rs1.Fields(sFld).Value), DateFormat.ShortDate) = rs1.Fields(sFld).Value Then
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(121)
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = 0
-                                        bFirst = True
+                                        found = True
                                         Exit For
                                     ElseIf FormatDateTime(CDate(rs1.Fields(sFld).Value), DateFormat.LongDate) = rs1.Fields(sFld).Value Then
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(124)
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = 0
-                                        bFirst = True
+                                        found = True
                                         Exit For
                                     ElseIf FormatDateTime(CDate(rs1.Fields(sFld).Value), DateFormat.ShortTime) = rs1.Fields(sFld).Value Then
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(125)
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = 0
-                                        bFirst = True
+                                        found = True
                                         Exit For
                                     Else
                                         ' A non-null value matching no format keeps the ADO type
-                                        ' and size. bFirst then skips the identity check below.
+                                        ' and size. found then skips the identity check below.
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(fld.Type)
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = CStr(fld.DefinedSize)
-                                        bFirst = True
+                                        found = True
                                         Exit For
                                     End If
                                 Next i2
@@ -128,7 +128,7 @@ Module mdlPostgreSQL
 
                             ' Reached when the table has no rows or the column holds only nulls.
                             ' The column is then handled like a non-date one.
-                            If Not bFirst Then
+                            If Not found Then
                                 If Check4AutoNumberColType_PostgreSQL(cnn, cmbSrcTables.Text, sFld) Then
                                     ' 900 marks an identity column. FieldTypeName_PostgreSQL names
                                     ' it like type 3.

@@ -30,7 +30,7 @@ Module mdlSQLite
                                     ByRef TypeSQLiteLength As Integer(),
                                     ByRef TypeSQLiteNullable As String(),
                                     ByVal SchemaName As String)
-        Dim LongDateFormat As Boolean
+        Dim found As Boolean
         Dim field As Field
         Dim sFieldname As String
         Dim sSQL As String
@@ -78,7 +78,7 @@ Module mdlSQLite
                                 TypeSQLite(UBound(TypeSQLite)) = field.Type
                                 TypeSQLiteLength(UBound(TypeSQLiteLength)) = field.DefinedSize
                             Else
-                                LongDateFormat = False
+                                found = False
                                 ' All columns share one cursor; rewinding lets every date column
                                 ' scan from the first row.
                                 rs1.MoveFirst()
@@ -94,32 +94,32 @@ Module mdlSQLite
                                         If FormatDateTime(CDate(rs1.Fields(sFieldname).Value), DateFormat.LongTime) = rs1.Fields(sFieldname).Value Then
                                             TypeSQLite(UBound(TypeSQLite)) = 123
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = 0
-                                            LongDateFormat = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(sFieldname).Value), DateFormat.GeneralDate) = rs1.Fields(sFieldname).Value Then
                                             TypeSQLite(UBound(TypeSQLite)) = 122
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = 0
-                                            LongDateFormat = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(sFieldname).Value), DateFormat.ShortDate) = rs1.Fields(sFieldname).Value Then
                                             TypeSQLite(UBound(TypeSQLite)) = 121
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = 0
-                                            LongDateFormat = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(sFieldname).Value), DateFormat.LongDate) = rs1.Fields(sFieldname).Value Then
                                             TypeSQLite(UBound(TypeSQLite)) = 124
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = 0
-                                            LongDateFormat = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(sFieldname).Value), DateFormat.ShortTime) = rs1.Fields(sFieldname).Value Then
                                             TypeSQLite(UBound(TypeSQLite)) = 125
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = 0
-                                            LongDateFormat = True
+                                            found = True
                                             Exit For
                                         Else
                                             TypeSQLite(UBound(TypeSQLite)) = field.Type
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = field.DefinedSize
-                                            LongDateFormat = True
+                                            found = True
                                             Exit For
                                         End If
                                     End If
@@ -129,7 +129,7 @@ Module mdlSQLite
 
                             ' Reached when no row decided the format, such as when every value is
                             ' null; the column is then treated like any other.
-                            If Not (LongDateFormat) Then
+                            If Not (found) Then
                                 If Check4AutoNumberColType_SQLite(cnn, cmbSrcTables.Text, sFieldname) Then
                                     ' 900 marks an auto-number column; FieldTypeName_SQLite
                                     ' reports it as Long Integer.
