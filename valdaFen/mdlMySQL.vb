@@ -262,7 +262,7 @@ Module mdlMySQL
     End Sub
 
     Public Sub LoadData_MySQL(ByRef cnn As Connection, ByVal cmbSrcDBtype As ComboBox, ByVal cmbSrcTables As ComboBox, ByVal lstSrcTable As ListBox, ByRef lblRecordCount As Label, ByRef lblColumn As Label, ByRef gridData As System.Windows.Forms.DataGrid, ByRef FileName As Object, ByVal SchemaName As String)
-        Dim cls As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
+        Dim oFormLanguage As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
         Dim SQL As String
         Dim rstemp As New ADODB.Recordset
         Dim Result As Boolean = False
@@ -275,7 +275,7 @@ Module mdlMySQL
             Result = RecordsetOpen(cnn, rstemp, SQL, 1, 0)
             '
             If SimulateConversion Then
-                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cls.CultureInfo)
+                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", oFormLanguage.CultureInfo)
                 StoreDebugInfo("SUB:  LoadData_MySQL - Message   : ", msg & SQL, "", "", "", "")
             End If
             '
@@ -305,7 +305,7 @@ Module mdlMySQL
                 gridData.Text = "..." & Right(FileName, 20)
             End If
         Catch ex As Exception
-            msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message19", cls.CultureInfo)
+            msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message19", oFormLanguage.CultureInfo)
             StoreDebugInfo("SUB:  LoadData_MySQL - Message   : ", msg, "", "", "", "")
             StoreDebugInfo("SUB:  LoadData_MySQL - Message   : ", ex.Message, "", "", "", "")
             If ShowErrorMsgboxes Then MsgBox(msg & ex.Message, vbCritical)

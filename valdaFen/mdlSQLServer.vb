@@ -272,7 +272,7 @@ Module mdlSQLServer
                                 ByVal SchemaName As String)
     '
     'Loading Local Settings Back
-    Dim msgLS As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
+    Dim oFormLanguage As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
 
     Dim sqlstring As String
     Dim rs As New Recordset
@@ -287,7 +287,7 @@ Module mdlSQLServer
       OpenTable = RecordsetOpen(cnn, rs, sqlstring, 1, 0)
 
       If SimulateConversion Then
-        msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", msgLS.CultureInfo)
+        msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", oFormLanguage.CultureInfo)
         StoreDebugInfo("SUB:  " & "LoadData_SQLServer - Message   : ", msg & sqlstring, "", "", "", "")
       End If
 
@@ -322,7 +322,7 @@ Module mdlSQLServer
       End If
 
     Catch ex As Exception
-      msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message19", msgLS.CultureInfo) 'Can´t read Table
+      msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message19", oFormLanguage.CultureInfo) 'Can´t read Table
       StoreDebugInfo("SUB:  " & "LoadData_SQLServer - Message   : ", msg, "", "", "", "")
       StoreDebugInfo("SUB:  " & "LoadData_SQLServer - Message   : ", ex.Message, "", "", "", "")
       If ShowErrorMsgboxes Then MsgBox(msg & ex.Message, MsgBoxStyle.Critical)

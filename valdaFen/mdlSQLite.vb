@@ -318,7 +318,7 @@ Module mdlSQLite
                                ByRef gridData As Windows.Forms.DataGrid,
                                ByRef FileName As Object,
                                ByVal SchemaName As String)
-        Dim cci As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, System.Globalization.cls_CultureInfoDisplayItem)
+        Dim oFormLanguage As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, System.Globalization.cls_CultureInfoDisplayItem)
 
         Dim Table As DataTable
         Dim i As Short
@@ -335,7 +335,7 @@ Module mdlSQLite
             bRecordsetOpen = RecordsetOpen(cnn, rs, sSQL, 1, 0)
             ' In simulation mode the message and SQL are logged, but the data is still loaded.
             If SimulateConversion Then
-                msg = System.Globalization.cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cci.CultureInfo)
+                msg = System.Globalization.cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", oFormLanguage.CultureInfo)
                 StoreDebugInfo("SUB:  LoadData_SQLite - Message   : ", msg & sSQL)
             End If
             If bRecordsetOpen Then
@@ -364,7 +364,7 @@ Module mdlSQLite
             End If
 
         Catch ex As Exception
-            msg = System.Globalization.cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message19", cci.CultureInfo)
+            msg = System.Globalization.cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message19", oFormLanguage.CultureInfo)
             StoreDebugInfo("SUB:  LoadData_SQLite - Message   : ", msg)
             StoreDebugInfo("SUB:  LoadData_SQLite - Message   : ", ex.Message)
             If ShowErrorMsgboxes Then MsgBox(msg & ex.Message, MsgBoxStyle.Critical)
