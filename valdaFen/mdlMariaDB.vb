@@ -186,17 +186,17 @@ Module mdlMariaDB
                      ' stays on the last of them. PRIMARY names no other index, so the table does.
                      TypeMariaDBIndex(UBound(TypeMariaDBIndex)) = "UNIQUE PK_" & cmbSrcTables.Text & " ("
 
-                     Dim strTemp1 As String = String.Empty
+                     Dim PrimColumnList As String = String.Empty
 
                      Do
-                        strTemp1 &= rs1.Fields("Column_name").Value & ","
+                        PrimColumnList &= rs1.Fields("Column_name").Value & ","
                         rs1.MoveNext()
                      Loop Until rs1.EOF OrElse rs1.Fields("Key_name").Value <> "PRIMARY"
                      rs1.MovePrevious()
 
-                     strTemp1 = Left(strTemp1, (strTemp1.Length - 1))
+                     PrimColumnList = Left(PrimColumnList, (PrimColumnList.Length - 1))
 
-                     TypeMariaDBIndex(UBound(TypeMariaDBIndex)) &= (strTemp1 & "), ADD PRIMARY KEY (" & strTemp1)
+                     TypeMariaDBIndex(UBound(TypeMariaDBIndex)) &= (PrimColumnList & "), ADD PRIMARY KEY (" & PrimColumnList)
                   Else
                      If rs1.Fields("Key_name").Value <> PreviousIndexName Then TypeMariaDBIndex(UBound(TypeMariaDBIndex)) = "INDEX " & rs1.Fields("Key_name").Value & " ("
 

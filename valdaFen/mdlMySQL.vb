@@ -212,17 +212,17 @@ Module mdlMySQL
                                 ' index, so the table does.
                                 TypeMySQLIndex(UBound(TypeMySQLIndex)) = "UNIQUE PK_" & cmbSrcTables.Text & " ("
                                 '
-                                Dim TypeMySQLIndexValue As String = String.Empty
+                                Dim PrimColumnList As String = String.Empty
                                 Do
-                                    TypeMySQLIndexValue &= rs1.Fields("Column_name").Value & ","
+                                    PrimColumnList &= rs1.Fields("Column_name").Value & ","
                                     rs1.MoveNext()
                                 Loop Until rs1.EOF OrElse rs1.Fields("Key_name").Value <> "PRIMARY"
                                 rs1.MovePrevious()
-                                TypeMySQLIndexValue = Left(TypeMySQLIndexValue, TypeMySQLIndexValue.Length - 1)
+                                PrimColumnList = Left(PrimColumnList, PrimColumnList.Length - 1)
                                 ' With columns a and b, this gives "UNIQUE PK_t (a,b), ADD PRIMARY
                                 ' KEY (a,b". The closing ");" is added when the definition is
                                 ' closed.
-                                TypeMySQLIndex(UBound(TypeMySQLIndex)) &= TypeMySQLIndexValue & "), ADD PRIMARY KEY (" & TypeMySQLIndexValue
+                                TypeMySQLIndex(UBound(TypeMySQLIndex)) &= PrimColumnList & "), ADD PRIMARY KEY (" & PrimColumnList
                             Else
                                 If rs1.Fields("Key_name").Value <> LastIndex Then
                                     TypeMySQLIndex(UBound(TypeMySQLIndex)) = "INDEX " & rs1.Fields("Key_name").Value & " ("
@@ -318,7 +318,7 @@ Module mdlMySQL
     ''' </summary>
     Public Function GetDBTables_MySQL(ByRef cnn As Connection, ByVal DBName As TextBox, ByRef DBTables() As String, ByVal DBUsername As String, ByVal AllTables As System.Windows.Forms.CheckBox, ByVal SchemaName As String) As Boolean
         Dim TableName As String
-        Dim SchemaName2 As String
+        Dim sSchemaname As String
         Try
             ConnectDatabase(cnn, DBName.Tag)
             rs1 = cnn.OpenSchema(SchemaEnum.adSchemaTables)
@@ -326,16 +326,16 @@ Module mdlMySQL
             ReDim Preserve DBTables(0)
             Do While Not rs1.EOF And Not rs1.BOF
                 TableName = rs1.Fields("TABLE_NAME").Value
-                SchemaName2 = String.Empty
+                sSchemaname = String.Empty
                 '
                 If Not IsDBNull(rs1.Fields("TABLE_SCHEMA").Value) Then
-                    SchemaName2 = rs1.Fields("TABLE_SCHEMA").Value
+                    sSchemaname = rs1.Fields("TABLE_SCHEMA").Value
                 End If
                 '
                 StoreDebugInfo("Function:  GetDBTables_MySQL - sTablename : ", TableName, "", "", "", "")
-                StoreDebugInfo("Function:  GetDBTables_MySQL - sSchemaname: ", SchemaName2, "", "", "", "")
+                StoreDebugInfo("Function:  GetDBTables_MySQL - sSchemaname: ", sSchemaname, "", "", "", "")
                 '
-                If AllTables.Checked Or SchemaName2.ToUpper = DBUsername.ToUpper Or SchemaName2 = String.Empty Then
+                If AllTables.Checked Or sSchemaname.ToUpper = DBUsername.ToUpper Or sSchemaname = String.Empty Then
                     ReDim Preserve DBTables(UBound(DBTables) + 1)
                     DBTables(UBound(DBTables)) = TableName
                 End If

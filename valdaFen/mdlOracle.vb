@@ -20,7 +20,7 @@ Module mdlOracle
     ''' </summary>
     Public Sub MakeFieldList_Oracle(ByRef cnn As ADODB.Connection, ByVal SrcDBtype As ComboBox, ByVal cmbSrcTables As ComboBox, ByVal lstSrcTable As ListBox, ByRef TypeOracle() As String, ByRef TypeOracleLength() As Integer, ByRef TypeOracleNullable() As String, ByVal SchemaName As String)
         Dim fieldName As String, strFields As String
-        Dim fld As ADODB.Field, intColumn As Integer, intColumnCount As Short
+        Dim fld As ADODB.Field, intRow As Integer, intColumnCount As Short
         Dim blnDateTime As Boolean
         'init var
         blnDateTime = False
@@ -80,7 +80,7 @@ Module mdlOracle
                                 ' Each date column rescans from the first row, so an earlier scan
                                 ' does not affect where this one starts.
                                 rs1.MoveFirst()
-                                For intColumn = 1 To rs1.RecordCount
+                                For intRow = 1 To rs1.RecordCount
                                     If rs1.EOF Then
                                         'no more records to look further, so exit loop
                                         Exit For
@@ -139,7 +139,7 @@ Module mdlOracle
                                         blnDateTime = True
                                         Exit For
                                     End If
-                                Next intColumn
+                                Next intRow
                             End If
 
                             ' This branch is reached for an empty table, for a column that is null
