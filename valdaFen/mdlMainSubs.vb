@@ -96,12 +96,12 @@ Module mdlMainSubs
 					' was blank.
 					If (IsNothing(k) OrElse k = String.Empty) Then k = Format(Now, sourceDTfmt)
 				End If
-				Dim EnUS As New CultureInfo(SourceCultureName)
+				Dim SourceCulture As New CultureInfo(SourceCultureName)
 				' Worked example: source en-US "04/09/2023 1:05 PM", target de-DE, format
 				' "dd.MM.yyyy HH:mm:ss" gives "09.04.2023 13:05:00".
-				Dim dt = CDate(DateTime.Parse(CStr(k), EnUS))
-				Dim deDE As New CultureInfo(TargetCultureName)
-				ConvDateFromSource2Targetformat = CStr(dt.ToString(targetDTfmt, deDE))
+				Dim dt = CDate(DateTime.Parse(CStr(k), SourceCulture))
+				Dim TargetCulture As New CultureInfo(TargetCultureName)
+				ConvDateFromSource2Targetformat = CStr(dt.ToString(targetDTfmt, TargetCulture))
 			End If
 		Catch ex As System.FormatException
 			StoreDebugInfo("Function: ConvDateFromSource2Targetformat - Message   : ", ex.Message)
@@ -135,15 +135,15 @@ Module mdlMainSubs
 	Public Sub ListCulture(ByRef CultureList() As String)
 
 		Dim allCultures() As CultureInfo = CultureInfo.GetCultures(CultureTypes.SpecificCultures)
-		Dim ActualRtrn As Integer = -1
+		Dim CultureIndex As Integer = -1
 
 		'Iterate through each of the cultures
 		For Each myCulture As CultureInfo In allCultures
-			ActualRtrn = CInt(ActualRtrn) + 1 ' increment an index for writing into the Array variable
-			ReDim Preserve CultureList(ActualRtrn)
+			CultureIndex = CInt(CultureIndex) + 1 ' increment an index for writing into the Array variable
+			ReDim Preserve CultureList(CultureIndex)
 			' Each entry has the form "de-DE | " followed by the display name. The array grows by
 			' one entry per specific culture.
-			CultureList(ActualRtrn) = myCulture.Name & " | " & myCulture.DisplayName
+			CultureList(CultureIndex) = myCulture.Name & " | " & myCulture.DisplayName
 			Debug.Print(myCulture.Name & " " & myCulture.DisplayName)
 		Next
 
@@ -473,18 +473,16 @@ Module mdlMainSubs
 		Dim objDisplayItems = clsLang.GetLanguages(cls_LanguageCollector.LanguageNameDisplay.CultureNativeName, intLangCount)
 		cmb.Items.AddRange(objDisplayItems)
 		Dim SUCHSCHLUESSEL As String
-		Dim SUSCHSCHLUESSELWERT As String
+		Dim SUCHSCHLUESSELWERT As String
 		SUCHSCHLUESSEL = "General"
-		SUSCHSCHLUESSELWERT = "Language"
-		SucheKeyInSYSDirect(SUCHSCHLUESSEL, SUSCHSCHLUESSELWERT, SuchKeyValue, INIfile)
+		SUCHSCHLUESSELWERT = "Language"
+		SucheKeyInSYSDirect(SUCHSCHLUESSEL, SUCHSCHLUESSELWERT, SuchKeyValue, INIfile)
 		If SuchKeyValue(1).Length = 0 Then
-			' The roles are swapped, but the values reach PutKeyInSYSDirect in the same order as
-			' the read above: "General" first, then "Language".
-			SUSCHSCHLUESSELWERT = "General"
-			SUCHSCHLUESSEL = "Language"
+			SUCHSCHLUESSEL = "General"
+			SUCHSCHLUESSELWERT = "Language"
 			' Fall 1: Program wurde neu gestartet und hat also keinen neueren Eintrag in der INI-Datei:
 			' InvariantCulture: default language
-			PutKeyInSYSDirect(SUSCHSCHLUESSELWERT, SUCHSCHLUESSEL, objDisplayItems(0).DisplayName, INIfile)
+			PutKeyInSYSDirect(SUCHSCHLUESSEL, SUCHSCHLUESSELWERT, objDisplayItems(0).DisplayName, INIfile)
 			' The first language returned is the default when the INI file has no entry.
 			cmb.Text = objDisplayItems(0).DisplayName
 
@@ -544,20 +542,18 @@ Module mdlMainSubs
 			' ------------------------------------------------------------------------------
 			' ermittelt die Access-Tables der AnwendungsMapping-Datei
 			Dim SUCHSCHLUESSEL As String
-			Dim SUSCHSCHLUESSELWERT As String
+			Dim SUCHSCHLUESSELWERT As String
 			SUCHSCHLUESSEL = "SourceTableName"
-			SUSCHSCHLUESSELWERT = "SourceTableName"
-			SucheKeyInSYS(SUCHSCHLUESSEL, SUSCHSCHLUESSELWERT, SuchKeyValue, MappingFilename)
+			SUCHSCHLUESSELWERT = "SourceTableName"
+			SucheKeyInSYS(SUCHSCHLUESSEL, SUCHSCHLUESSELWERT, SuchKeyValue, MappingFilename)
 			SourceTableNames = SuchKeyValue
 
 			' ------------------------------------------------------------------------------
 			' ermittelt die MySQL-Tables der AnwendungsMapping-Datei
 			ReDim SuchKeyValue(400)
-			SUSCHSCHLUESSELWERT = "TargetTableName"
 			SUCHSCHLUESSEL = "TargetTableName"
-			' The variables are swapped, but the section still comes first in the call, as in the
-			' source lookup.
-			SucheKeyInSYS(SUSCHSCHLUESSELWERT, SUCHSCHLUESSEL, SuchKeyValue, MappingFilename)
+			SUCHSCHLUESSELWERT = "TargetTableName"
+			SucheKeyInSYS(SUCHSCHLUESSEL, SUCHSCHLUESSELWERT, SuchKeyValue, MappingFilename)
 			TargetTableNames = SuchKeyValue
 			ReDim SuchKeyValue(400)
 
@@ -574,13 +570,13 @@ Module mdlMainSubs
 				ReDim SuchKeyValue(400)
 				' Attribute sections are named "Source_" or "Target_" followed by the table name.
 				SUCHSCHLUESSEL = "Source_" & SourceTableNames(i)
-				SUSCHSCHLUESSELWERT = "Attribute"
-				SucheKeyInSYS(SUCHSCHLUESSEL, SUSCHSCHLUESSELWERT, SuchKeyValue, MappingFilename)
+				SUCHSCHLUESSELWERT = "Attribute"
+				SucheKeyInSYS(SUCHSCHLUESSEL, SUCHSCHLUESSELWERT, SuchKeyValue, MappingFilename)
 				SrcTableAttributes = SuchKeyValue
 				ReDim SuchKeyValue(400)
-				SUSCHSCHLUESSELWERT = "Target_" & TargetTableNames(i)
-				SUCHSCHLUESSEL = "Attribute"
-				SucheKeyInSYS(SUSCHSCHLUESSELWERT, SUCHSCHLUESSEL, SuchKeyValue, MappingFilename)
+				SUCHSCHLUESSEL = "Target_" & TargetTableNames(i)
+				SUCHSCHLUESSELWERT = "Attribute"
+				SucheKeyInSYS(SUCHSCHLUESSEL, SUCHSCHLUESSELWERT, SuchKeyValue, MappingFilename)
 				TrgTableAttributes = SuchKeyValue
 
 				lst.Items.Add(String.Empty)
@@ -616,13 +612,13 @@ Module mdlMainSubs
 		TakeColumn = False
 		If frmDBConverter.cmbMappingName.Text <> msg Then
 			Dim MappingFilename As String = HOMEPath & Path.DirectorySeparatorChar & "mappings" & Path.DirectorySeparatorChar & frmDBConverter.cmbMappingName.Text
-			Dim SUSCHSCHLUESSEL As String
-			Dim SUSCHSCHLUESSELWERT As String
+			Dim SUCHSCHLUESSEL As String
+			Dim SUCHSCHLUESSELWERT As String
 			ReDim SuchKeyValue(400)
 			ReDim SuchKeyValue(400)
-			SUSCHSCHLUESSEL = "Source_" & AccessTables
-			SUSCHSCHLUESSELWERT = "Attribute"
-			SucheKeyInSYS(SUSCHSCHLUESSEL, SUSCHSCHLUESSELWERT, SuchKeyValue, MappingFilename)
+			SUCHSCHLUESSEL = "Source_" & AccessTables
+			SUCHSCHLUESSELWERT = "Attribute"
+			SucheKeyInSYS(SUCHSCHLUESSEL, SUCHSCHLUESSELWERT, SuchKeyValue, MappingFilename)
 			SourceAttributes = SuchKeyValue
 			ReDim SuchKeyValue(400)
 			SuchKeyValue(1) = "<Section not found!>"
@@ -631,9 +627,9 @@ Module mdlMainSubs
 			' the source table and then leaves, because the names now match, even if that section
 			' is also missing.
 			Do While SuchKeyValue(1) = "<Section not found!>"
-				SUSCHSCHLUESSELWERT = "Target_" & MySQLTables
-				SUSCHSCHLUESSEL = "Attribute"
-				SucheKeyInSYS(SUSCHSCHLUESSELWERT, SUSCHSCHLUESSEL, SuchKeyValue, MappingFilename)
+				SUCHSCHLUESSEL = "Target_" & MySQLTables
+				SUCHSCHLUESSELWERT = "Attribute"
+				SucheKeyInSYS(SUCHSCHLUESSEL, SUCHSCHLUESSELWERT, SuchKeyValue, MappingFilename)
 				TargetAttributes = SuchKeyValue
 				If MySQLTables = AccessTables Then
 					StoreDebugInfo("SUB:  InitMappingVariables - Message - Source Table name: ", AccessTables)
