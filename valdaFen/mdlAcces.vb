@@ -441,7 +441,7 @@ Module mdlAcces
     Public Function Check4AutoNumberColType_Access(ByRef cnn As ADODB.Connection, ByRef TableName As String, ByRef FieldName As String) As Boolean
         Dim RetVal As Boolean
         Try
-            Dim conStr As String = CType(cnn, ADODB.Connection).ConnectionString
+            Dim conStr As String = cnn.ConnectionString
             ' The OleDb connection string keeps the text up to and including the ';' before "User
             ' ID=", then adds the Data Source part with its trailing ';'. Example:
             ' "Provider=P;User ID=u;Data Source=f.mdb;Mode=m" becomes "Provider=P;Data

@@ -99,9 +99,9 @@ Module mdlMainSubs
 				Dim SourceCulture As New CultureInfo(SourceCultureName)
 				' Worked example: source en-US "04/09/2023 1:05 PM", target de-DE, format
 				' "dd.MM.yyyy HH:mm:ss" gives "09.04.2023 13:05:00".
-				Dim dt = CDate(DateTime.Parse(CStr(k), SourceCulture))
+				Dim dt = DateTime.Parse(CStr(k), SourceCulture)
 				Dim TargetCulture As New CultureInfo(TargetCultureName)
-				ConvDateFromSource2Targetformat = CStr(dt.ToString(targetDTfmt, TargetCulture))
+				ConvDateFromSource2Targetformat = dt.ToString(targetDTfmt, TargetCulture)
 			End If
 		Catch ex As System.FormatException
 			StoreDebugInfo("Function: ConvDateFromSource2Targetformat - Message   : ", ex.Message)
@@ -139,7 +139,7 @@ Module mdlMainSubs
 
 		'Iterate through each of the cultures
 		For Each myCulture As CultureInfo In allCultures
-			CultureIndex = CInt(CultureIndex) + 1 ' increment an index for writing into the Array variable
+			CultureIndex = CultureIndex + 1 ' increment an index for writing into the Array variable
 			ReDim Preserve CultureList(CultureIndex)
 			' Each entry has the form "de-DE | " followed by the display name. The array grows by
 			' one entry per specific culture.

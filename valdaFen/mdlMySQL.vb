@@ -73,7 +73,7 @@ Module mdlMySQL
                         If fld.Type = DataTypeEnum.adDate Then
                             If rs1.EOF Then
                                 TypeMySQL(UBound(TypeMySQL)) = fld.Type
-                                TypeMySQLLength(UBound(TypeMySQLLength)) = CInt(CStr(fld.DefinedSize))
+                                TypeMySQLLength(UBound(TypeMySQLLength)) = fld.DefinedSize
                             Else
                                 found = False
                                 ' Rewinds before each date column. An earlier date column's scan
@@ -121,7 +121,7 @@ Module mdlMySQL
                                             Exit For
                                         Else
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(fld.Type)
-                                            TypeMySQLLength(UBound(TypeMySQLLength)) = CInt(CStr(fld.DefinedSize))
+                                            TypeMySQLLength(UBound(TypeMySQLLength)) = fld.DefinedSize
                                             found = True
                                             Exit For
                                         End If

@@ -390,7 +390,7 @@ Module mdlOracle
                     For i = 0 To rsGrid.Fields.Count - 1
                         ' Every grid column is typed String, so values show as text whatever their
                         ' source type.
-                        dts.Columns.Add(New System.Data.DataColumn(rsGrid.Fields(CObj(i)).Name, GetType(String)))
+                        dts.Columns.Add(New System.Data.DataColumn(rsGrid.Fields(i).Name, GetType(String)))
                     Next i
                     CountRow(rsGrid, dts)
                     gridData.DataSource = dts

@@ -77,7 +77,7 @@ Module mdlPostgreSQL
                         If fld.Type = 7 Then
                             If rs1.EOF Then
                                 TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(fld.Type)
-                                TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = CStr(fld.DefinedSize)
+                                TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = fld.DefinedSize
                             Else
                                 found = False
                                 ' Each date column rescans from the first row, since an earlier
@@ -119,7 +119,7 @@ Module mdlPostgreSQL
                                         ' A non-null value matching no format keeps the ADO type
                                         ' and size. found then skips the identity check below.
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(fld.Type)
-                                        TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = CStr(fld.DefinedSize)
+                                        TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = fld.DefinedSize
                                         found = True
                                         Exit For
                                     End If
@@ -315,11 +315,10 @@ Module mdlPostgreSQL
                 While rs2.EOF = False And rs2.BOF = False
                     Dim dt As New DataTable
                     Dim i As Short
-                    Dim iMax As Short = CShort(rs2.Fields.Count - 1)
-                    For i = 0 To iMax
+                    For i = 0 To rs2.Fields.Count - 1
                         ' Every column is typed String so any field value can be shown in the
                         ' preview.
-                        dt.Columns.Add(New DataColumn(rs2.Fields(CObj(i)).Name, GetType(String)))
+                        dt.Columns.Add(New DataColumn(rs2.Fields(i).Name, GetType(String)))
                     Next i
                     CountRow(rs2, dt)
                     gridData.DataSource = dt

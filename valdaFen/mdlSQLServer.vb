@@ -77,7 +77,7 @@ Module mdlSQLServer
             'Diese DBWerte werden als Datumsfelder exportiert
             If rs1.EOF Then
               TypeSQLServer(UBound(TypeSQLServer)) = rd.Type
-              TypeSQLServerLength(UBound(TypeSQLServerLength)) = CInt(CStr(rd.DefinedSize))
+              TypeSQLServerLength(UBound(TypeSQLServerLength)) = rd.DefinedSize
             Else
               ' The order of checks matters: the first format whose output equals the stored value
               ' decides the code. Matches depend on the current culture's date and time patterns.
@@ -122,7 +122,7 @@ Module mdlSQLServer
                   ' A non-null value that fits none of the formats keeps the plain ADO type.
                   ' Checktype marks that a value was examined.
                   TypeSQLServer(UBound(TypeSQLServer)) = rd.Type
-                  TypeSQLServerLength(UBound(TypeSQLServerLength)) = CInt(CStr(rd.DefinedSize))
+                  TypeSQLServerLength(UBound(TypeSQLServerLength)) = rd.DefinedSize
                   Checktype = True
                   Exit For
                 End If

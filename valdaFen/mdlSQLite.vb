@@ -189,7 +189,7 @@ Module mdlSQLite
         ' placeholder slot 0. Statements start at index 1.
         ReDim Preserve TypeSQLiteIndex(0)
         Try
-            If cmbSrcTables.Text?.ToString = "" Then Exit Sub
+            If cmbSrcTables.Text = "" Then Exit Sub
             If Left(cmbSrcTables.Text, 4) <> "MSys" Then
                 Cursor.Current = Cursors.WaitCursor
 
