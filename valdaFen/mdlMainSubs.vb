@@ -527,17 +527,17 @@ Module mdlMainSubs
 	End Function
 
 	Public Sub FeedMappingBox(ByVal MappingFilename As String, ByVal lst As System.Windows.Forms.ListBox)
-		Dim SourceTableNames(400) As String
-		Dim TargetTableNames(400) As String
-		Dim SrcTableAttributes(400) As String
-		Dim TrgTableAttributes(400) As String
+		Dim SourceTableNames(MaxNoOfAttr) As String
+		Dim TargetTableNames(MaxNoOfAttr) As String
+		Dim SrcTableAttributes(MaxNoOfAttr) As String
+		Dim TrgTableAttributes(MaxNoOfAttr) As String
 
 		Try
 
 			MappingFilename = HOMEPath & Path.DirectorySeparatorChar & "mappings" & Path.DirectorySeparatorChar & MappingFilename
 			' The key lists are 1-based with room for 400 entries. The first empty entry ends a
 			' list.
-			ReDim SuchKeyValue(400)
+			ReDim SuchKeyValue(MaxNoOfAttr)
 
 			' ------------------------------------------------------------------------------
 			' ermittelt die Access-Tables der AnwendungsMapping-Datei
@@ -550,12 +550,12 @@ Module mdlMainSubs
 
 			' ------------------------------------------------------------------------------
 			' ermittelt die MySQL-Tables der AnwendungsMapping-Datei
-			ReDim SuchKeyValue(400)
+			ReDim SuchKeyValue(MaxNoOfAttr)
 			SUCHSCHLUESSEL = "TargetTableName"
 			SUCHSCHLUESSELWERT = "TargetTableName"
 			SucheKeyInSYS(SUCHSCHLUESSEL, SUCHSCHLUESSELWERT, SuchKeyValue, MappingFilename)
 			TargetTableNames = SuchKeyValue
-			ReDim SuchKeyValue(400)
+			ReDim SuchKeyValue(MaxNoOfAttr)
 
 			' ------------------------------------------------------------------------------
 			lst.Items.Clear()
@@ -567,13 +567,13 @@ Module mdlMainSubs
 
 			For i As Int16 = 1 To UBound(SourceTableNames)
 				If SourceTableNames(i).Length = 0 Then Exit For
-				ReDim SuchKeyValue(400)
+				ReDim SuchKeyValue(MaxNoOfAttr)
 				' Attribute sections are named "Source_" or "Target_" followed by the table name.
 				SUCHSCHLUESSEL = "Source_" & SourceTableNames(i)
 				SUCHSCHLUESSELWERT = "Attribute"
 				SucheKeyInSYS(SUCHSCHLUESSEL, SUCHSCHLUESSELWERT, SuchKeyValue, MappingFilename)
 				SrcTableAttributes = SuchKeyValue
-				ReDim SuchKeyValue(400)
+				ReDim SuchKeyValue(MaxNoOfAttr)
 				SUCHSCHLUESSEL = "Target_" & TargetTableNames(i)
 				SUCHSCHLUESSELWERT = "Attribute"
 				SucheKeyInSYS(SUCHSCHLUESSEL, SUCHSCHLUESSELWERT, SuchKeyValue, MappingFilename)
@@ -614,19 +614,18 @@ Module mdlMainSubs
 			Dim MappingFilename As String = HOMEPath & Path.DirectorySeparatorChar & "mappings" & Path.DirectorySeparatorChar & frmDBConverter.cmbMappingName.Text
 			Dim SUCHSCHLUESSEL As String
 			Dim SUCHSCHLUESSELWERT As String
-			ReDim SuchKeyValue(400)
-			ReDim SuchKeyValue(400)
+			ReDim SuchKeyValue(MaxNoOfAttr)
 			SUCHSCHLUESSEL = "Source_" & AccessTables
 			SUCHSCHLUESSELWERT = "Attribute"
 			SucheKeyInSYS(SUCHSCHLUESSEL, SUCHSCHLUESSELWERT, SuchKeyValue, MappingFilename)
 			SourceAttributes = SuchKeyValue
-			ReDim SuchKeyValue(400)
-			SuchKeyValue(1) = "<Section not found!>"
+			ReDim SuchKeyValue(MaxNoOfAttr)
+			SuchKeyValue(1) = btINIhelper.INIhelper.SectionNotFound
 			' The sentinel is set first so the loop runs at least once. If no target section
 			' exists for a different table name, the second pass looks for the section named after
 			' the source table and then leaves, because the names now match, even if that section
 			' is also missing.
-			Do While SuchKeyValue(1) = "<Section not found!>"
+			Do While SuchKeyValue(1) = btINIhelper.INIhelper.SectionNotFound
 				SUCHSCHLUESSEL = "Target_" & MySQLTables
 				SUCHSCHLUESSELWERT = "Attribute"
 				SucheKeyInSYS(SUCHSCHLUESSEL, SUCHSCHLUESSELWERT, SuchKeyValue, MappingFilename)
@@ -638,7 +637,7 @@ Module mdlMainSubs
 					Exit Do
 				Else
 					' if one specific mapping is created and therefore more than one column involved
-					If SuchKeyValue(1) = "<Section not found!>" Then MySQLTables = AccessTables
+					If SuchKeyValue(1) = btINIhelper.INIhelper.SectionNotFound Then MySQLTables = AccessTables
 				End If
 			Loop
 
