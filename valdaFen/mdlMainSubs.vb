@@ -156,15 +156,15 @@ Module mdlMainSubs
 
 	Public Sub CloseAccesConnection()
 		If Not cnn Is Nothing Then
-			' State 1 is adStateOpen. The variable is cleared so later checks see no connection.
-			If cnn.State = 1 Then cnn.Close()
+			' The variable is cleared so later checks see no connection.
+			If cnn.State = ADODB.ObjectStateEnum.adStateOpen Then cnn.Close()
 			cnn = Nothing
 		End If
 	End Sub
 
 	Public Sub CloseMySQLConnection()
 		If Not cnn2 Is Nothing Then
-			If cnn2.State = 1 Then cnn2.Close()
+			If cnn2.State = ADODB.ObjectStateEnum.adStateOpen Then cnn2.Close()
 			cnn2 = Nothing
 		End If
 	End Sub

@@ -163,8 +163,7 @@ Module mdlMySQL
             ' failure.
             StoreDebugInfo("SUB:  MakeFieldList_MySQL - Message   : ", ex.Message, "", "", "", "")
             If rs1 IsNot Nothing Then
-                ' 1 is adStateOpen, so only an open recordset is closed.
-                If rs1.State = 1 Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = Nothing
             End If
         End Try
@@ -255,7 +254,7 @@ Module mdlMySQL
         Catch ex As Exception
             StoreDebugInfo("SUB:  MakeIndexList_MySQL - Message   : ", ex.Message, "", "", "", "")
             If rs1 IsNot Nothing Then
-                If rs1.State = 1 Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = Nothing
             End If
         End Try
@@ -350,7 +349,7 @@ Module mdlMySQL
         Catch ex As Exception
             GetDBTables_MySQL = False
             If rs1 IsNot Nothing Then
-                If rs1.State = 1 Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = Nothing
             End If
             '

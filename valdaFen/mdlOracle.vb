@@ -183,7 +183,7 @@ Module mdlOracle
 
             'clean up
             If Not (rs1 Is Nothing) Then
-                If rs1.State = 1 Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = Nothing
             End If
         End Try
@@ -312,7 +312,7 @@ Module mdlOracle
                             rs1.MoveNext()
                             ' rs2 is closed after each index row so the next row can reopen it.
                             If Not (rs2 Is Nothing) Then
-                                If rs2.State = 1 Then rs2.Close()
+                                If rs2.State = ADODB.ObjectStateEnum.adStateOpen Then rs2.Close()
                                 rs2 = Nothing
                             End If
                             If rs1.EOF Then
@@ -344,11 +344,11 @@ Module mdlOracle
 
             'clean up
             If Not (rs1 Is Nothing) Then
-                If rs1.State = 1 Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = Nothing
             End If
             If Not (rs2 Is Nothing) Then
-                If rs2.State = 1 Then rs2.Close()
+                If rs2.State = ADODB.ObjectStateEnum.adStateOpen Then rs2.Close()
                 rs2 = Nothing
             End If
         End Try
@@ -448,7 +448,7 @@ Module mdlOracle
 
             'clean up
             If Not (rs1 Is Nothing) Then
-                If rs1.State = 1 Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = Nothing
             End If
 

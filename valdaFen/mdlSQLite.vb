@@ -162,7 +162,7 @@ Module mdlSQLite
             ' cursor is not reset here.
             StoreDebugInfo("SUB:  MakeFieldList_SQLite - Message   : ", ex.Message)
             If Not rs1 Is Nothing Then
-                If rs1.State = 1 Then
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then
                     rs1.Close()
                 End If
                 rs1 = Nothing
@@ -301,7 +301,7 @@ Module mdlSQLite
         Catch ex As Exception
             StoreDebugInfo("SUB:  MakeIndexList_SQLite - Message   : ", ex.Message)
             If Not rs1 Is Nothing Then
-                If rs1.State = 1 Then
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then
                     rs1.Close()
                 End If
                 rs1 = Nothing
@@ -415,7 +415,7 @@ Module mdlSQLite
             ' Any error returns False and may leave DBTables partly filled.
             GetDBTables_SQLite = False
             If rs1 IsNot Nothing Then
-                If rs1.State = 1 Then
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then
                     rs1.Close()
                 End If
                 rs1 = Nothing
