@@ -65,11 +65,11 @@ Module mdlOracle
                         ' Nullable grows in step with the other two arrays so all three share
                         ' indices, though no value is stored in it here.
                         ReDim Preserve TypeOracleNullable(UBound(TypeOracleNullable) + 1)
-                        ' Type 7 is ADO's adDate. Such columns are classified from the data. The
+                        ' Date columns are classified from the data. The
                         ' first non-null value decides, and the format tests run in a fixed order,
                         ' so the first format that reproduces the value wins. Codes 121 to 125 are
                         ' this program's own date and time kinds, named in FieldTypeName_Oracle.
-                        If fld.Type = 7 Then
+                        If fld.Type = DataTypeEnum.adDate Then
                             'perhaps a Datefield
                             If rs1.EOF Then
                                 'no records in table, so no way to check against

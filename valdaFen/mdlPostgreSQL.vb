@@ -73,8 +73,8 @@ Module mdlPostgreSQL
                         ReDim Preserve TypePostgreSQLNullable(UBound(TypePostgreSQLNullable) + 1)
 
                         Dim i2 As Integer
-                        ' 7 is adDate; only these columns get their format guessed from the data.
-                        If fld.Type = 7 Then
+                        ' Only date columns get their format guessed from the data.
+                        If fld.Type = ADODB.DataTypeEnum.adDate Then
                             If rs1.EOF Then
                                 TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(fld.Type)
                                 TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = fld.DefinedSize

@@ -71,9 +71,9 @@ Module mdlSQLServer
           ReDim Preserve TypeSQLServer(UBound(TypeSQLServer) + 1)
           ReDim Preserve TypeSQLServerLength(UBound(TypeSQLServerLength) + 1)
           ReDim Preserve TypeSQLServerNullable(UBound(TypeSQLServerNullable) + 1)
-          ' Type 7 is adDate. Such columns get a finer date/time code taken from the first
+          ' Date columns get a finer date/time code taken from the first
           ' non-null value.
-          If rd.Type = 7 Then
+          If rd.Type = DataTypeEnum.adDate Then
             'Diese DBWerte werden als Datumsfelder exportiert
             If rs1.EOF Then
               TypeSQLServer(UBound(TypeSQLServer)) = rd.Type
