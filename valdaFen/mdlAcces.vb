@@ -414,20 +414,20 @@ Module mdlAcces
     ''' </summary>
     Public Function FieldTypeName_Access(ByRef FieldType As Short) As String
         Select Case FieldType
-            Case 17 : Return "Byte"                 'https://docs.microsoft.com/en-us/sql/connect/oledb/data-type-mappings-for-ado-recordsets-to-microsoft-access
-            Case 2 : Return "Integer"
-            Case 3, 900 : Return "Long Integer"
-            Case 4 : Return "Single"
-            Case 5 : Return "Double"
-            Case 20, 21 : Return "Big Integer"
-            Case 72 : Return "Replication ID"
-            Case 131 : Return "Decimal"
-            Case 202 : Return "Text"
-            Case 203 : Return "Memo"
-            Case 7 : Return "Date/Time"
-            Case 6 : Return "Currency"
-            Case 11 : Return "Yes/No"
-            Case 205 : Return "OLE Object"
+            Case DataTypeEnum.adUnsignedTinyInt : Return "Byte"                 'https://docs.microsoft.com/en-us/sql/connect/oledb/data-type-mappings-for-ado-recordsets-to-microsoft-access
+            Case DataTypeEnum.adSmallInt : Return "Integer"
+            Case DataTypeEnum.adInteger, 900 : Return "Long Integer"
+            Case DataTypeEnum.adSingle : Return "Single"
+            Case DataTypeEnum.adDouble : Return "Double"
+            Case DataTypeEnum.adBigInt, DataTypeEnum.adUnsignedBigInt : Return "Big Integer"
+            Case DataTypeEnum.adGUID : Return "Replication ID"
+            Case DataTypeEnum.adNumeric : Return "Decimal"
+            Case DataTypeEnum.adVarWChar : Return "Text"
+            Case DataTypeEnum.adLongVarWChar : Return "Memo"
+            Case DataTypeEnum.adDate : Return "Date/Time"
+            Case DataTypeEnum.adCurrency : Return "Currency"
+            Case DataTypeEnum.adBoolean : Return "Yes/No"
+            Case DataTypeEnum.adLongVarBinary : Return "OLE Object"
 
             Case 121 : Return "Short Date"          'DateTime fields create strange Type Numbers...
             Case 122 : Return "General Date"        'DateTime fields create strange Type Numbers...

@@ -362,38 +362,38 @@ Module mdlMySQL
     End Function
 
     ''' <summary>
-    ''' Numbers other than 121 to 125 and 900 are ADO DataTypeEnum values. The others are the
-    ''' date-style and auto-increment codes set by MakeFieldList_MySQL.
+    ''' 121 to 125 and 900 are not ADO DataTypeEnum values but the date-style and auto-increment
+    ''' codes set by MakeFieldList_MySQL.
     ''' </summary>
     Public Function FieldTypeName_MySQL(ByRef FieldType As Short) As String
         Select Case FieldType
-            Case 17
+            Case DataTypeEnum.adUnsignedTinyInt
                 FieldTypeName_MySQL = "Byte"
-            Case 2
+            Case DataTypeEnum.adSmallInt
                 FieldTypeName_MySQL = "Integer"
-            Case 3, 900
+            Case DataTypeEnum.adInteger, 900
                 FieldTypeName_MySQL = "Long Integer"
-            Case 4
+            Case DataTypeEnum.adSingle
                 FieldTypeName_MySQL = "Single"
-            Case 5
+            Case DataTypeEnum.adDouble
                 FieldTypeName_MySQL = "Double"
-            Case 20, 21
+            Case DataTypeEnum.adBigInt, DataTypeEnum.adUnsignedBigInt
                 FieldTypeName_MySQL = "Big Integer"
-            Case 72
+            Case DataTypeEnum.adGUID
                 FieldTypeName_MySQL = "Replication ID"
-            Case 131
+            Case DataTypeEnum.adNumeric
                 FieldTypeName_MySQL = "Decimal"
-            Case 202
+            Case DataTypeEnum.adVarWChar
                 FieldTypeName_MySQL = "Text"
-            Case 203
+            Case DataTypeEnum.adLongVarWChar
                 FieldTypeName_MySQL = "Memo"
-            Case 7
+            Case DataTypeEnum.adDate
                 FieldTypeName_MySQL = "Date/Time"
-            Case 6
+            Case DataTypeEnum.adCurrency
                 FieldTypeName_MySQL = "Currency"
-            Case 11
+            Case DataTypeEnum.adBoolean
                 FieldTypeName_MySQL = "Yes/No"
-            Case 205
+            Case DataTypeEnum.adLongVarBinary
                 FieldTypeName_MySQL = "OLE Object"
             Case 121
                 FieldTypeName_MySQL = "Short Date"

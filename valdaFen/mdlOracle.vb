@@ -462,42 +462,42 @@ Module mdlOracle
 
     ''' <summary>
     ''' Maps ADO type codes and this program's own codes to display names. 900 marks an auto-number
-    ''' column and shows as "Long Integer", like 3. 200 and 202 both show as "Text". Any other code
-    ''' gives "Type Is Not Defined".
+    ''' column and shows as "Long Integer", like adInteger. adVarChar and adVarWChar both show as
+    ''' "Text". Any other code gives "Type Is Not Defined".
     ''' </summary>
     Public Function FieldTypeName_Oracle(ByRef FieldType As Short) As String
         Select Case FieldType
-            Case 200
+            Case DataTypeEnum.adVarChar
                 FieldTypeName_Oracle = "Text"
-            Case 135
+            Case DataTypeEnum.adDBTimeStamp
                 FieldTypeName_Oracle = "Date"
-            Case 17
+            Case DataTypeEnum.adUnsignedTinyInt
                 FieldTypeName_Oracle = "Byte"
-            Case 2
+            Case DataTypeEnum.adSmallInt
                 FieldTypeName_Oracle = "Integer"
-            Case 3, 900
+            Case DataTypeEnum.adInteger, 900
                 FieldTypeName_Oracle = "Long Integer"
-            Case 4
+            Case DataTypeEnum.adSingle
                 FieldTypeName_Oracle = "Single"
-            Case 5
+            Case DataTypeEnum.adDouble
                 FieldTypeName_Oracle = "Double"
-            Case 20, 21
+            Case DataTypeEnum.adBigInt, DataTypeEnum.adUnsignedBigInt
                 FieldTypeName_Oracle = "Big Integer"
-            Case 72
+            Case DataTypeEnum.adGUID
                 FieldTypeName_Oracle = "Replication ID"
-            Case 131
+            Case DataTypeEnum.adNumeric
                 FieldTypeName_Oracle = "Decimal"
-            Case 202
+            Case DataTypeEnum.adVarWChar
                 FieldTypeName_Oracle = "Text"
-            Case 203
+            Case DataTypeEnum.adLongVarWChar
                 FieldTypeName_Oracle = "Memo"
-            Case 7
+            Case DataTypeEnum.adDate
                 FieldTypeName_Oracle = "Date/Time"
-            Case 6
+            Case DataTypeEnum.adCurrency
                 FieldTypeName_Oracle = "Currency"
-            Case 11
+            Case DataTypeEnum.adBoolean
                 FieldTypeName_Oracle = "Yes/No"
-            Case 205
+            Case DataTypeEnum.adLongVarBinary
                 FieldTypeName_Oracle = "OLE Object"
                 '*** special types ***
             Case 121

@@ -408,46 +408,46 @@ Module mdlPostgreSQL
 
         Select Case FieldType
 
-            Case 17 ' dbbyte Boolean
+            Case ADODB.DataTypeEnum.adUnsignedTinyInt ' dbbyte Boolean
                 Return "Byte"
-            Case 2 ' dbinteger Int,
+            Case ADODB.DataTypeEnum.adSmallInt ' dbinteger Int,
                 Return "Integer"
 
             ' 900 is not an ADO type; MakeFieldList_PostgreSQL assigns it to identity columns.
-            Case 3, 900 ' dblong Int,
+            Case ADODB.DataTypeEnum.adInteger, 900 ' dblong Int,
                 Return "Long Integer"
 
-            Case 4 ' dbsingle Single,
+            Case ADODB.DataTypeEnum.adSingle ' dbsingle Single,
                 Return "Single"
 
-            Case 5 ' dbdouble Double,
+            Case ADODB.DataTypeEnum.adDouble ' dbdouble Double,
                 Return "Double"
 
-            Case 20, 21 ' dbbigint Int,
+            Case ADODB.DataTypeEnum.adBigInt, ADODB.DataTypeEnum.adUnsignedBigInt ' dbbigint Int,
                 Return "Big Integer"
 
-            Case 72 ' dbAutoNumber Int, 'never tested
+            Case ADODB.DataTypeEnum.adGUID ' dbAutoNumber Int, 'never tested
                 Return "Replication ID"
 
-            Case 131 ' dbdecimal 
+            Case ADODB.DataTypeEnum.adNumeric ' dbdecimal 
                 Return "Decimal"
 
-            Case 202 ' dbText string,
+            Case ADODB.DataTypeEnum.adVarWChar ' dbText string,
                 Return "Text"
 
-            Case 203 ' dbMemo string,
+            Case ADODB.DataTypeEnum.adLongVarWChar ' dbMemo string,
                 Return "Memo"
 
-            Case 7 ' dbDate datetime,
+            Case ADODB.DataTypeEnum.adDate ' dbDate datetime,
                 Return "Date/Time"
 
-            Case 6 ' dbCurrency decimal, 
+            Case ADODB.DataTypeEnum.adCurrency ' dbCurrency decimal, 
                 Return "Currency"
 
-            Case 11 ' dbBoolean Boolean,
+            Case ADODB.DataTypeEnum.adBoolean ' dbBoolean Boolean,
                 Return "Yes/No"
 
-            Case 205 ' dbBinary ?
+            Case ADODB.DataTypeEnum.adLongVarBinary ' dbBinary ?
                 Return "OLE Object"
 
             ' 121 to 125 come from the date-format guessing in MakeFieldList_PostgreSQL, not from
