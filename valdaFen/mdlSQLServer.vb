@@ -343,7 +343,7 @@ Module mdlSQLServer
       ConnectDatabase(cnn, DBName.Tag)
 
       ' adSchemaTables lists entries from every schema, so the loop below filters them.
-      rs1 = cnn.OpenSchema(SchemaEnum.adSchemaTables, Type.Missing, Type.Missing)
+      rs1 = cnn.OpenSchema(SchemaEnum.adSchemaTables)
 
       ' Index 0 stays empty, and table names start at index 1.
       ReDim Preserve DBTables(0)
