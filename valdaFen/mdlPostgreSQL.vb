@@ -284,7 +284,7 @@ Module mdlPostgreSQL
                         ByRef lblRecordCount As Label, ByRef lblColumn As Label, _
                         ByRef gridData As DataGrid, ByRef FileName As Object, ByVal SchemaName As String)
         Dim MyCurrentCulture As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, System.Globalization.cls_CultureInfoDisplayItem)
-        Dim rs2 As ADODB.Recordset = New ADODB.RecordsetClass
+        Dim rs2 As ADODB.Recordset = New ADODB.Recordset
         Dim bResult As Boolean = False
         Try
             ClearDataGrid(gridData)

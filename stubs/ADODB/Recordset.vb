@@ -98,10 +98,6 @@ Public Class Recordset
     End Function
 End Class
 
-Public Class RecordsetClass
-    Inherits Recordset
-End Class
-
 ' By name or position: rs.Fields("x"), rs.Fields(0), rs.Fields.Item(i); For Each.
 Public Class Fields
     Implements IEnumerable
