@@ -27,7 +27,7 @@ Module mdlMySQL
     ''' per column. Slot 0 of each array is left empty, so column k of the result lands at index k.
     ''' </summary>
     Public Sub MakeFieldList_MySQL(ByRef cnn As Connection, ByVal cmbSrcDBtype As ComboBox, ByVal cmbSrcTables As ComboBox, ByVal lstSrcTable As ListBox, ByRef TypeMySQL() As String, ByRef TypeMySQLLength() As Integer, ByRef TypeMySQLNullable() As String, ByVal SchemaName As String)
-        Dim NoRecords As Boolean
+        Dim found As Boolean
         Dim n As Integer
         Dim FieldName As String
         Dim SQL As String
@@ -73,14 +73,14 @@ Module mdlMySQL
                         If fld.Type = DataTypeEnum.adDate Then
                             If rs1.EOF Then
                                 TypeMySQL(UBound(TypeMySQL)) = fld.Type
-                                TypeMySQLLength(UBound(TypeMySQLLength)) = CInt(CStr(fld.DefinedSize))
+                                TypeMySQLLength(UBound(TypeMySQLLength)) = fld.DefinedSize
                             Else
-                                NoRecords = False
+                                found = False
                                 ' Rewinds before each date column. An earlier date column's scan
                                 ' may have moved the cursor, and every date column is judged from
                                 ' the first row on.
                                 rs1.MoveFirst()
-                                ' If RecordCount is -1, the body never runs. NoRecords then stays
+                                ' If RecordCount is -1, the body never runs. found then stays
                                 ' False and the column goes to the auto-increment check below.
                                 For n = 1 To rs1.RecordCount
                                     If rs1.EOF Then Exit For
@@ -97,39 +97,39 @@ Module mdlMySQL
                                             ' always 0.
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(123)
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = 0
-                                            NoRecords = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(FieldName).Value), DateFormat.GeneralDate) = rs1.Fields(FieldName).Value Then
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(122)
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = 0
-                                            NoRecords = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(FieldName).Value), DateFormat.ShortDate) = rs1.Fields(FieldName).Value Then
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(121)
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = 0
-                                            NoRecords = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(FieldName).Value), DateFormat.LongDate) = rs1.Fields(FieldName).Value Then
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(124)
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = 0
-                                            NoRecords = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(FieldName).Value), DateFormat.ShortTime) = rs1.Fields(FieldName).Value Then
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(125)
                                             TypeMySQLLength(UBound(TypeMySQLLength)) = 0
-                                            NoRecords = True
+                                            found = True
                                             Exit For
                                         Else
                                             TypeMySQL(UBound(TypeMySQL)) = CStr(fld.Type)
-                                            TypeMySQLLength(UBound(TypeMySQLLength)) = CInt(CStr(fld.DefinedSize))
-                                            NoRecords = True
+                                            TypeMySQLLength(UBound(TypeMySQLLength)) = fld.DefinedSize
+                                            found = True
                                             Exit For
                                         End If
                                     End If
                                 Next n
                             End If
                             '
-                            If NoRecords = False Then
+                            If found = False Then
                                 If Check4AutoNumberColType_MySQL(cnn, SchemaName, cmbSrcTables.Text, FieldName) Then
                                     ' 900 marks an auto-increment column. FieldTypeName_MySQL
                                     ' names it the same as type 3.
@@ -163,8 +163,7 @@ Module mdlMySQL
             ' failure.
             StoreDebugInfo("SUB:  MakeFieldList_MySQL - Message   : ", ex.Message, "", "", "", "")
             If rs1 IsNot Nothing Then
-                ' 1 is adStateOpen, so only an open recordset is closed.
-                If rs1.State = 1 Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = Nothing
             End If
         End Try
@@ -212,17 +211,17 @@ Module mdlMySQL
                                 ' index, so the table does.
                                 TypeMySQLIndex(UBound(TypeMySQLIndex)) = "UNIQUE PK_" & cmbSrcTables.Text & " ("
                                 '
-                                Dim TypeMySQLIndexValue As String = String.Empty
+                                Dim PrimColumnList As String = String.Empty
                                 Do
-                                    TypeMySQLIndexValue &= rs1.Fields("Column_name").Value & ","
+                                    PrimColumnList &= rs1.Fields("Column_name").Value & ","
                                     rs1.MoveNext()
                                 Loop Until rs1.EOF OrElse rs1.Fields("Key_name").Value <> "PRIMARY"
                                 rs1.MovePrevious()
-                                TypeMySQLIndexValue = Left(TypeMySQLIndexValue, TypeMySQLIndexValue.Length - 1)
+                                PrimColumnList = Left(PrimColumnList, PrimColumnList.Length - 1)
                                 ' With columns a and b, this gives "UNIQUE PK_t (a,b), ADD PRIMARY
                                 ' KEY (a,b". The closing ");" is added when the definition is
                                 ' closed.
-                                TypeMySQLIndex(UBound(TypeMySQLIndex)) &= TypeMySQLIndexValue & "), ADD PRIMARY KEY (" & TypeMySQLIndexValue
+                                TypeMySQLIndex(UBound(TypeMySQLIndex)) &= PrimColumnList & "), ADD PRIMARY KEY (" & PrimColumnList
                             Else
                                 If rs1.Fields("Key_name").Value <> LastIndex Then
                                     TypeMySQLIndex(UBound(TypeMySQLIndex)) = "INDEX " & rs1.Fields("Key_name").Value & " ("
@@ -255,14 +254,14 @@ Module mdlMySQL
         Catch ex As Exception
             StoreDebugInfo("SUB:  MakeIndexList_MySQL - Message   : ", ex.Message, "", "", "", "")
             If rs1 IsNot Nothing Then
-                If rs1.State = 1 Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = Nothing
             End If
         End Try
     End Sub
 
     Public Sub LoadData_MySQL(ByRef cnn As Connection, ByVal cmbSrcDBtype As ComboBox, ByVal cmbSrcTables As ComboBox, ByVal lstSrcTable As ListBox, ByRef lblRecordCount As Label, ByRef lblColumn As Label, ByRef gridData As System.Windows.Forms.DataGrid, ByRef FileName As Object, ByVal SchemaName As String)
-        Dim cls As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
+        Dim oFormLanguage As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
         Dim SQL As String
         Dim rstemp As New ADODB.Recordset
         Dim Result As Boolean = False
@@ -275,7 +274,7 @@ Module mdlMySQL
             Result = RecordsetOpen(cnn, rstemp, SQL, 1, 0)
             '
             If SimulateConversion Then
-                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cls.CultureInfo)
+                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", oFormLanguage.CultureInfo)
                 StoreDebugInfo("SUB:  LoadData_MySQL - Message   : ", msg & SQL, "", "", "", "")
             End If
             '
@@ -305,7 +304,7 @@ Module mdlMySQL
                 gridData.Text = "..." & Right(FileName, 20)
             End If
         Catch ex As Exception
-            msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message19", cls.CultureInfo)
+            msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message19", oFormLanguage.CultureInfo)
             StoreDebugInfo("SUB:  LoadData_MySQL - Message   : ", msg, "", "", "", "")
             StoreDebugInfo("SUB:  LoadData_MySQL - Message   : ", ex.Message, "", "", "", "")
             If ShowErrorMsgboxes Then MsgBox(msg & ex.Message, vbCritical)
@@ -318,7 +317,7 @@ Module mdlMySQL
     ''' </summary>
     Public Function GetDBTables_MySQL(ByRef cnn As Connection, ByVal DBName As TextBox, ByRef DBTables() As String, ByVal DBUsername As String, ByVal AllTables As System.Windows.Forms.CheckBox, ByVal SchemaName As String) As Boolean
         Dim TableName As String
-        Dim SchemaName2 As String
+        Dim sSchemaname As String
         Try
             ConnectDatabase(cnn, DBName.Tag)
             rs1 = cnn.OpenSchema(SchemaEnum.adSchemaTables)
@@ -326,16 +325,16 @@ Module mdlMySQL
             ReDim Preserve DBTables(0)
             Do While Not rs1.EOF And Not rs1.BOF
                 TableName = rs1.Fields("TABLE_NAME").Value
-                SchemaName2 = String.Empty
+                sSchemaname = String.Empty
                 '
                 If Not IsDBNull(rs1.Fields("TABLE_SCHEMA").Value) Then
-                    SchemaName2 = rs1.Fields("TABLE_SCHEMA").Value
+                    sSchemaname = rs1.Fields("TABLE_SCHEMA").Value
                 End If
                 '
                 StoreDebugInfo("Function:  GetDBTables_MySQL - sTablename : ", TableName, "", "", "", "")
-                StoreDebugInfo("Function:  GetDBTables_MySQL - sSchemaname: ", SchemaName2, "", "", "", "")
+                StoreDebugInfo("Function:  GetDBTables_MySQL - sSchemaname: ", sSchemaname, "", "", "", "")
                 '
-                If AllTables.Checked Or SchemaName2.ToUpper = DBUsername.ToUpper Or SchemaName2 = String.Empty Then
+                If AllTables.Checked Or sSchemaname.ToUpper = DBUsername.ToUpper Or sSchemaname = String.Empty Then
                     ReDim Preserve DBTables(UBound(DBTables) + 1)
                     DBTables(UBound(DBTables)) = TableName
                 End If
@@ -350,7 +349,7 @@ Module mdlMySQL
         Catch ex As Exception
             GetDBTables_MySQL = False
             If rs1 IsNot Nothing Then
-                If rs1.State = 1 Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = Nothing
             End If
             '
@@ -363,38 +362,38 @@ Module mdlMySQL
     End Function
 
     ''' <summary>
-    ''' Numbers other than 121 to 125 and 900 are ADO DataTypeEnum values. The others are the
-    ''' date-style and auto-increment codes set by MakeFieldList_MySQL.
+    ''' 121 to 125 and 900 are not ADO DataTypeEnum values but the date-style and auto-increment
+    ''' codes set by MakeFieldList_MySQL.
     ''' </summary>
     Public Function FieldTypeName_MySQL(ByRef FieldType As Short) As String
         Select Case FieldType
-            Case 17
+            Case DataTypeEnum.adUnsignedTinyInt
                 FieldTypeName_MySQL = "Byte"
-            Case 2
+            Case DataTypeEnum.adSmallInt
                 FieldTypeName_MySQL = "Integer"
-            Case 3, 900
+            Case DataTypeEnum.adInteger, 900
                 FieldTypeName_MySQL = "Long Integer"
-            Case 4
+            Case DataTypeEnum.adSingle
                 FieldTypeName_MySQL = "Single"
-            Case 5
+            Case DataTypeEnum.adDouble
                 FieldTypeName_MySQL = "Double"
-            Case 20, 21
+            Case DataTypeEnum.adBigInt, DataTypeEnum.adUnsignedBigInt
                 FieldTypeName_MySQL = "Big Integer"
-            Case 72
+            Case DataTypeEnum.adGUID
                 FieldTypeName_MySQL = "Replication ID"
-            Case 131
+            Case DataTypeEnum.adNumeric
                 FieldTypeName_MySQL = "Decimal"
-            Case 202
+            Case DataTypeEnum.adVarWChar
                 FieldTypeName_MySQL = "Text"
-            Case 203
+            Case DataTypeEnum.adLongVarWChar
                 FieldTypeName_MySQL = "Memo"
-            Case 7
+            Case DataTypeEnum.adDate
                 FieldTypeName_MySQL = "Date/Time"
-            Case 6
+            Case DataTypeEnum.adCurrency
                 FieldTypeName_MySQL = "Currency"
-            Case 11
+            Case DataTypeEnum.adBoolean
                 FieldTypeName_MySQL = "Yes/No"
-            Case 205
+            Case DataTypeEnum.adLongVarBinary
                 FieldTypeName_MySQL = "OLE Object"
             Case 121
                 FieldTypeName_MySQL = "Short Date"

@@ -20,7 +20,7 @@ Module mdlOracle
     ''' </summary>
     Public Sub MakeFieldList_Oracle(ByRef cnn As ADODB.Connection, ByVal SrcDBtype As ComboBox, ByVal cmbSrcTables As ComboBox, ByVal lstSrcTable As ListBox, ByRef TypeOracle() As String, ByRef TypeOracleLength() As Integer, ByRef TypeOracleNullable() As String, ByVal SchemaName As String)
         Dim fieldName As String, strFields As String
-        Dim fld As ADODB.Field, intColumn As Integer, intColumnCount As Short
+        Dim fld As ADODB.Field, intRow As Integer, intColumnCount As Short
         Dim blnDateTime As Boolean
         'init var
         blnDateTime = False
@@ -65,11 +65,11 @@ Module mdlOracle
                         ' Nullable grows in step with the other two arrays so all three share
                         ' indices, though no value is stored in it here.
                         ReDim Preserve TypeOracleNullable(UBound(TypeOracleNullable) + 1)
-                        ' Type 7 is ADO's adDate. Such columns are classified from the data. The
+                        ' Date columns are classified from the data. The
                         ' first non-null value decides, and the format tests run in a fixed order,
                         ' so the first format that reproduces the value wins. Codes 121 to 125 are
                         ' this program's own date and time kinds, named in FieldTypeName_Oracle.
-                        If fld.Type = 7 Then
+                        If fld.Type = DataTypeEnum.adDate Then
                             'perhaps a Datefield
                             If rs1.EOF Then
                                 'no records in table, so no way to check against
@@ -80,7 +80,7 @@ Module mdlOracle
                                 ' Each date column rescans from the first row, so an earlier scan
                                 ' does not affect where this one starts.
                                 rs1.MoveFirst()
-                                For intColumn = 1 To rs1.RecordCount
+                                For intRow = 1 To rs1.RecordCount
                                     If rs1.EOF Then
                                         'no more records to look further, so exit loop
                                         Exit For
@@ -139,7 +139,7 @@ Module mdlOracle
                                         blnDateTime = True
                                         Exit For
                                     End If
-                                Next intColumn
+                                Next intRow
                             End If
 
                             ' This branch is reached for an empty table, for a column that is null
@@ -183,7 +183,7 @@ Module mdlOracle
 
             'clean up
             If Not (rs1 Is Nothing) Then
-                If rs1.State = 1 Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = Nothing
             End If
         End Try
@@ -312,7 +312,7 @@ Module mdlOracle
                             rs1.MoveNext()
                             ' rs2 is closed after each index row so the next row can reopen it.
                             If Not (rs2 Is Nothing) Then
-                                If rs2.State = 1 Then rs2.Close()
+                                If rs2.State = ADODB.ObjectStateEnum.adStateOpen Then rs2.Close()
                                 rs2 = Nothing
                             End If
                             If rs1.EOF Then
@@ -344,11 +344,11 @@ Module mdlOracle
 
             'clean up
             If Not (rs1 Is Nothing) Then
-                If rs1.State = 1 Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = Nothing
             End If
             If Not (rs2 Is Nothing) Then
-                If rs2.State = 1 Then rs2.Close()
+                If rs2.State = ADODB.ObjectStateEnum.adStateOpen Then rs2.Close()
                 rs2 = Nothing
             End If
         End Try
@@ -390,7 +390,7 @@ Module mdlOracle
                     For i = 0 To rsGrid.Fields.Count - 1
                         ' Every grid column is typed String, so values show as text whatever their
                         ' source type.
-                        dts.Columns.Add(New System.Data.DataColumn(rsGrid.Fields(CObj(i)).Name, GetType(String)))
+                        dts.Columns.Add(New System.Data.DataColumn(rsGrid.Fields(i).Name, GetType(String)))
                     Next i
                     CountRow(rsGrid, dts)
                     gridData.DataSource = dts
@@ -448,7 +448,7 @@ Module mdlOracle
 
             'clean up
             If Not (rs1 Is Nothing) Then
-                If rs1.State = 1 Then rs1.Close()
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then rs1.Close()
                 rs1 = Nothing
             End If
 
@@ -462,42 +462,42 @@ Module mdlOracle
 
     ''' <summary>
     ''' Maps ADO type codes and this program's own codes to display names. 900 marks an auto-number
-    ''' column and shows as "Long Integer", like 3. 200 and 202 both show as "Text". Any other code
-    ''' gives "Type Is Not Defined".
+    ''' column and shows as "Long Integer", like adInteger. adVarChar and adVarWChar both show as
+    ''' "Text". Any other code gives "Type Is Not Defined".
     ''' </summary>
     Public Function FieldTypeName_Oracle(ByRef FieldType As Short) As String
         Select Case FieldType
-            Case 200
+            Case DataTypeEnum.adVarChar
                 FieldTypeName_Oracle = "Text"
-            Case 135
+            Case DataTypeEnum.adDBTimeStamp
                 FieldTypeName_Oracle = "Date"
-            Case 17
+            Case DataTypeEnum.adUnsignedTinyInt
                 FieldTypeName_Oracle = "Byte"
-            Case 2
+            Case DataTypeEnum.adSmallInt
                 FieldTypeName_Oracle = "Integer"
-            Case 3, 900
+            Case DataTypeEnum.adInteger, 900
                 FieldTypeName_Oracle = "Long Integer"
-            Case 4
+            Case DataTypeEnum.adSingle
                 FieldTypeName_Oracle = "Single"
-            Case 5
+            Case DataTypeEnum.adDouble
                 FieldTypeName_Oracle = "Double"
-            Case 20, 21
+            Case DataTypeEnum.adBigInt, DataTypeEnum.adUnsignedBigInt
                 FieldTypeName_Oracle = "Big Integer"
-            Case 72
+            Case DataTypeEnum.adGUID
                 FieldTypeName_Oracle = "Replication ID"
-            Case 131
+            Case DataTypeEnum.adNumeric
                 FieldTypeName_Oracle = "Decimal"
-            Case 202
+            Case DataTypeEnum.adVarWChar
                 FieldTypeName_Oracle = "Text"
-            Case 203
+            Case DataTypeEnum.adLongVarWChar
                 FieldTypeName_Oracle = "Memo"
-            Case 7
+            Case DataTypeEnum.adDate
                 FieldTypeName_Oracle = "Date/Time"
-            Case 6
+            Case DataTypeEnum.adCurrency
                 FieldTypeName_Oracle = "Currency"
-            Case 11
+            Case DataTypeEnum.adBoolean
                 FieldTypeName_Oracle = "Yes/No"
-            Case 205
+            Case DataTypeEnum.adLongVarBinary
                 FieldTypeName_Oracle = "OLE Object"
                 '*** special types ***
             Case 121

@@ -29,7 +29,7 @@ Module mdlPostgreSQL
                                         ByVal SchemaName As String)
         Dim sFld As String = String.Empty
         Dim sSql As String
-        Dim bFirst As Boolean
+        Dim found As Boolean
         Try
             If cmbSrcTables.Text = "" Then Exit Sub
             ' Table names beginning with MSys are skipped, and the column list keeps its previous
@@ -73,13 +73,13 @@ Module mdlPostgreSQL
                         ReDim Preserve TypePostgreSQLNullable(UBound(TypePostgreSQLNullable) + 1)
 
                         Dim i2 As Integer
-                        ' 7 is adDate; only these columns get their format guessed from the data.
-                        If fld.Type = 7 Then
+                        ' Only date columns get their format guessed from the data.
+                        If fld.Type = ADODB.DataTypeEnum.adDate Then
                             If rs1.EOF Then
                                 TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(fld.Type)
-                                TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = CStr(fld.DefinedSize)
+                                TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = fld.DefinedSize
                             Else
-                                bFirst = False
+                                found = False
                                 ' Each date column rescans from the first row, since an earlier
                                 ' column's scan leaves the cursor wherever it stopped.
                                 rs1.MoveFirst()
@@ -93,34 +93,34 @@ Module mdlPostgreSQL
                                     ElseIf FormatDateTime(CDate(rs1.Fields(sFld).Value), DateFormat.LongTime) = rs1.Fields(sFld).Value Then
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(123)
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = 0
-                                        bFirst = True
+                                        found = True
                                         Exit For
                                     ElseIf FormatDateTime(CDate(rs1.Fields(sFld).Value), DateFormat.GeneralDate) = rs1.Fields(sFld).Value Then
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(122)
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = 0
-                                        bFirst = True
+                                        found = True
                                         Exit For
                                     ElseIf FormatDateTime(CDate(rs1.Fields(sFld).Value), DateFormat.ShortDate) = rs1.Fields(sFld).Value Then
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(121)
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = 0
-                                        bFirst = True
+                                        found = True
                                         Exit For
                                     ElseIf FormatDateTime(CDate(rs1.Fields(sFld).Value), DateFormat.LongDate) = rs1.Fields(sFld).Value Then
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(124)
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = 0
-                                        bFirst = True
+                                        found = True
                                         Exit For
                                     ElseIf FormatDateTime(CDate(rs1.Fields(sFld).Value), DateFormat.ShortTime) = rs1.Fields(sFld).Value Then
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(125)
                                         TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = 0
-                                        bFirst = True
+                                        found = True
                                         Exit For
                                     Else
                                         ' A non-null value matching no format keeps the ADO type
-                                        ' and size. bFirst then skips the identity check below.
+                                        ' and size. found then skips the identity check below.
                                         TypePostgreSQL(UBound(TypePostgreSQL)) = CStr(fld.Type)
-                                        TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = CStr(fld.DefinedSize)
-                                        bFirst = True
+                                        TypePostgreSQLLength(UBound(TypePostgreSQLLength)) = fld.DefinedSize
+                                        found = True
                                         Exit For
                                     End If
                                 Next i2
@@ -128,7 +128,7 @@ Module mdlPostgreSQL
 
                             ' Reached when the table has no rows or the column holds only nulls.
                             ' The column is then handled like a non-date one.
-                            If Not bFirst Then
+                            If Not found Then
                                 If Check4AutoNumberColType_PostgreSQL(cnn, cmbSrcTables.Text, sFld) Then
                                     ' 900 marks an identity column. FieldTypeName_PostgreSQL names
                                     ' it like type 3.
@@ -284,7 +284,7 @@ Module mdlPostgreSQL
                         ByRef lblRecordCount As Label, ByRef lblColumn As Label, _
                         ByRef gridData As DataGrid, ByRef FileName As Object, ByVal SchemaName As String)
         Dim MyCurrentCulture As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, System.Globalization.cls_CultureInfoDisplayItem)
-        Dim rs2 As ADODB.Recordset = New ADODB.RecordsetClass
+        Dim rs2 As ADODB.Recordset = New ADODB.Recordset
         Dim bResult As Boolean = False
         Try
             ClearDataGrid(gridData)
@@ -315,11 +315,10 @@ Module mdlPostgreSQL
                 While rs2.EOF = False And rs2.BOF = False
                     Dim dt As New DataTable
                     Dim i As Short
-                    Dim iMax As Short = CShort(rs2.Fields.Count - 1)
-                    For i = 0 To iMax
+                    For i = 0 To rs2.Fields.Count - 1
                         ' Every column is typed String so any field value can be shown in the
                         ' preview.
-                        dt.Columns.Add(New DataColumn(rs2.Fields(CObj(i)).Name, GetType(String)))
+                        dt.Columns.Add(New DataColumn(rs2.Fields(i).Name, GetType(String)))
                     Next i
                     CountRow(rs2, dt)
                     gridData.DataSource = dt
@@ -409,46 +408,46 @@ Module mdlPostgreSQL
 
         Select Case FieldType
 
-            Case 17 ' dbbyte Boolean
+            Case ADODB.DataTypeEnum.adUnsignedTinyInt ' dbbyte Boolean
                 Return "Byte"
-            Case 2 ' dbinteger Int,
+            Case ADODB.DataTypeEnum.adSmallInt ' dbinteger Int,
                 Return "Integer"
 
             ' 900 is not an ADO type; MakeFieldList_PostgreSQL assigns it to identity columns.
-            Case 3, 900 ' dblong Int,
+            Case ADODB.DataTypeEnum.adInteger, 900 ' dblong Int,
                 Return "Long Integer"
 
-            Case 4 ' dbsingle Single,
+            Case ADODB.DataTypeEnum.adSingle ' dbsingle Single,
                 Return "Single"
 
-            Case 5 ' dbdouble Double,
+            Case ADODB.DataTypeEnum.adDouble ' dbdouble Double,
                 Return "Double"
 
-            Case 20, 21 ' dbbigint Int,
+            Case ADODB.DataTypeEnum.adBigInt, ADODB.DataTypeEnum.adUnsignedBigInt ' dbbigint Int,
                 Return "Big Integer"
 
-            Case 72 ' dbAutoNumber Int, 'never tested
+            Case ADODB.DataTypeEnum.adGUID ' dbAutoNumber Int, 'never tested
                 Return "Replication ID"
 
-            Case 131 ' dbdecimal 
+            Case ADODB.DataTypeEnum.adNumeric ' dbdecimal 
                 Return "Decimal"
 
-            Case 202 ' dbText string,
+            Case ADODB.DataTypeEnum.adVarWChar ' dbText string,
                 Return "Text"
 
-            Case 203 ' dbMemo string,
+            Case ADODB.DataTypeEnum.adLongVarWChar ' dbMemo string,
                 Return "Memo"
 
-            Case 7 ' dbDate datetime,
+            Case ADODB.DataTypeEnum.adDate ' dbDate datetime,
                 Return "Date/Time"
 
-            Case 6 ' dbCurrency decimal, 
+            Case ADODB.DataTypeEnum.adCurrency ' dbCurrency decimal, 
                 Return "Currency"
 
-            Case 11 ' dbBoolean Boolean,
+            Case ADODB.DataTypeEnum.adBoolean ' dbBoolean Boolean,
                 Return "Yes/No"
 
-            Case 205 ' dbBinary ?
+            Case ADODB.DataTypeEnum.adLongVarBinary ' dbBinary ?
                 Return "OLE Object"
 
             ' 121 to 125 come from the date-format guessing in MakeFieldList_PostgreSQL, not from

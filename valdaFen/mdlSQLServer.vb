@@ -71,13 +71,13 @@ Module mdlSQLServer
           ReDim Preserve TypeSQLServer(UBound(TypeSQLServer) + 1)
           ReDim Preserve TypeSQLServerLength(UBound(TypeSQLServerLength) + 1)
           ReDim Preserve TypeSQLServerNullable(UBound(TypeSQLServerNullable) + 1)
-          ' Type 7 is adDate. Such columns get a finer date/time code taken from the first
+          ' Date columns get a finer date/time code taken from the first
           ' non-null value.
-          If rd.Type = 7 Then
+          If rd.Type = DataTypeEnum.adDate Then
             'Diese DBWerte werden als Datumsfelder exportiert
             If rs1.EOF Then
               TypeSQLServer(UBound(TypeSQLServer)) = rd.Type
-              TypeSQLServerLength(UBound(TypeSQLServerLength)) = CInt(CStr(rd.DefinedSize))
+              TypeSQLServerLength(UBound(TypeSQLServerLength)) = rd.DefinedSize
             Else
               ' The order of checks matters: the first format whose output equals the stored value
               ' decides the code. Matches depend on the current culture's date and time patterns.
@@ -122,7 +122,7 @@ Module mdlSQLServer
                   ' A non-null value that fits none of the formats keeps the plain ADO type.
                   ' Checktype marks that a value was examined.
                   TypeSQLServer(UBound(TypeSQLServer)) = rd.Type
-                  TypeSQLServerLength(UBound(TypeSQLServerLength)) = CInt(CStr(rd.DefinedSize))
+                  TypeSQLServerLength(UBound(TypeSQLServerLength)) = rd.DefinedSize
                   Checktype = True
                   Exit For
                 End If
@@ -272,7 +272,7 @@ Module mdlSQLServer
                                 ByVal SchemaName As String)
     '
     'Loading Local Settings Back
-    Dim msgLS As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
+    Dim oFormLanguage As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
 
     Dim sqlstring As String
     Dim rs As New Recordset
@@ -287,7 +287,7 @@ Module mdlSQLServer
       OpenTable = RecordsetOpen(cnn, rs, sqlstring, 1, 0)
 
       If SimulateConversion Then
-        msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", msgLS.CultureInfo)
+        msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", oFormLanguage.CultureInfo)
         StoreDebugInfo("SUB:  " & "LoadData_SQLServer - Message   : ", msg & sqlstring, "", "", "", "")
       End If
 
@@ -322,7 +322,7 @@ Module mdlSQLServer
       End If
 
     Catch ex As Exception
-      msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message19", msgLS.CultureInfo) 'Can´t read Table
+      msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message19", oFormLanguage.CultureInfo) 'Can´t read Table
       StoreDebugInfo("SUB:  " & "LoadData_SQLServer - Message   : ", msg, "", "", "", "")
       StoreDebugInfo("SUB:  " & "LoadData_SQLServer - Message   : ", ex.Message, "", "", "", "")
       If ShowErrorMsgboxes Then MsgBox(msg & ex.Message, MsgBoxStyle.Critical)
@@ -343,7 +343,7 @@ Module mdlSQLServer
       ConnectDatabase(cnn, DBName.Tag)
 
       ' adSchemaTables lists entries from every schema, so the loop below filters them.
-      rs1 = cnn.OpenSchema(SchemaEnum.adSchemaTables, Type.Missing, Type.Missing)
+      rs1 = cnn.OpenSchema(SchemaEnum.adSchemaTables)
 
       ' Index 0 stays empty, and table names start at index 1.
       ReDim Preserve DBTables(0)

@@ -30,7 +30,7 @@ Module mdlSQLite
                                     ByRef TypeSQLiteLength As Integer(),
                                     ByRef TypeSQLiteNullable As String(),
                                     ByVal SchemaName As String)
-        Dim LongDateFormat As Boolean
+        Dim found As Boolean
         Dim field As Field
         Dim sFieldname As String
         Dim sSQL As String
@@ -78,7 +78,7 @@ Module mdlSQLite
                                 TypeSQLite(UBound(TypeSQLite)) = field.Type
                                 TypeSQLiteLength(UBound(TypeSQLiteLength)) = field.DefinedSize
                             Else
-                                LongDateFormat = False
+                                found = False
                                 ' All columns share one cursor; rewinding lets every date column
                                 ' scan from the first row.
                                 rs1.MoveFirst()
@@ -94,32 +94,32 @@ Module mdlSQLite
                                         If FormatDateTime(CDate(rs1.Fields(sFieldname).Value), DateFormat.LongTime) = rs1.Fields(sFieldname).Value Then
                                             TypeSQLite(UBound(TypeSQLite)) = 123
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = 0
-                                            LongDateFormat = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(sFieldname).Value), DateFormat.GeneralDate) = rs1.Fields(sFieldname).Value Then
                                             TypeSQLite(UBound(TypeSQLite)) = 122
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = 0
-                                            LongDateFormat = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(sFieldname).Value), DateFormat.ShortDate) = rs1.Fields(sFieldname).Value Then
                                             TypeSQLite(UBound(TypeSQLite)) = 121
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = 0
-                                            LongDateFormat = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(sFieldname).Value), DateFormat.LongDate) = rs1.Fields(sFieldname).Value Then
                                             TypeSQLite(UBound(TypeSQLite)) = 124
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = 0
-                                            LongDateFormat = True
+                                            found = True
                                             Exit For
                                         ElseIf FormatDateTime(CDate(rs1.Fields(sFieldname).Value), DateFormat.ShortTime) = rs1.Fields(sFieldname).Value Then
                                             TypeSQLite(UBound(TypeSQLite)) = 125
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = 0
-                                            LongDateFormat = True
+                                            found = True
                                             Exit For
                                         Else
                                             TypeSQLite(UBound(TypeSQLite)) = field.Type
                                             TypeSQLiteLength(UBound(TypeSQLiteLength)) = field.DefinedSize
-                                            LongDateFormat = True
+                                            found = True
                                             Exit For
                                         End If
                                     End If
@@ -129,7 +129,7 @@ Module mdlSQLite
 
                             ' Reached when no row decided the format, such as when every value is
                             ' null; the column is then treated like any other.
-                            If Not (LongDateFormat) Then
+                            If Not (found) Then
                                 If Check4AutoNumberColType_SQLite(cnn, cmbSrcTables.Text, sFieldname) Then
                                     ' 900 marks an auto-number column; FieldTypeName_SQLite
                                     ' reports it as Long Integer.
@@ -162,7 +162,7 @@ Module mdlSQLite
             ' cursor is not reset here.
             StoreDebugInfo("SUB:  MakeFieldList_SQLite - Message   : ", ex.Message)
             If Not rs1 Is Nothing Then
-                If rs1.State = 1 Then
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then
                     rs1.Close()
                 End If
                 rs1 = Nothing
@@ -189,7 +189,7 @@ Module mdlSQLite
         ' placeholder slot 0. Statements start at index 1.
         ReDim Preserve TypeSQLiteIndex(0)
         Try
-            If cmbSrcTables.Text?.ToString = "" Then Exit Sub
+            If cmbSrcTables.Text = "" Then Exit Sub
             If Left(cmbSrcTables.Text, 4) <> "MSys" Then
                 Cursor.Current = Cursors.WaitCursor
 
@@ -301,7 +301,7 @@ Module mdlSQLite
         Catch ex As Exception
             StoreDebugInfo("SUB:  MakeIndexList_SQLite - Message   : ", ex.Message)
             If Not rs1 Is Nothing Then
-                If rs1.State = 1 Then
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then
                     rs1.Close()
                 End If
                 rs1 = Nothing
@@ -318,7 +318,7 @@ Module mdlSQLite
                                ByRef gridData As Windows.Forms.DataGrid,
                                ByRef FileName As Object,
                                ByVal SchemaName As String)
-        Dim cci As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, System.Globalization.cls_CultureInfoDisplayItem)
+        Dim oFormLanguage As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, System.Globalization.cls_CultureInfoDisplayItem)
 
         Dim Table As DataTable
         Dim i As Short
@@ -335,7 +335,7 @@ Module mdlSQLite
             bRecordsetOpen = RecordsetOpen(cnn, rs, sSQL, 1, 0)
             ' In simulation mode the message and SQL are logged, but the data is still loaded.
             If SimulateConversion Then
-                msg = System.Globalization.cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cci.CultureInfo)
+                msg = System.Globalization.cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", oFormLanguage.CultureInfo)
                 StoreDebugInfo("SUB:  LoadData_SQLite - Message   : ", msg & sSQL)
             End If
             If bRecordsetOpen Then
@@ -364,7 +364,7 @@ Module mdlSQLite
             End If
 
         Catch ex As Exception
-            msg = System.Globalization.cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message19", cci.CultureInfo)
+            msg = System.Globalization.cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message19", oFormLanguage.CultureInfo)
             StoreDebugInfo("SUB:  LoadData_SQLite - Message   : ", msg)
             StoreDebugInfo("SUB:  LoadData_SQLite - Message   : ", ex.Message)
             If ShowErrorMsgboxes Then MsgBox(msg & ex.Message, MsgBoxStyle.Critical)
@@ -415,7 +415,7 @@ Module mdlSQLite
             ' Any error returns False and may leave DBTables partly filled.
             GetDBTables_SQLite = False
             If rs1 IsNot Nothing Then
-                If rs1.State = 1 Then
+                If rs1.State = ADODB.ObjectStateEnum.adStateOpen Then
                     rs1.Close()
                 End If
                 rs1 = Nothing
