@@ -302,10 +302,10 @@ Friend Module mdlTransferData_Access
             Dim AddFields As Boolean = False
             Dim firstcopyfield As Boolean = False
             Dim ColumnPosition As Short = 0
-            ' New String(400) gives slots 0 to 400, so at most 400 mapping entries fit from index
-            ' 1.
-            Dim TableFieldArray As String() = New String(400) {}
-            Dim ConvertTableMappingArray As String() = New String(400) {}
+            ' New String(MaxNoOfAttr) gives slots 0 to MaxNoOfAttr, so at most MaxNoOfAttr mapping
+            ' entries fit from index 1.
+            Dim TableFieldArray As String() = New String(MaxNoOfAttr) {}
+            Dim ConvertTableMappingArray As String() = New String(MaxNoOfAttr) {}
             Dim fSourceFields As String = String.Empty
             Dim fCrossLoadingTable As String = String.Empty
             Dim CrossLoadingTable As String = String.Empty
@@ -929,8 +929,8 @@ InsertRow:
         Dim AddFields As Boolean = False
         Dim fsize As Boolean = False
         Dim ColumnPosition As Short = 0
-        Dim TableFieldArray As String() = New String(400) {}
-        Dim ConvertTableMappingArray As String() = New String(400) {}
+        Dim TableFieldArray As String() = New String(MaxNoOfAttr) {}
+        Dim ConvertTableMappingArray As String() = New String(MaxNoOfAttr) {}
         Dim fSourceFields As String = String.Empty
         Dim fCrossLoadingTable As String = String.Empty
         Dim CrossLoadingTable As String = String.Empty

@@ -444,9 +444,9 @@ Module mdlTransferData_Oracle
             Dim boolMultipleMapping As Boolean = False
             Dim shortMultiplemapping As Short = 0
             ' Slot 0 of the mapping arrays is not read by the field loop. Entries start at 1 and
-            ' the first empty slot ends the list, so at most 400 entries are seen.
-            Dim ArrayQuelltabelle(400) As String
-            Dim ArrayZieltabelle(400) As String
+            ' the first empty slot ends the list, so at most MaxNoOfAttr entries are seen.
+            Dim ArrayQuelltabelle(MaxNoOfAttr) As String
+            Dim ArrayZieltabelle(MaxNoOfAttr) As String
             Dim strSourceFieldtableName As String = String.Empty
             Dim strTargetFieldtableName As String = String.Empty
             Dim strArray As String = String.Empty
@@ -1213,8 +1213,8 @@ Module mdlTransferData_Oracle
                 Dim boolMapping As Boolean = False
                 Dim boolMultipleMapping As Boolean = False
                 Dim shortMultiplemapping As Short = 0
-                Dim ArrayQuelltabelle(400) As String
-                Dim ArrayZieltabelle(400) As String
+                Dim ArrayQuelltabelle(MaxNoOfAttr) As String
+                Dim ArrayZieltabelle(MaxNoOfAttr) As String
                 Dim strSourceFieldtableName As String = String.Empty
                 Dim strTargetFieldtableName As String = String.Empty
                 InitMappingVariables(ArrayQuelltabelle, ArrayZieltabelle, strSourceFieldtableName, strTargetFieldtableName, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, boolMapping)

@@ -284,15 +284,15 @@ Module mdlTransferData_SQLServer
             Dim TblNameModifIns As Boolean = False
             Dim SplitCopyTableActualColumnStarted As Boolean = False
             Dim i As Short = 0
-            Dim SplitCopyTableDestination(400) As String
-            Dim SplitCopyColumnsPart(400) As String
+            Dim SplitCopyTableDestination(MaxNoOfAttr) As String
+            Dim SplitCopyColumnsPart(MaxNoOfAttr) As String
             Dim SplitCopyTableNewName As String = String.Empty
             Dim CopyColumnsNewName As String = String.Empty
             Dim SplitCopyTableDestination1 As String = String.Empty
             Dim CopyColumnsLastPart As String = String.Empty
             Dim CopyColumnsActualPart As String = String.Empty
-            ' SplitCopyTableDestination has 401 slots; the lookup below reads from slot 1 up to
-            ' the first empty one.
+            ' SplitCopyTableDestination has MaxNoOfAttr + 1 slots; the lookup below reads from slot 1
+            ' up to the first empty one.
             InitMappingVariables(SplitCopyTableDestination, SplitCopyColumnsPart, SplitCopyTableNewName, CopyColumnsNewName, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, TblNameModifIns)
             'Get data from Access
             SqlStrInsTable = retrieveDataFromSourceTable(SplitCopyTableNewName, SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text)
@@ -1014,8 +1014,8 @@ isnull:
             Dim TblNameModifIns As Boolean = False
             Dim SplitCopyTableActualColumnStarted As Boolean = False
             Dim i As Short = 0
-            Dim SplitCopyTableDestination(400) As String
-            Dim SplitCopyColumnsPart(400) As String
+            Dim SplitCopyTableDestination(MaxNoOfAttr) As String
+            Dim SplitCopyColumnsPart(MaxNoOfAttr) As String
             Dim SplitCopyTableNewName As String = String.Empty
             Dim CopyColumnsNewName As String = String.Empty
             With frmDBConverter
