@@ -260,14 +260,14 @@ Friend Module mdlTransferData_Access
         Dim data As String = ""
         Dim copy As Object = False
 
-        Dim FromFormat_Date As String = String.Empty
-        Dim FromFormat_Time As String = String.Empty
-        Dim FromFormat_DateTime As String = String.Empty
-        Dim FromFormat_DateTime2 As String = String.Empty
-        Dim FromFormat_DateTime3 As String = String.Empty
-        Dim ToFormat_Date As String = String.Empty
-        Dim ToFormat_Time As String = String.Empty
-        Dim ToFormat_DateTime As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim strDBTypeSource As String = String.Empty
         Dim strDBTypeDestination As String = String.Empty
 
@@ -289,7 +289,7 @@ Friend Module mdlTransferData_Access
             End If
             ' The From and To format strings are filled by reference from settings keys such as
             ' "DateTimeFormat_Access".
-            DetermineDateTimeFormat("DateTimeFormat_" & strDBTypeSource, "DateTimeFormat_" & strDBTypeDestination, FromFormat_Date, FromFormat_Time, FromFormat_DateTime, FromFormat_DateTime2, FromFormat_DateTime3, ToFormat_Date, ToFormat_Time, ToFormat_DateTime)
+            DetermineDateTimeFormat("DateTimeFormat_" & strDBTypeSource, "DateTimeFormat_" & strDBTypeDestination, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", mLanguageItem.CultureInfo)
             Dim sMessage54 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", mLanguageItem.CultureInfo)
@@ -425,7 +425,7 @@ Friend Module mdlTransferData_Access
                                             modSELFMADE.StoreDebugInfo("SUB:  CopyTableData_Access - Invalid date: ", data, "", "", "", "")
                                         End If
                                     End If
-                                    data = ConvDateFromSource2Targetformat(data, CDbl(TypeAccess(j)), FromFormat_DateTime3, ToFormat_Date, ToFormat_Time, ToFormat_DateTime)
+                                    data = ConvDateFromSource2Targetformat(data, CDbl(TypeAccess(j)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                                     ' Only single-token values are reformatted. A value that still
                                     ' contains a space after conversion is kept as
                                     ' ConvDateFromSource2Targetformat returned it.
@@ -437,23 +437,23 @@ Friend Module mdlTransferData_Access
                                             ' culture.
                                             data = Replace(data, "/", ".")
                                             data = DateRemoveGarbage(data)
-                                            data = Format(CDate(data), FromFormat_Date)
+                                            data = Format(CDate(data), dtFmt_7_121)
                                         ElseIf TypeAccess(j) = 122 Or TypeAccess(j) = 135 Then
                                             data = Replace(data, "/", ".")
                                             data = DateRemoveGarbage(data)
-                                            data = Format(CDate(data), FromFormat_Time)
+                                            data = Format(CDate(data), dtFmt_122_135)
                                         ElseIf TypeAccess(j) = 123 Then
                                             data = Replace(data, "/", ".")
                                             data = DateRemoveGarbage(data)
-                                            data = Format(CDate(data), FromFormat_DateTime)
+                                            data = Format(CDate(data), dtFmt_123)
                                         ElseIf TypeAccess(j) = 124 Then
                                             data = Replace(data, "/", ".")
                                             data = DateRemoveGarbage(data)
-                                            data = Format(CDate(data), FromFormat_Date)
+                                            data = Format(CDate(data), dtFmt_7_121)
                                         ElseIf TypeAccess(j) = 125 Then
                                             data = Replace(data, "/", ".")
                                             data = DateRemoveGarbage(data)
-                                            data = Format(CDate(data), FromFormat_DateTime2)
+                                            data = Format(CDate(data), dtFmt_125)
                                         End If
                                     End If
                                     TypeAccess(j) = TypeOfColumn
@@ -912,14 +912,14 @@ InsertRow:
         Dim dr As DataRow
         Dim dc As DataColumn
 
-        Dim FromFormat_Date As String = String.Empty
-        Dim FromFormat_Time As String = String.Empty
-        Dim FromFormat_DateTime As String = String.Empty
-        Dim FromFormat_DateTime2 As String = String.Empty
-        Dim FromFormat_DateTime3 As String = String.Empty
-        Dim ToFormat_Date As String = String.Empty
-        Dim ToFormat_Time As String = String.Empty
-        Dim ToFormat_DateTime As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim strDBTypeSource As String = String.Empty
         Dim strDBTypeDestination As String = String.Empty
 
@@ -950,7 +950,7 @@ InsertRow:
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 strDBTypeDestination = "SQLServer"
             End If
-            DetermineDateTimeFormat("DateTimeFormat_" & strDBTypeSource, "DateTimeFormat_" & strDBTypeDestination, FromFormat_Date, FromFormat_Time, FromFormat_DateTime, FromFormat_DateTime2, FromFormat_DateTime3, ToFormat_Date, ToFormat_Time, ToFormat_DateTime)
+            DetermineDateTimeFormat("DateTimeFormat_" & strDBTypeSource, "DateTimeFormat_" & strDBTypeDestination, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
             j = 0
             strSql2 = " ("
             strSql3 = " values ("
@@ -1022,28 +1022,28 @@ InsertRow:
                             End If
 
                             'Format the datetime after converting.
-                            data = ConvDateFromSource2Targetformat(data, CDbl(TypeAccess(j)), FromFormat_DateTime3, ToFormat_Date, ToFormat_Time, ToFormat_DateTime)
+                            data = ConvDateFromSource2Targetformat(data, CDbl(TypeAccess(j)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                             If Len(data) > 0 And InStr(data, " ") = 0 Then
                                 If TypeAccess(j) = 7 Or TypeAccess(j) = 121 Then
                                     data = Replace(data, "/", ".")
                                     data = DateRemoveGarbage(data)
-                                    data = Format(CDate(data), FromFormat_Date)
+                                    data = Format(CDate(data), dtFmt_7_121)
                                 ElseIf TypeAccess(j) = 122 Or TypeAccess(j) = 135 Then
                                     data = Replace(data, "/", ".")
                                     data = DateRemoveGarbage(data)
-                                    data = Format(CDate(data), FromFormat_Time)
+                                    data = Format(CDate(data), dtFmt_122_135)
                                 ElseIf TypeAccess(j) = 123 Then
                                     data = Replace(data, "/", ".")
                                     data = DateRemoveGarbage(data)
-                                    data = Format(CDate(data), FromFormat_DateTime)
+                                    data = Format(CDate(data), dtFmt_123)
                                 ElseIf TypeAccess(j) = 124 Then
                                     data = Replace(data, "/", ".")
                                     data = DateRemoveGarbage(data)
-                                    data = Format(CDate(data), FromFormat_Date)
+                                    data = Format(CDate(data), dtFmt_7_121)
                                 ElseIf TypeAccess(j) = 125 Then
                                     data = Replace(data, "/", ".")
                                     data = DateRemoveGarbage(data)
-                                    data = Format(CDate(data), FromFormat_DateTime2)
+                                    data = Format(CDate(data), dtFmt_125)
                                 End If
                             End If
                             TypeAccess(j) = TypeOfColumn

@@ -405,16 +405,16 @@ Module mdlTransferData_Oracle
 
         value0 = ""
         Dim boolComma As Object = False
-        Dim strDatefmt_Source As String = String.Empty
-        Dim strDatefmt_Destination As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
         Dim strSourceDBTypeName As String = String.Empty
-        Dim strTimefmt_Source As String = String.Empty
-        Dim strTimefmt_Destination As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim strDestinationDBTypeName As String = String.Empty
-        Dim strDatefmt_MySQL As String = String.Empty
-        Dim strTimestampfmt_MySQL As String = String.Empty
-        Dim strTimefmt_MySQL As String = String.Empty
-        Dim strDateTimeFormat_MySQL As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
 
         Try
 
@@ -433,7 +433,7 @@ Module mdlTransferData_Oracle
                 strDestinationDBTypeName = "SQLServer"
             End If
 
-            DetermineDateTimeFormat("DateTimeFormat_" & strSourceDBTypeName, "DateTimeFormat_" & strDestinationDBTypeName, strDatefmt_MySQL, strTimestampfmt_MySQL, strTimefmt_MySQL, strDateTimeFormat_MySQL, strDatefmt_Source, strDatefmt_Destination, strTimefmt_Source, strTimefmt_Destination)
+            DetermineDateTimeFormat("DateTimeFormat_" & strSourceDBTypeName, "DateTimeFormat_" & strDestinationDBTypeName, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", DBLanguage.CultureInfo)
             Dim Expression5 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", DBLanguage.CultureInfo) ' werden in die Tabelle
@@ -583,7 +583,7 @@ Module mdlTransferData_Oracle
                                                 StoreDebugInfo("SUB:  CopyTableData_Oracle - Invalid date: ", value0)
                                             End If
                                         End If
-                                        value0 = ConvDateFromSource2Targetformat(value0, CDbl(TypeAccess(i)), strDatefmt_Source, strDatefmt_Destination, strTimefmt_Source, strTimefmt_Destination)
+                                        value0 = ConvDateFromSource2Targetformat(value0, CDbl(TypeAccess(i)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                                         '###################################
                                         ' check for DATE fields to remove garbage
                                         '###################################
@@ -597,23 +597,23 @@ Module mdlTransferData_Oracle
                                             If TypeAccess(i) = 7 Or TypeAccess(i) = 121 Then
                                                 value0 = Replace(value0, "/", ".")
                                                 value0 = DateRemoveGarbage(value0)
-                                                value0 = Format(CDate(value0), strDatefmt_MySQL)
+                                                value0 = Format(CDate(value0), dtFmt_7_121)
                                             ElseIf TypeAccess(i) = 122 Or TypeAccess(i) = 135 Then
                                                 value0 = Replace(value0, "/", ".")
                                                 value0 = DateRemoveGarbage(value0)
-                                                value0 = Format(CDate(value0), strTimestampfmt_MySQL)
+                                                value0 = Format(CDate(value0), dtFmt_122_135)
                                             ElseIf TypeAccess(i) = 123 Then
                                                 value0 = Replace(value0, "/", ".")
                                                 value0 = DateRemoveGarbage(value0)
-                                                value0 = Format(CDate(value0), strTimefmt_MySQL)
+                                                value0 = Format(CDate(value0), dtFmt_123)
                                             ElseIf TypeAccess(i) = 124 Then
                                                 value0 = Replace(value0, "/", ".")
                                                 value0 = DateRemoveGarbage(value0)
-                                                value0 = Format(CDate(value0), strDatefmt_MySQL)
+                                                value0 = Format(CDate(value0), dtFmt_7_121)
                                             ElseIf TypeAccess(i) = 125 Then
                                                 value0 = Replace(value0, "/", ".")
                                                 value0 = DateRemoveGarbage(value0)
-                                                value0 = Format(CDate(value0), strDateTimeFormat_MySQL)
+                                                value0 = Format(CDate(value0), dtFmt_125)
                                             End If
                                             ' Codes 5 and 131 get their comma back after the
                                             ' comma-to-point step: 3,14 and 3.14 both end as 3,14.
@@ -1177,15 +1177,15 @@ Module mdlTransferData_Oracle
         Dim dRow As DataRow
         Dim dColumn As DataColumn
         Dim strTemp As Object
-        Dim strDatefmt_MySQL As String = String.Empty
-        Dim strTimestampfmt_MySQL As String = String.Empty
-        Dim strTimefmt_MySQL As String = String.Empty
-        Dim strDateTimeFormat_MySQL As String = String.Empty
-        Dim strDatefmt_Source As String = String.Empty
-        Dim strDatefmt_Destination As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
         Dim strSourceDBTypeName As String = String.Empty
-        Dim strTimefmt_Source As String = String.Empty
-        Dim strTimefmt_Destination As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim strDestinationDBTypeName As String = String.Empty
         Dim boolComma As Object = False
         Dim strSourceTableFieldMapping As String = String.Empty
@@ -1204,7 +1204,7 @@ Module mdlTransferData_Oracle
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 strDestinationDBTypeName = "SQLServer"
             End If
-            DetermineDateTimeFormat("DateTimeFormat_" & strSourceDBTypeName, "DateTimeFormat_" & strDestinationDBTypeName, strDatefmt_MySQL, strTimestampfmt_MySQL, strTimefmt_MySQL, strDateTimeFormat_MySQL, strDatefmt_Source, strDatefmt_Destination, strTimefmt_Source, strTimefmt_Destination)
+            DetermineDateTimeFormat("DateTimeFormat_" & strSourceDBTypeName, "DateTimeFormat_" & strDestinationDBTypeName, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             i = 0
             strSQLFields = " ("
@@ -1286,28 +1286,28 @@ Module mdlTransferData_Oracle
                                     StoreDebugInfo("SUB:  CopyRowData_Oracle - Invalid date: ", value0)
                                 End If
                             End If
-                            value0 = ConvDateFromSource2Targetformat(value0, CDbl(TypeAccess(i)), strDatefmt_Source, strDatefmt_Destination, strTimefmt_Source, strTimefmt_Destination)
+                            value0 = ConvDateFromSource2Targetformat(value0, CDbl(TypeAccess(i)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                             If Len(value0) > 0 And InStr(value0, " ") = 0 Then
                                 If TypeAccess(i) = 7 Or TypeAccess(i) = 121 Then
                                     value0 = Replace(value0, "/", ".")
                                     value0 = DateRemoveGarbage(value0)
-                                    value0 = Format(CDate(value0), strDatefmt_MySQL)
+                                    value0 = Format(CDate(value0), dtFmt_7_121)
                                 ElseIf TypeAccess(i) = 122 Or TypeAccess(i) = 135 Then
                                     value0 = Replace(value0, "/", ".")
                                     value0 = DateRemoveGarbage(value0)
-                                    value0 = Format(CDate(value0), strTimestampfmt_MySQL)
+                                    value0 = Format(CDate(value0), dtFmt_122_135)
                                 ElseIf TypeAccess(i) = 123 Then
                                     value0 = Replace(value0, "/", ".")
                                     value0 = DateRemoveGarbage(value0)
-                                    value0 = Format(CDate(value0), strTimefmt_MySQL)
+                                    value0 = Format(CDate(value0), dtFmt_123)
                                 ElseIf TypeAccess(i) = 124 Then
                                     value0 = Replace(value0, "/", ".")
                                     value0 = DateRemoveGarbage(value0)
-                                    value0 = Format(CDate(value0), strDatefmt_MySQL)
+                                    value0 = Format(CDate(value0), dtFmt_7_121)
                                 ElseIf TypeAccess(i) = 125 Then
                                     value0 = Replace(value0, "/", ".")
                                     value0 = DateRemoveGarbage(value0)
-                                    value0 = Format(CDate(value0), strDateTimeFormat_MySQL)
+                                    value0 = Format(CDate(value0), dtFmt_125)
                                 End If
                                 If value0 = "True" Then
                                     value0 = "1"

@@ -247,16 +247,16 @@ Module mdlTransferData_SQLServer
         Dim Move1 As Boolean = False
         Dim TblNameModifCreate As Boolean = False
 
-        Dim dateformat_access As String = String.Empty
-        Dim timeformat_access As String = String.Empty
-        Dim timestampformat_access As String = String.Empty
-        Dim otherdate1format_access As String = String.Empty
-        Dim otherdate2format_access As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim sourceDBtype As String = String.Empty
         Dim destDBtype As String = String.Empty
-        Dim dateformat_To As String = String.Empty
-        Dim timeformat_To As String = String.Empty
-        Dim datetimeformat_To As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
 
         Try
             sourceDBtype = frmDBConverter.cmbSrcDBtype.Text
@@ -271,7 +271,7 @@ Module mdlTransferData_SQLServer
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 destDBtype = "SQLServer"
             End If
-            DetermineDateTimeFormat("DateTimeFormat_" & sourceDBtype, "DateTimeFormat_" & destDBtype, dateformat_access, timeformat_access, datetimeformat_To, timestampformat_access, dateformat_To, timeformat_To, otherdate1format_access, otherdate2format_access)
+            DetermineDateTimeFormat("DateTimeFormat_" & sourceDBtype, "DateTimeFormat_" & destDBtype, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", cultureInfoDisplayItem.CultureInfo))
             Dim AccessInfo As String = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", cultureInfoDisplayItem.CultureInfo))
@@ -409,7 +409,7 @@ Module mdlTransferData_SQLServer
                                             StoreDebugInfo("SUB:  CopyTableData_SQLServer - Invalid date: ", Temp, "", "", "", "")
                                         End If
                                     End If
-                                    Temp = ConvDateFromSource2Targetformat(Temp, CDbl(TypeAccess(ToBeIgnored)), dateformat_To, timeformat_To, otherdate1format_access, otherdate2format_access)
+                                    Temp = ConvDateFromSource2Targetformat(Temp, CDbl(TypeAccess(ToBeIgnored)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                                     ' Only non-empty values without a space are reformatted. A
                                     ' value that already holds date and time separated by a space
                                     ' stays as ConvDateFromSource2Targetformat returned it.
@@ -421,27 +421,27 @@ Module mdlTransferData_SQLServer
                                             ' DateRemoveGarbage first turns a bare midnight time
                                             ' into today's date.
                                             Temp = DateRemoveGarbage(Temp)
-                                            Temp = Format$(CDate(Temp), dateformat_access)
+                                            Temp = Format$(CDate(Temp), dtFmt_7_121)
                                         ElseIf TypeAccess(ToBeIgnored) = 122 Or TypeAccess(ToBeIgnored) = 135 Then
                                             'Datum groß (MySQL-Syntax geändert)
                                             Temp = Replace(Temp, "/", ".")
                                             Temp = DateRemoveGarbage(Temp)
-                                            Temp = Format$(CDate(Temp), timeformat_access)
+                                            Temp = Format$(CDate(Temp), dtFmt_122_135)
                                         ElseIf TypeAccess(ToBeIgnored) = 123 Then
                                             'Datum klein
                                             Temp = Replace(Temp, "/", ".")
                                             Temp = DateRemoveGarbage(Temp)
-                                            Temp = Format$(CDate(Temp), datetimeformat_To)
+                                            Temp = Format$(CDate(Temp), dtFmt_123)
                                         ElseIf TypeAccess(ToBeIgnored) = 124 Then
                                             'Datum groß
                                             Temp = Replace(Temp, "/", ".")
                                             Temp = DateRemoveGarbage(Temp)
-                                            Temp = Format$(CDate(Temp), dateformat_access)
+                                            Temp = Format$(CDate(Temp), dtFmt_7_121)
                                         ElseIf TypeAccess(ToBeIgnored) = 125 Then
                                             'Datum groß
                                             Temp = Replace(Temp, "/", ".")
                                             Temp = DateRemoveGarbage(Temp)
-                                            Temp = Format$(CDate(Temp), timestampformat_access)
+                                            Temp = Format$(CDate(Temp), dtFmt_125)
                                         End If
                                     End If
                                     TypeAccess(ToBeIgnored) = TypeOfColumn
@@ -976,16 +976,16 @@ isnull:
         Dim Move1 As Boolean = False
         Dim TblNameModifCreate As Boolean = False
 
-        Dim dateformat_access As String = String.Empty
-        Dim timeformat_access As String = String.Empty
-        Dim timestampformat_access As String = String.Empty
-        Dim otherdate1format_access As String = String.Empty
-        Dim otherdate2format_access As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim sourceDBtype As String = String.Empty
         Dim destDBtype As String = String.Empty
-        Dim dateformat_To As String = String.Empty
-        Dim timeformat_To As String = String.Empty
-        Dim datetimeformat_To As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
         Dim SplitCopyTableLastColumn As Object = False
         Dim SplitCopyTableDestination1 As String = String.Empty
         Dim CopyColumnsLastPart As String = String.Empty
@@ -1004,7 +1004,7 @@ isnull:
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 destDBtype = "SQLServer"
             End If
-            DetermineDateTimeFormat("DateTimeFormat_" & sourceDBtype, "DateTimeFormat_" & destDBtype, dateformat_access, timeformat_access, datetimeformat_To, timestampformat_access, dateformat_To, timeformat_To, otherdate1format_access, otherdate2format_access)
+            DetermineDateTimeFormat("DateTimeFormat_" & sourceDBtype, "DateTimeFormat_" & destDBtype, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             ToBeIgnored = 0
             SqlStrInsTable2 = " ("
@@ -1081,33 +1081,33 @@ isnull:
                                     StoreDebugInfo("SUB:  CopyRowData_SQLServer - Invalid date: ", Temp, "", "", "", "")
                                 End If
                             End If
-                            Temp = ConvDateFromSource2Targetformat(Temp, CDbl(TypeAccess(ToBeIgnored)), dateformat_To, timeformat_To, otherdate1format_access, otherdate2format_access)
+                            Temp = ConvDateFromSource2Targetformat(Temp, CDbl(TypeAccess(ToBeIgnored)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                             If Len(Temp) > 0 And InStr(Temp, " ") = 0 Then
                                 If TypeAccess(ToBeIgnored) = 7 Or TypeAccess(ToBeIgnored) = 121 Then
                                     'Datum klein (MySQL-Syntax geändert)
                                     Temp = Replace(Temp, "/", ".")
                                     Temp = DateRemoveGarbage(Temp)
-                                    Temp = Format$(CDate(Temp), dateformat_access)
+                                    Temp = Format$(CDate(Temp), dtFmt_7_121)
                                 ElseIf TypeAccess(ToBeIgnored) = 122 Or TypeAccess(ToBeIgnored) = 135 Then
                                     'Datum groß (MySQL-Syntax geändert)
                                     Temp = Replace(Temp, "/", ".")
                                     Temp = DateRemoveGarbage(Temp)
-                                    Temp = Format$(CDate(Temp), timeformat_access)
+                                    Temp = Format$(CDate(Temp), dtFmt_122_135)
                                 ElseIf TypeAccess(ToBeIgnored) = 123 Then
                                     'Datum klein
                                     Temp = Replace(Temp, "/", ".")
                                     Temp = DateRemoveGarbage(Temp)
-                                    Temp = Format$(CDate(Temp), datetimeformat_To)
+                                    Temp = Format$(CDate(Temp), dtFmt_123)
                                 ElseIf TypeAccess(ToBeIgnored) = 124 Then
                                     'Datum groß
                                     Temp = Replace(Temp, "/", ".")
                                     Temp = DateRemoveGarbage(Temp)
-                                    Temp = Format$(CDate(Temp), dateformat_access)
+                                    Temp = Format$(CDate(Temp), dtFmt_7_121)
                                 ElseIf TypeAccess(ToBeIgnored) = 125 Then
                                     'Datum groß
                                     Temp = Replace(Temp, "/", ".")
                                     Temp = DateRemoveGarbage(Temp)
-                                    Temp = Format$(CDate(Temp), timestampformat_access)
+                                    Temp = Format$(CDate(Temp), dtFmt_125)
                                 End If
                             End If
                             TypeAccess(ToBeIgnored) = TypeOfColumn
