@@ -393,7 +393,7 @@ Friend Module mdlTransferData_Access
                                 Else
                                     ' Code 205 is written as 0 and skips the character cleanup, so
                                     ' such values arrive as "0".
-                                    If rs.Fields(j).Type = 205 Then 'IMAGE type in MS-SQL database
+                                    If rs.Fields(j).Type = DataTypeEnum.adLongVarBinary Then 'IMAGE type in MS-SQL database
                                         data = 0
                                     Else
                                         data = NonNull((rs.Fields(j).Value)) '' convert Null values to empty string

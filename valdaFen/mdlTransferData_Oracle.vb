@@ -536,7 +536,7 @@ Module mdlTransferData_Oracle
                                     Else
                                         ' Fields whose ADO Type is 205 are not read. The text 0 is
                                         ' written in their place.
-                                        If .Fields(i).Type = 205 Then
+                                        If .Fields(i).Type = ADODB.DataTypeEnum.adLongVarBinary Then
                                             value0 = 0
                                         Else
                                             strTemp = .Fields(i).Value

@@ -378,7 +378,7 @@ Module mdlTransferData_SQLServer
                                 Else
                                     ' Fields of type 205 are written as 0 instead of their
                                     ' content.
-                                    If rs1.Fields(ToBeIgnored).Type = 205 Then
+                                    If rs1.Fields(ToBeIgnored).Type = DataTypeEnum.adLongVarBinary Then
                                         Temp = 0
                                     Else
                                         Temp = NonNull(rs1.Fields(ToBeIgnored).Value)
