@@ -404,7 +404,7 @@ Friend Module mdlTransferData_Access
                                             ' carry the culture's decimal comma.
                                             data = Replace(data, "'", "''")
                                             data = Replace(data, Chr(18), " ")
-                                            data = Replace(data, Chr(0), "")
+                                            data = Replace(data, vbNullChar, "")
                                             ' Set comma in numbers to point
                                             If Not TypeOf rs.Fields(j).Value Is String Then data = Replace(data, ",", ".")
                                         End If
@@ -1003,7 +1003,7 @@ InsertRow:
                             If data <> "" Then
                                 data = Replace(data, "'", "''")
                                 data = Replace(data, Chr(18), " ")
-                                data = Replace(data, Chr(0), "")
+                                data = Replace(data, vbNullChar, "")
                                 ' Set comma in numbers to point
                                 If Not TypeOf dr.Item(dc, DataRowVersion.Current) Is String Then data = Replace(data, ",", ".")
                             End If
