@@ -418,7 +418,7 @@ Friend Module mdlTransferData_Access
                                     ' code is put back after the conversion, for the next row.
                                     Dim TypeOfColumn As String = TypeAccess(j)
                                     If ChangeTimestamp2TextColumnFormat And (TypeAccess(j) <> 121 And TypeAccess(j) <> 122 And TypeAccess(j) <> 123 And TypeAccess(j) <> 124 And TypeAccess(j) <> 7 And TypeAccess(j) <> 135) Then
-                                        If DateTime.TryParse(Convert.ToString(data), Nothing) = True Then
+                                        If DateTime.TryParse(data, Nothing) = True Then
                                             TypeAccess(j) = 122
                                             modSELFMADE.StoreDebugInfo("SUB:  CopyTableData_Access - Valid date: ", data, "", "", "", "")
                                         Else

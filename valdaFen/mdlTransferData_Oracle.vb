@@ -576,7 +576,7 @@ Module mdlTransferData_Oracle
                                             ' may count as a date. Since commas were turned into
                                             ' points above, 1,5 is affected too.
                                             Dim datTestDatumWert As Date
-                                            If Date.TryParse(Convert.ToString(value0), datTestDatumWert) Then
+                                            If Date.TryParse(value0, datTestDatumWert) Then
                                                 TypeAccess(i) = 122
                                                 StoreDebugInfo("SUB:  CopyTableData_Oracle - Valid date: ", value0)
                                             Else

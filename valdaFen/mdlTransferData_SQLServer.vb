@@ -402,7 +402,7 @@ Module mdlTransferData_SQLServer
                                     Dim TypeOfColumn As String = TypeAccess(ToBeIgnored)
                                     If ChangeTimestamp2TextColumnFormat And (TypeAccess(ToBeIgnored) <> 121 And TypeAccess(ToBeIgnored) <> 122 And TypeAccess(ToBeIgnored) <> 123 And TypeAccess(ToBeIgnored) <> 124 And TypeAccess(ToBeIgnored) <> 7 And TypeAccess(ToBeIgnored) <> 135) Then
                                         Dim dateValue As DateTime
-                                        If DateTime.TryParse(Convert.ToString(Temp), dateValue) Then
+                                        If DateTime.TryParse(Temp, dateValue) Then
                                             TypeAccess(ToBeIgnored) = 122
                                             StoreDebugInfo("SUB:  CopyTableData_SQLServer - Valid date: ", Temp, "", "", "", "")
                                         Else
