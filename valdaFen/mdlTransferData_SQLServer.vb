@@ -39,13 +39,13 @@ Module mdlTransferData_SQLServer
                 Else
                     TableSQLServerName = CStr(SQLServerName(AllowSpecialChars, AllowSpaces, .txtNewTableDestination.Text))
                 End If
-                msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message41", cultureInfoDisplayItem.CultureInfo))
+                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message41", cultureInfoDisplayItem.CultureInfo)
                 .txtStatus.Text = .txtStatus.Text & msg & TableSQLServerName & vbCrLf
                 ' TableSQLServerName is already quoted here, and SQLServerName returns it
                 ' unchanged: "[Orders]" stays "[Orders]".
                 SqlStrCreateTable = "Create Table " & .txtDatabaseDestination.Text & "." & SchemaNameDestination & "." & SQLServerName(AllowSpecialChars, AllowSpaces, TableSQLServerName) & " ("
 
-                msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message42", cultureInfoDisplayItem.CultureInfo))
+                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message42", cultureInfoDisplayItem.CultureInfo)
                 .txtStatus.Text = .txtStatus.Text & msg & vbCrLf & "-----------------------" & vbCrLf
                 ' DoEvents repaints the status text and also processes pending clicks, so handlers
                 ' can run mid-conversion.
@@ -79,7 +79,7 @@ Module mdlTransferData_SQLServer
                             'ATTENTION: These 2 colums can also have other names
                             If InStr(TypeSQLServerIndex(j), CStr(.lstAccessTable.Items(i))) > 0 Then
                                 iTypeSQLServer = "VARCHAR(255)"
-                                msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message29", cultureInfoDisplayItem.CultureInfo))
+                                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message29", cultureInfoDisplayItem.CultureInfo)
                                 MsgBox(msg, vbInformation)
                             End If
                         Next j
@@ -97,7 +97,7 @@ Module mdlTransferData_SQLServer
                     Else
                         SqlStrCreateTable = SqlStrCreateTable & ", "
                     End If
-                    msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", cultureInfoDisplayItem.CultureInfo))
+                    msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", cultureInfoDisplayItem.CultureInfo)
                     .txtStatus.Text = .txtStatus.Text & msg _
                         & .lstAccessTable.Items(i) & "/" _
                         & SQLServerType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
@@ -109,7 +109,7 @@ Module mdlTransferData_SQLServer
                     StoreDebugInfo("SUB:  CreateTable_SQLServer - SQL: ", SqlStrCreateTable, "", "", "", "")
                     rs = cnn2.Execute(SqlStrCreateTable)
                 Else
-                    msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo))
+                    msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo)
                     StoreDebugInfo("SUB:  CreateTable_SQLServer - Message   : ", msg & SqlStrCreateTable, "", "", "", "")
                 End If
                 '        Acces-data saved in SQLServer
@@ -181,7 +181,7 @@ Module mdlTransferData_SQLServer
                                 StoreDebugInfo("SUB:  CreateTable_SQLServer - SQL: ", SqlStrCreateTable, "", "", "", "")
                                 rs = cnn2.Execute(SqlStrCreateTable)
                             Else
-                                msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo))
+                                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo)
                                 StoreDebugInfo("SUB:  CreateTable_SQLServer - Message   : ", msg & SqlStrCreateTable, "", "", "", "")
                             End If
                             ' A stop here keeps the indexes already created and returns False.
@@ -196,7 +196,7 @@ Module mdlTransferData_SQLServer
                     TableSQLServerName = Replace(TableSQLServerName, "]", "")
                     If Not .cmbMySQLTables.Items.Contains(TableSQLServerName) Then .cmbMySQLTables.Items.Add(TableSQLServerName)
                     .cmbMySQLTables.Text = TableSQLServerName
-                    msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message38", cultureInfoDisplayItem.CultureInfo))
+                    msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message38", cultureInfoDisplayItem.CultureInfo)
                     .txtStatus.Text = .txtStatus.Text & msg & TableSQLServerName & vbCrLf
                 End If
                 ' Also True after simulation, so the caller continues with the simulated copy.
@@ -207,11 +207,11 @@ Module mdlTransferData_SQLServer
             Exit Function
 
         Catch ex As Exception
-            msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message28", cultureInfoDisplayItem.CultureInfo))
+            msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message28", cultureInfoDisplayItem.CultureInfo)
             With frmDBConverter
                 .txtStatus.Text = .txtStatus.Text & msg & TableSQLServerName & vbCrLf
             End With
-            msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message26", cultureInfoDisplayItem.CultureInfo))
+            msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message26", cultureInfoDisplayItem.CultureInfo)
             StoreDebugInfo("Function:  CreateTable_SQLServer - Message   : ", msg, "", "", "", "")
             StoreDebugInfo("Function:  CreateTable_SQLServer - Message   : ", ex.Message, "", "", "", "")
             If ShowErrorMsgboxes Then
@@ -273,9 +273,9 @@ Module mdlTransferData_SQLServer
             End If
             DetermineDateTimeFormat("DateTimeFormat_" & sourceDBtype, "DateTimeFormat_" & destDBtype, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
-            msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", cultureInfoDisplayItem.CultureInfo))
-            Dim AccessInfo As String = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", cultureInfoDisplayItem.CultureInfo))
-            Dim ServerInfo As String = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message55", cultureInfoDisplayItem.CultureInfo))
+            msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", cultureInfoDisplayItem.CultureInfo)
+            Dim AccessInfo As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", cultureInfoDisplayItem.CultureInfo)
+            Dim ServerInfo As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message55", cultureInfoDisplayItem.CultureInfo)
             With frmDBConverter
                 .txtStatus.Text = .txtStatus.Text & msg & .cmbAccessTables.Text & " (" & .cmbSrcDBtype.Text & ") " & AccessInfo & TableSQLServerName & " (" & .cmbDestDBtype.Text & ") " & ServerInfo & vbCrLf & "------------------------" & vbCrLf
             End With
@@ -303,7 +303,7 @@ Module mdlTransferData_SQLServer
             If StopProcessing Then Exit Sub
 
             If SimulateConversion Then
-                msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo))
+                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo)
                 StoreDebugInfo("SUB:  CopyTableData_SQLServer - Message   : ", msg & SqlStrInsTable, "", "", "", "")
             End If
 
@@ -311,7 +311,7 @@ Module mdlTransferData_SQLServer
 
                 y = 1
                 Do
-                    msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", cultureInfoDisplayItem.CultureInfo))
+                    msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", cultureInfoDisplayItem.CultureInfo)
                     With frmDBConverter
                         .txtStatus.Text = .txtStatus.Text & msg & y & vbCrLf & "------------" & vbCrLf
                     End With
@@ -451,7 +451,7 @@ Module mdlTransferData_SQLServer
                                 ' empty one, so it also matches inside a longer name. A field with
                                 ' no matching entry leaves TblNameModifIns False and is left out
                                 ' of the INSERT.
-                                msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", cultureInfoDisplayItem.CultureInfo))
+                                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", cultureInfoDisplayItem.CultureInfo)
                                 If frmDBConverter.cmbMappingName.Text <> msg Then
                                     For j As Int16 = 1 To UBound(SplitCopyTableDestination)
                                         If SplitCopyTableDestination(j) = String.Empty Then
@@ -578,7 +578,7 @@ Module mdlTransferData_SQLServer
                                     End If
                                 End If
 
-                                msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message47", cultureInfoDisplayItem.CultureInfo))
+                                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message47", cultureInfoDisplayItem.CultureInfo)
                                 With frmDBConverter
                                     .txtStatus.Text = .txtStatus.Text & "   " & ToBeIgnored & msg & vbCrLf
                                 End With
@@ -598,7 +598,7 @@ Module mdlTransferData_SQLServer
                     Loop Until SplitCopyTableLastColumn = False
 
 isnull:
-                    msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message48", cultureInfoDisplayItem.CultureInfo))
+                    msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message48", cultureInfoDisplayItem.CultureInfo)
                     With frmDBConverter
                         .txtStatus.Text = .txtStatus.Text & "SQL-String OK!" & vbCrLf & msg & vbCrLf
                     End With
@@ -625,18 +625,18 @@ isnull:
                             Move1 = False
                         End If
                     Else
-                        msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo))
+                        msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo)
                         StoreDebugInfo("SUB:  CopyTableData_SQLServer - Message   : ", msg & SqlStrInsTable, "", "", "", "")
                     End If
                     If StopProcessing Then Exit Sub
 
-                    msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message49", cultureInfoDisplayItem.CultureInfo))
+                    msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message49", cultureInfoDisplayItem.CultureInfo)
                     With frmDBConverter
                         .txtStatus.Text = .txtStatus.Text & msg & vbCrLf
                     End With
                     rs1.MoveNext()
                     y = y + 1
-                    msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message50", cultureInfoDisplayItem.CultureInfo))
+                    msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message50", cultureInfoDisplayItem.CultureInfo)
                     frmDBConverter.StatusBar1.Panels(2).Text = y & " " & msg
                     System.Windows.Forms.Application.DoEvents()
                     ' y is 2 after the first row, so without a license exactly one row is copied.
@@ -648,7 +648,7 @@ isnull:
                     Move1 = is_identity_SQLServer_OFF(cnn2, rs2, TableSQLServerName)
                 End If
 
-                msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", cultureInfoDisplayItem.CultureInfo))
+                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", cultureInfoDisplayItem.CultureInfo)
                 With frmDBConverter
                     .txtStatus.Text = .txtStatus.Text & msg & vbCrLf & vbCrLf & "Total : " & (y - 1) & " record copied." & vbCrLf
                 End With
@@ -659,7 +659,7 @@ isnull:
             ' copied (not when the trial limit stopped the loop at one row), and when the source
             ' had no rows. A stop request or an exception returns before it; simulation only logs it.
             If frmDBConverter.optDataDelete.Checked And rs1.EOF Then
-                msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message39", cultureInfoDisplayItem.CultureInfo))
+                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message39", cultureInfoDisplayItem.CultureInfo)
                 With frmDBConverter
                     .txtStatus.Text = .txtStatus.Text & msg & vbCrLf & "-------------" & vbCrLf
                 End With
@@ -668,18 +668,18 @@ isnull:
                     StoreDebugInfo("SUB:  CopyTableData_SQLServer - SQL: ", SqlStrInsTable4, "", "", "", "")
                     rs1 = cnn.Execute(SqlStrInsTable4)
                 Else
-                    msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo))
+                    msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo)
                     StoreDebugInfo("SUB:  CopyTableData_SQLServer - Message   : ", msg & SqlStrInsTable4, "", "", "", "")
                 End If
                 If StopProcessing Then Exit Sub
-                msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message40", cultureInfoDisplayItem.CultureInfo))
+                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message40", cultureInfoDisplayItem.CultureInfo)
                 With frmDBConverter
                     .txtStatus.Text = .txtStatus.Text & msg & vbCrLf & "-------------" & vbCrLf
                 End With
             End If
 
         Catch ex As Exception
-            msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message27", cultureInfoDisplayItem.CultureInfo))
+            msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message27", cultureInfoDisplayItem.CultureInfo)
             StoreDebugInfo("SUB:  CreateTable_SQLServer - Message   : ", msg, "", "", "", "")
             StoreDebugInfo("SUB:  CreateTable_SQLServer - Message   : ", ex.Message, "", "", "", "")
             If ShowErrorMsgboxes Then
@@ -864,7 +864,7 @@ isnull:
                     StoreDebugInfo("SUB:  CreateDB_SQLServer - SQL: ", SqlStrCreateDB, "", "", "", "")
                     rs = cnn2.Execute(SqlStrCreateDB)
                 Else
-                    msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo))
+                    msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo)
                     StoreDebugInfo("SUB:  CreateDB_SQLServer - Message   : ", msg & SqlStrCreateDB, "", "", "", "")
                 End If
 
@@ -894,7 +894,7 @@ isnull:
 
         Catch ex As Exception
             CreateDB_SQLServer = False
-            msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message27", cultureInfoDisplayItem.CultureInfo))
+            msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message27", cultureInfoDisplayItem.CultureInfo)
             StoreDebugInfo("Function:  CreateDB_SQLServer - Message   : ", msg, "", "", "", "")
             StoreDebugInfo("Function:  CreateDB_SQLServer - Message   : ", ex.Message, "", "", "", "")
             If ShowErrorMsgboxes Then
@@ -947,7 +947,7 @@ isnull:
             Exit Sub
 
         Catch ex As Exception
-            msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message27", cultureInfoDisplayItem.CultureInfo))
+            msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message27", cultureInfoDisplayItem.CultureInfo)
             StoreDebugInfo("SUB:  CopyTables_SQLServer - Message   : ", msg, "", "", "", "")
             StoreDebugInfo("SUB:  CopyTables_SQLServer - Message   : ", ex.Message, "", "", "", "")
             If ShowErrorMsgboxes Then
@@ -1112,7 +1112,7 @@ isnull:
                             End If
                             TypeAccess(ToBeIgnored) = TypeOfColumn
                         End If
-                        msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", cultureInfoDisplayItem.CultureInfo))
+                        msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", cultureInfoDisplayItem.CultureInfo)
                         If .cmbMappingName.Text <> msg Then
                             For k As Int16 = 1 To UBound(SplitCopyTableDestination)
                                 If SplitCopyTableDestination(k) = String.Empty Then
@@ -1244,7 +1244,7 @@ isnull:
                 End If
                 Move1 = is_identity_SQLServer_OFF(cnn2, rs1, TableSQLServerName)
             Else
-                msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo))
+                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo)
                 StoreDebugInfo("SUB:  CopyRow_SQLServer - Message   : ", msg & SqlStrInsTable1, "", "", "", "")
             End If
             'Acces-data saved in MSSQLServer
@@ -1253,7 +1253,7 @@ isnull:
             Return True
 
         Catch ex As Exception
-            msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message27", cultureInfoDisplayItem.CultureInfo))
+            msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message27", cultureInfoDisplayItem.CultureInfo)
             StoreDebugInfo("Function:  CopyRow_SQLServer - Message   : ", msg, "", "", "", "")
             StoreDebugInfo("Function:  CopyRow_SQLServer - Message   : ", ex.Message, "", "", "", "")
             If ShowErrorMsgboxes Then
