@@ -763,7 +763,7 @@ InsertRow:
         Else
             strNullAble = "default NULL"
         End If
-        MsgBox(strNullAble, 64)
+        MsgBox(strNullAble, vbInformation)
         FindNullable = CStr(strNullAble)
 
     End Function
