@@ -337,11 +337,11 @@ Module mdlTransferData_Oracle
                                 ' A failed retry is logged, and the loop goes on with the next
                                 ' index entry.
                                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message30", DBLanguage.CultureInfo)
-                                Dim Expression3 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message30", DBLanguage.CultureInfo)
+                                Dim sMessage30 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message30", DBLanguage.CultureInfo)
                                 StoreDebugInfo("SUB:  CreateTable_Oracle - Message   : ", glbSUBS.msg)
-                                StoreDebugInfo("SUB:  CreateTable_Oracle - Message   : ", Expression3)
+                                StoreDebugInfo("SUB:  CreateTable_Oracle - Message   : ", sMessage30)
                                 StoreDebugInfo("SUB:  CreateTable_Oracle - Message   : ", ex.Message)
-                                If glbSUBS.ShowErrorMsgboxes Then MsgBox(glbSUBS.msg & vbCrLf & Expression3 & vbCrLf & ex.Message, MsgBoxStyle.Critical, Nothing)
+                                If glbSUBS.ShowErrorMsgboxes Then MsgBox(glbSUBS.msg & vbCrLf & sMessage30 & vbCrLf & ex.Message, MsgBoxStyle.Critical, Nothing)
                             End Try
                         Next
 
@@ -436,9 +436,9 @@ Module mdlTransferData_Oracle
             DetermineDateTimeFormat("DateTimeFormat_" & strSourceDBTypeName, "DateTimeFormat_" & strDestinationDBTypeName, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", DBLanguage.CultureInfo)
-            Dim Expression5 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", DBLanguage.CultureInfo) ' werden in die Tabelle
-            Dim Expression6 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message55", DBLanguage.CultureInfo) ' kopiert und neue Datensätze angelegt
-            frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & frmDBConverter.cmbAccessTables.Text & " (" & frmDBConverter.cmbSrcDBtype.Text & ") " & Expression5 & TableOracleName & " (" & frmDBConverter.cmbDestDBtype.Text & ") " & Expression6 & vbCrLf & "------------------------" & vbCrLf
+            Dim sMessage54 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", DBLanguage.CultureInfo) ' werden in die Tabelle
+            Dim sMessage55 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message55", DBLanguage.CultureInfo) ' kopiert und neue Datensätze angelegt
+            frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & frmDBConverter.cmbAccessTables.Text & " (" & frmDBConverter.cmbSrcDBtype.Text & ") " & sMessage54 & TableOracleName & " (" & frmDBConverter.cmbDestDBtype.Text & ") " & sMessage55 & vbCrLf & "------------------------" & vbCrLf
             Dim strSourceTableFieldMapping As String = String.Empty
             Dim boolMapping As Boolean = False
             Dim boolMultipleMapping As Boolean = False
@@ -762,7 +762,7 @@ Module mdlTransferData_Oracle
                                         Exit For
                                     End If
 
-                                Catch Expression8 As Exception
+                                Catch ex As Exception
                                     ' Any error while building a field ends the copy of the
                                     ' table with its message; the row's INSERT, built only in
                                     ' part, is not sent.
@@ -886,64 +886,64 @@ Module mdlTransferData_Oracle
     ''' passes through the CLOB check in CreateTable_Oracle.
     ''' </summary>
     Private Function OracleType(ByRef iTypeAccess As Short, ByVal TypeAccessIndex As Short) As String
-        Dim Orty_pe As String
+        Dim strOracleType As String
 
         ' determine Type of field
         Select Case iTypeAccess
             ' CreateTable_Oracle also adds the identity clause for this code.
             Case 900
-                Orty_pe = "INT"
+                strOracleType = "INT"
             Case 17
-                Orty_pe = "CHAR(255)"
+                strOracleType = "CHAR(255)"
             Case 1
-                Orty_pe = "VARCHAR(" & TypeAccessLength(TypeAccessIndex) & ")"
+                strOracleType = "VARCHAR(" & TypeAccessLength(TypeAccessIndex) & ")"
             Case 2
-                Orty_pe = "SMALLINT"
+                strOracleType = "SMALLINT"
             Case 3
-                Orty_pe = "INT"
+                strOracleType = "INT"
             Case 4
-                Orty_pe = "FLOAT"
+                strOracleType = "FLOAT"
             Case 5
-                Orty_pe = "FLOAT(126)"
+                strOracleType = "FLOAT(126)"
             Case 8
-                Orty_pe = "LONG"
+                strOracleType = "LONG"
             Case 72
-                Orty_pe = "CHAR(38)"
+                strOracleType = "CHAR(38)"
             Case 131
-                Orty_pe = "FLOAT(126)"
+                strOracleType = "FLOAT(126)"
             Case 202
-                Orty_pe = "VARCHAR(" & TypeAccessLength(TypeAccessIndex) & ")"
+                strOracleType = "VARCHAR(" & TypeAccessLength(TypeAccessIndex) & ")"
             Case 203
-                Orty_pe = "CLOB"
+                strOracleType = "CLOB"
             Case 7
-                Orty_pe = "TIMESTAMP"
+                strOracleType = "TIMESTAMP"
             Case 6
-                Orty_pe = "VARCHAR(255)"
+                strOracleType = "VARCHAR(255)"
             Case 11
-                Orty_pe = "NUMBER(1,0)"
+                strOracleType = "NUMBER(1,0)"
             Case 200
-                Orty_pe = "VARCHAR(" & TypeAccessLength(TypeAccessIndex) & ")"
+                strOracleType = "VARCHAR(" & TypeAccessLength(TypeAccessIndex) & ")"
             Case 205
-                Orty_pe = "CLOB"
+                strOracleType = "CLOB"
             Case 112
-                Orty_pe = "CLOB"
+                strOracleType = "CLOB"
             Case 121
-                Orty_pe = "DATE"
+                strOracleType = "DATE"
             Case 122
-                Orty_pe = "TIMESTAMP"
+                strOracleType = "TIMESTAMP"
             Case 123
-                Orty_pe = "CHAR(50)"
+                strOracleType = "CHAR(50)"
             Case 124
-                Orty_pe = "TIMESTAMP"
+                strOracleType = "TIMESTAMP"
             Case 125
-                Orty_pe = "CHAR(50)"
+                strOracleType = "CHAR(50)"
             Case 135
-                Orty_pe = "TIMESTAMP"
+                strOracleType = "TIMESTAMP"
             Case Else
-                Orty_pe = "CLOB"
+                strOracleType = "CLOB"
         End Select
 
-        Return Orty_pe
+        Return strOracleType
 
     End Function
     Private Function FindNullable(ByRef NumOfEl As Short) As String
@@ -1417,7 +1417,7 @@ Module mdlTransferData_Oracle
                             End If
                         End If
 
-                    Catch Expression8 As Exception
+                    Catch ex As Exception
                         Throw
                     End Try
                 Next
