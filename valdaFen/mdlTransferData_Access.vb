@@ -927,7 +927,7 @@ InsertRow:
         ' Mapping Variables
         Dim ConvertTableMapping As String = String.Empty
         Dim AddFields As Boolean = False
-        Dim fsize As Boolean = False
+        Dim firstcopyfield As Boolean = False
         Dim ColumnPosition As Short = 0
         Dim TableFieldArray As String() = New String(MaxNoOfAttr) {}
         Dim ConvertTableMappingArray As String() = New String(MaxNoOfAttr) {}
@@ -1066,9 +1066,9 @@ InsertRow:
                                         Else
                                             ColumnPosition = ColumnPosition - 1
                                         End If
-                                        fsize = True
+                                        firstcopyfield = True
                                     Else
-                                        fsize = False
+                                        firstcopyfield = False
                                     End If
                                     Exit For
                                 End If
@@ -1077,7 +1077,7 @@ InsertRow:
                         End If
 
                         If AddFields = True Then
-                            If fsize = False Or (ColumnPosition > 1 And fsize = True) Then
+                            If firstcopyfield = False Or (ColumnPosition > 1 And firstcopyfield = True) Then
                                 If cSourceFields <> "" Then
                                     strSql2 = strSql2 & "`" & cSourceFields
                                 Else
@@ -1088,7 +1088,7 @@ InsertRow:
                                 ' date literals, and everything else goes inside quotes.
                                 If TypeAccess(j) = 11 And Not IsDBNull(dr.Item(dc, DataRowVersion.Current)) Then
                                     strSql3 = strSql3 & data.Trim
-                                ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not fsize Then
+                                ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not firstcopyfield Then
                                     If data.Trim.Length > 0 Then
                                         strSql3 = strSql3 & "#" & data.Trim
                                     Else
@@ -1097,7 +1097,7 @@ InsertRow:
                                 Else
                                     strSql3 = strSql3 & "'" & data.Trim
                                 End If
-                            ElseIf ColumnPosition > 0 And fsize = True Then
+                            ElseIf ColumnPosition > 0 And firstcopyfield = True Then
                                 If TypeAccess(j) = 11 Then
                                     strSql3 = strSql3 & data.Trim
                                 ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Then
@@ -1111,13 +1111,13 @@ InsertRow:
                                 End If
                             End If
 
-                            If ColumnPosition = 0 Or (ColumnPosition <= 1 And fsize = True) Then
+                            If ColumnPosition = 0 Or (ColumnPosition <= 1 And firstcopyfield = True) Then
                                 ColumnPosition = 0
                                 If j = dt.Columns.Count Then
                                     strSql2 = strSql2 & "`)"
                                     If TypeAccess(j) = 11 And Not IsDBNull(dr.Item(dc, DataRowVersion.Current)) Then
                                         strSql3 = strSql3 & ")"
-                                    ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not fsize Then
+                                    ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not firstcopyfield Then
                                         If data.Trim.Length > 0 Then
                                             strSql3 = strSql3 & "#)"
                                         Else
@@ -1130,7 +1130,7 @@ InsertRow:
                                     strSql2 = strSql2 & "`,"
                                     If TypeAccess(j) = 11 And Not IsDBNull(dr.Item(dc, DataRowVersion.Current)) Then
                                         strSql3 = SQLaddString(strSql3, ",")
-                                    ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not fsize Then
+                                    ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not firstcopyfield Then
                                         If data.Trim.Length > 0 Then
                                             strSql3 = SQLaddString(strSql3, "#,")
                                         Else
