@@ -71,21 +71,21 @@ Module mdlTransferData_SQLServer
 
                 ' TypeAccess and TypeAccessLength are 1-based, so item i uses entry i + 1.
                 For i = 0 To .lstAccessTable.Items.Count - 1
-                    Dim iTypeSQLServer As String = SQLServerType(CShort(TypeAccess(i + 1)), i + 1)
+                    Dim strSQLServerType As String = SQLServerType(CShort(TypeAccess(i + 1)), i + 1)
 
-                    If iTypeSQLServer = "NTEXT" Then
+                    If strSQLServerType = "NTEXT" Then
                         Dim j As Short
                         For j = 0 To UBound(TypeSQLServerIndex)
                             'ATTENTION: These 2 colums can also have other names
                             If InStr(TypeSQLServerIndex(j), CStr(.lstAccessTable.Items(i))) > 0 Then
-                                iTypeSQLServer = "VARCHAR(255)"
+                                strSQLServerType = "VARCHAR(255)"
                                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message29", cultureInfoDisplayItem.CultureInfo)
                                 MsgBox(msg, vbInformation)
                             End If
                         Next j
                     End If
 
-                    SqlStrCreateTable = SqlStrCreateTable & SQLServerName(AllowSpecialChars, AllowSpaces, .lstAccessTable.Items(i)) & " " & iTypeSQLServer
+                    SqlStrCreateTable = SqlStrCreateTable & SQLServerName(AllowSpecialChars, AllowSpaces, .lstAccessTable.Items(i)) & " " & strSQLServerType
                     ' Type code 900 maps to INT and gets IDENTITY(1,1).
                     If TypeAccess(i + 1) = "900" Then
                         SqlStrCreateTable = SqlStrCreateTable & " IDENTITY(1,1)"
@@ -241,11 +241,11 @@ Module mdlTransferData_SQLServer
         Dim Fld As Field
         Dim rs1 As Recordset
         Dim rs2 As Recordset = Nothing
-        Dim ToBeIgnored, y As Integer
+        Dim FieldIndex, y As Integer
         Dim Temp As String = ""  'field content
         Dim SplitCopyTableLastColumn As Object = False
-        Dim Move1 As Boolean = False
-        Dim TblNameModifCreate As Boolean = False
+        Dim IdentityInsertDone As Boolean = False
+        Dim IdentityInsertTried As Boolean = False
 
         Dim dtFmt_7_121 As String = String.Empty
         Dim dtFmt_122_135 As String = String.Empty
@@ -281,7 +281,7 @@ Module mdlTransferData_SQLServer
             End With
 
             Dim SplitCopyTableSource As String = String.Empty
-            Dim TblNameModifIns As Boolean = False
+            Dim TakeColumn As Boolean = False
             Dim SplitCopyTableActualColumnStarted As Boolean = False
             Dim i As Short = 0
             Dim SplitCopyTableDestination(MaxNoOfAttr) As String
@@ -293,7 +293,7 @@ Module mdlTransferData_SQLServer
             Dim CopyColumnsActualPart As String = String.Empty
             ' SplitCopyTableDestination has MaxNoOfAttr + 1 slots; the lookup below reads from slot 1
             ' up to the first empty one.
-            InitMappingVariables(SplitCopyTableDestination, SplitCopyColumnsPart, SplitCopyTableNewName, CopyColumnsNewName, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, TblNameModifIns)
+            InitMappingVariables(SplitCopyTableDestination, SplitCopyColumnsPart, SplitCopyTableNewName, CopyColumnsNewName, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, TakeColumn)
             'Get data from Access
             SqlStrInsTable = retrieveDataFromSourceTable(SplitCopyTableNewName, SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text)
             StoreDebugInfo("SUB:  CopyTableData_SQLServer - SQL: ", SqlStrInsTable, "", "", "", "")
@@ -321,7 +321,7 @@ Module mdlTransferData_SQLServer
                     ' name CreateTable_SQLServer leaves after a real run.
                     TableSQLServerName = SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(CopyColumnsNewName = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
 
-                    ToBeIgnored = 0
+                    FieldIndex = 0
                     SqlStrInsTable1 = "Insert into " & frmDBConverter.txtDatabaseDestination.Text & "." & SchemaNameDestination & "." & TableSQLServerName
                     SqlStrInsTable2 = " ("
                     SqlStrInsTable3 = " values ("
@@ -330,7 +330,7 @@ Module mdlTransferData_SQLServer
                     ' mode, where field order comes from CopyColumnsNewName.
                     If SplitCopyTableNewName <> CopyColumnsNewName And CopyColumnsNewName <> "" Then
                         SplitCopyTableLastColumn = True
-                        TblNameModifIns = True
+                        TakeColumn = True
                         SplitCopyTableDestination1 = CopyColumnsNewName
                     End If
 
@@ -341,10 +341,10 @@ Module mdlTransferData_SQLServer
                             If CBool(SplitCopyTableLastColumn) Then
                                 CopyColumnsLastPart = SplitCopyTableDestination1
                                 CopyColumnsActualPart = SplitCopyTableDestination1
-                                ToBeIgnored = -1
+                                FieldIndex = -1
                                 ' Walks the comma list in CopyColumnsNewName and marks each
                                 ' consumed name with XXX in SplitCopyTableDestination1, so
-                                ' ToBeIgnored ends as the position of the next unconsumed name.
+                                ' FieldIndex ends as the position of the next unconsumed name.
                                 ' For "a,b,c" the first pass gives field 0 as a, the next gives
                                 ' field 1 as b, and the third gives field 2 as c; the third also
                                 ' sets SplitCopyTableLastColumn to False and ends split mode.
@@ -359,29 +359,29 @@ Module mdlTransferData_SQLServer
                                         CopyColumnsActualPart = String.Empty
                                         SplitCopyTableLastColumn = False
                                     End If
-                                    ToBeIgnored = ToBeIgnored + 1
+                                    FieldIndex = FieldIndex + 1
                                     SplitCopyTableDestination1 = Replace(SplitCopyTableDestination1, CopyColumnsLastPart, "XXX")
                                 Loop
                             End If
                             ' Any failure while handling a field ends the copy of the table with
                             ' its message; the statement, built only in part, is not executed.
                             Try
-                                ' Here ToBeIgnored is the 0-based field position, and both
-                                ' branches advance it. After that, ToBeIgnored - 1 addresses the
-                                ' same field in rs1.Fields, and ToBeIgnored addresses its entry in
-                                ' the 1-based TypeAccess array.
-                                If IsDBNull(rs1.Fields(ToBeIgnored).Value) Then
+                                ' FieldIndex is 0-based here, and both branches advance it.
+                                ' After that, FieldIndex - 1 addresses the same field in
+                                ' rs1.Fields, and FieldIndex addresses its entry in the 1-based
+                                ' TypeAccess array.
+                                If IsDBNull(rs1.Fields(FieldIndex).Value) Then
                                     ' A null value skips all date handling and reaches the value
                                     ' builders as an empty string.
                                     Temp = "" 'field contains no value
-                                    ToBeIgnored = ToBeIgnored + 1
+                                    FieldIndex = FieldIndex + 1
                                 Else
                                     ' Fields of type 205 are written as 0 instead of their
                                     ' content.
-                                    If rs1.Fields(ToBeIgnored).Type = DataTypeEnum.adLongVarBinary Then
+                                    If rs1.Fields(FieldIndex).Type = DataTypeEnum.adLongVarBinary Then
                                         Temp = 0
                                     Else
-                                        Temp = NonNull(rs1.Fields(ToBeIgnored).Value)
+                                        Temp = NonNull(rs1.Fields(FieldIndex).Value)
                                         If Temp <> "" Then
                                             ' Values are inlined between single quotes, so a quote
                                             ' would end the literal. It is doubled. A comma
@@ -390,31 +390,31 @@ Module mdlTransferData_SQLServer
                                             Temp = Replace(Temp, "'", "''")
                                             Temp = Replace(Temp, ChrW(18), " ")
                                             Temp = Replace(Temp, vbNullChar, "")
-                                            If Not TypeOf rs1.Fields(ToBeIgnored).Value Is String Then Temp = Replace(Temp, ",", ".")
+                                            If Not TypeOf rs1.Fields(FieldIndex).Value Is String Then Temp = Replace(Temp, ",", ".")
                                         End If
                                     End If
-                                    ToBeIgnored = ToBeIgnored + 1
+                                    FieldIndex = FieldIndex + 1
                                     ' With ChangeTimestamp2TextColumnFormat set, a value in a
                                     ' non-date column that DateTime.TryParse accepts under the
                                     ' current culture rewrites that column's entry in the shared
                                     ' TypeAccess array to 122 for this value; the column's own
                                     ' code is put back after the conversion, for the next row.
-                                    Dim TypeOfColumn As String = TypeAccess(ToBeIgnored)
-                                    If ChangeTimestamp2TextColumnFormat And (TypeAccess(ToBeIgnored) <> 121 And TypeAccess(ToBeIgnored) <> 122 And TypeAccess(ToBeIgnored) <> 123 And TypeAccess(ToBeIgnored) <> 124 And TypeAccess(ToBeIgnored) <> 7 And TypeAccess(ToBeIgnored) <> 135) Then
+                                    Dim TypeOfColumn As String = TypeAccess(FieldIndex)
+                                    If ChangeTimestamp2TextColumnFormat And (TypeAccess(FieldIndex) <> 121 And TypeAccess(FieldIndex) <> 122 And TypeAccess(FieldIndex) <> 123 And TypeAccess(FieldIndex) <> 124 And TypeAccess(FieldIndex) <> 7 And TypeAccess(FieldIndex) <> 135) Then
                                         Dim dateValue As DateTime
                                         If DateTime.TryParse(Temp, dateValue) Then
-                                            TypeAccess(ToBeIgnored) = 122
+                                            TypeAccess(FieldIndex) = 122
                                             StoreDebugInfo("SUB:  CopyTableData_SQLServer - Valid date: ", Temp, "", "", "", "")
                                         Else
                                             StoreDebugInfo("SUB:  CopyTableData_SQLServer - Invalid date: ", Temp, "", "", "", "")
                                         End If
                                     End If
-                                    Temp = ConvDateFromSource2Targetformat(Temp, CDbl(TypeAccess(ToBeIgnored)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
+                                    Temp = ConvDateFromSource2Targetformat(Temp, CDbl(TypeAccess(FieldIndex)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                                     ' Only non-empty values without a space are reformatted. A
                                     ' value that already holds date and time separated by a space
                                     ' stays as ConvDateFromSource2Targetformat returned it.
                                     If Len(Temp) > 0 And InStr(Temp, " ") = 0 Then
-                                        If TypeAccess(ToBeIgnored) = 7 Or TypeAccess(ToBeIgnored) = 121 Then
+                                        If TypeAccess(FieldIndex) = 7 Or TypeAccess(FieldIndex) = 121 Then
                                             'Datum klein (MySQL-Syntax geändert)
                                             Temp = Replace(Temp, "/", ".")
                                             ' CDate parses with the current culture.
@@ -422,34 +422,34 @@ Module mdlTransferData_SQLServer
                                             ' into today's date.
                                             Temp = DateRemoveGarbage(Temp)
                                             Temp = Format$(CDate(Temp), dtFmt_7_121)
-                                        ElseIf TypeAccess(ToBeIgnored) = 122 Or TypeAccess(ToBeIgnored) = 135 Then
+                                        ElseIf TypeAccess(FieldIndex) = 122 Or TypeAccess(FieldIndex) = 135 Then
                                             'Datum groß (MySQL-Syntax geändert)
                                             Temp = Replace(Temp, "/", ".")
                                             Temp = DateRemoveGarbage(Temp)
                                             Temp = Format$(CDate(Temp), dtFmt_122_135)
-                                        ElseIf TypeAccess(ToBeIgnored) = 123 Then
+                                        ElseIf TypeAccess(FieldIndex) = 123 Then
                                             'Datum klein
                                             Temp = Replace(Temp, "/", ".")
                                             Temp = DateRemoveGarbage(Temp)
                                             Temp = Format$(CDate(Temp), dtFmt_123)
-                                        ElseIf TypeAccess(ToBeIgnored) = 124 Then
+                                        ElseIf TypeAccess(FieldIndex) = 124 Then
                                             'Datum groß
                                             Temp = Replace(Temp, "/", ".")
                                             Temp = DateRemoveGarbage(Temp)
                                             Temp = Format$(CDate(Temp), dtFmt_7_121)
-                                        ElseIf TypeAccess(ToBeIgnored) = 125 Then
+                                        ElseIf TypeAccess(FieldIndex) = 125 Then
                                             'Datum groß
                                             Temp = Replace(Temp, "/", ".")
                                             Temp = DateRemoveGarbage(Temp)
                                             Temp = Format$(CDate(Temp), dtFmt_125)
                                         End If
                                     End If
-                                    TypeAccess(ToBeIgnored) = TypeOfColumn
+                                    TypeAccess(FieldIndex) = TypeOfColumn
                                 End If
                                 ' Unless the Expression7 entry is selected, the current field name
                                 ' is searched with InStr in each destination entry up to the first
                                 ' empty one, so it also matches inside a longer name. A field with
-                                ' no matching entry leaves TblNameModifIns False and is left out
+                                ' no matching entry leaves TakeColumn False and is left out
                                 ' of the INSERT.
                                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", cultureInfoDisplayItem.CultureInfo)
                                 If frmDBConverter.cmbMappingName.Text <> msg Then
@@ -457,8 +457,8 @@ Module mdlTransferData_SQLServer
                                         If SplitCopyTableDestination(j) = String.Empty Then
                                             Exit For
                                         Else
-                                            If InStr(SplitCopyTableDestination(j), rs1.Fields(ToBeIgnored - 1).Name) > 0 Then
-                                                TblNameModifIns = True
+                                            If InStr(SplitCopyTableDestination(j), rs1.Fields(FieldIndex - 1).Name) > 0 Then
+                                                TakeColumn = True
                                                 If InStr(SplitCopyTableDestination(j), ",") > 0 Then
                                                     Dim ColTemp As String = SplitCopyTableDestination(j)
                                                     ' i starts as the number of comma-separated parts in
@@ -479,12 +479,12 @@ Module mdlTransferData_SQLServer
                                                 End If
                                                 Exit For
                                             Else
-                                                TblNameModifIns = False
+                                                TakeColumn = False
                                             End If
                                         End If
                                     Next j
                                 End If
-                                If TblNameModifIns Then
+                                If TakeColumn Then
                                     ' And binds tighter than Or, so this reads Not
                                     ' SplitCopyTableActualColumnStarted Or (i > 1 And
                                     ' SplitCopyTableActualColumnStarted). Take a two-part entry.
@@ -496,7 +496,7 @@ Module mdlTransferData_SQLServer
                                         If CopyColumnsLastPart <> "" Then
                                             SqlStrInsTable2 = SqlStrInsTable2 & SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, CopyColumnsLastPart)
                                         Else
-                                            SqlStrInsTable2 = SqlStrInsTable2 & SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, rs1.Fields(ToBeIgnored - 1).Name)
+                                            SqlStrInsTable2 = SqlStrInsTable2 & SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, rs1.Fields(FieldIndex - 1).Name)
                                         End If
 
                                         ' Every value except an empty date is written as a quoted
@@ -504,15 +504,15 @@ Module mdlTransferData_SQLServer
                                         ' SQL Server converting the string to the column type. A
                                         ' NULL or an empty date becomes an unquoted NULL and an empty
                                         ' adInteger becomes '0.
-                                        If rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(rs1.Fields(ToBeIgnored - 1).Value) Then
+                                        If rs1.Fields(FieldIndex - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(rs1.Fields(FieldIndex - 1).Value) Then
                                             SqlStrInsTable3 = SqlStrInsTable3 & "'" & Temp.Trim
-                                        ElseIf rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adDate Or IsDBNull(rs1.Fields(ToBeIgnored - 1).Value) And Not SplitCopyTableActualColumnStarted Then
+                                        ElseIf rs1.Fields(FieldIndex - 1).Type = DataTypeEnum.adDate Or IsDBNull(rs1.Fields(FieldIndex - 1).Value) And Not SplitCopyTableActualColumnStarted Then
                                             If Temp.Trim.Length > 0 Then
                                                 SqlStrInsTable3 = SqlStrInsTable3 & "'" & Temp.Trim
                                             Else
                                                 SqlStrInsTable3 = SqlStrInsTable3 & "NULL"
                                             End If
-                                        ElseIf rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adInteger Then
+                                        ElseIf rs1.Fields(FieldIndex - 1).Type = DataTypeEnum.adInteger Then
                                             If Temp.Trim.Length = 0 Then
                                                 SqlStrInsTable3 = SqlStrInsTable3 & "'0"
                                             Else
@@ -522,15 +522,15 @@ Module mdlTransferData_SQLServer
                                             SqlStrInsTable3 = SqlStrInsTable3 & "'" & Temp.Trim
                                         End If
                                     ElseIf i > 0 And SplitCopyTableActualColumnStarted Then
-                                        If rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adBoolean Then
+                                        If rs1.Fields(FieldIndex - 1).Type = DataTypeEnum.adBoolean Then
                                             SqlStrInsTable3 = SqlStrInsTable3 & " " & Temp.Trim
-                                        ElseIf rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adDate Then
+                                        ElseIf rs1.Fields(FieldIndex - 1).Type = DataTypeEnum.adDate Then
                                             If Temp.Trim.Length > 0 Then
                                                 SqlStrInsTable3 = SqlStrInsTable3 & " " & Temp.Trim
                                             Else
                                                 SqlStrInsTable3 = SqlStrInsTable3 & "NULL"
                                             End If
-                                        ElseIf rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adInteger Then
+                                        ElseIf rs1.Fields(FieldIndex - 1).Type = DataTypeEnum.adInteger Then
                                             If Temp.Trim.Length = 0 Then
                                                 SqlStrInsTable3 = SqlStrInsTable3 & " 0"
                                             Else
@@ -543,14 +543,14 @@ Module mdlTransferData_SQLServer
                                     ' Read as i = 0 Or (i <= 1 And
                                     ' SplitCopyTableActualColumnStarted). Only this branch closes
                                     ' a value. It adds a comma while fields remain, and ")" once
-                                    ' ToBeIgnored equals Fields.Count, i.e. after the last field.
+                                    ' FieldIndex equals Fields.Count, i.e. after the last field.
                                     If i = 0 Or i <= 1 And SplitCopyTableActualColumnStarted Then
                                         i = 0
-                                        If ToBeIgnored = rs1.Fields.Count Then
+                                        If FieldIndex = rs1.Fields.Count Then
                                             SqlStrInsTable2 = SqlStrInsTable2 & ")"
-                                            If rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(rs1.Fields(ToBeIgnored - 1).Value) Then
+                                            If rs1.Fields(FieldIndex - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(rs1.Fields(FieldIndex - 1).Value) Then
                                                 SqlStrInsTable3 = SqlStrInsTable3 & "')"
-                                            ElseIf rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adDate Or IsDBNull(rs1.Fields(ToBeIgnored - 1).Value) And Not SplitCopyTableActualColumnStarted Then
+                                            ElseIf rs1.Fields(FieldIndex - 1).Type = DataTypeEnum.adDate Or IsDBNull(rs1.Fields(FieldIndex - 1).Value) And Not SplitCopyTableActualColumnStarted Then
                                                 ' An empty date was written as a bare NULL, so it
                                                 ' gets no closing quote.
                                                 If Temp.Trim.Length > 0 Then
@@ -563,9 +563,9 @@ Module mdlTransferData_SQLServer
                                             End If
                                         Else
                                             SqlStrInsTable2 = SqlStrInsTable2 & ","
-                                            If rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(rs1.Fields(ToBeIgnored - 1).Value) Then
+                                            If rs1.Fields(FieldIndex - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(rs1.Fields(FieldIndex - 1).Value) Then
                                                 SqlStrInsTable3 = SQLaddString(SqlStrInsTable3, "',")
-                                            ElseIf rs1.Fields(ToBeIgnored - 1).Type = DataTypeEnum.adDate Or IsDBNull(rs1.Fields(ToBeIgnored - 1).Value) And Not SplitCopyTableActualColumnStarted Then
+                                            ElseIf rs1.Fields(FieldIndex - 1).Type = DataTypeEnum.adDate Or IsDBNull(rs1.Fields(FieldIndex - 1).Value) And Not SplitCopyTableActualColumnStarted Then
                                                 If Temp.Trim.Length > 0 Then
                                                     SqlStrInsTable3 = SQLaddString(SqlStrInsTable3, "',")
                                                 Else
@@ -580,14 +580,14 @@ Module mdlTransferData_SQLServer
 
                                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message47", cultureInfoDisplayItem.CultureInfo)
                                 With frmDBConverter
-                                    .txtStatus.Text = .txtStatus.Text & "   " & ToBeIgnored & msg & vbCrLf
+                                    .txtStatus.Text = .txtStatus.Text & "   " & FieldIndex & msg & vbCrLf
                                 End With
 
                                 ' In split mode only one field is handled per For Each pass. The
                                 ' outer Do restarts the pass and the walk above picks the next
                                 ' position, so values follow the order of CopyColumnsNewName, not
                                 ' rs1.Fields. Fld is never read; fields are addressed by
-                                ' ToBeIgnored.
+                                ' FieldIndex.
                                 If SplitCopyTableNewName <> CopyColumnsNewName And CopyColumnsNewName <> "" Then
                                     Exit For
                                 End If
@@ -612,17 +612,17 @@ isnull:
                         StoreDebugInfo("SUB:  CopyTableData_SQLServer - SQL: ", SqlStrInsTable, "", "", "", "")
                         ' The first row's statement is passed to is_identity_SQLServer_ON, and
                         ' cnn2.Execute runs it here only when that call returns False. Every later
-                        ' row is executed directly. TblNameModifCreate is set only outside
+                        ' row is executed directly. IdentityInsertTried is set only outside
                         ' simulation, so a dry run also skips the OFF call after the loop.
-                        If Not TblNameModifCreate Then
-                            Move1 = is_identity_SQLServer_ON(cnn2, rs2, SqlStrInsTable, TableSQLServerName)
-                            TblNameModifCreate = True
+                        If Not IdentityInsertTried Then
+                            IdentityInsertDone = is_identity_SQLServer_ON(cnn2, rs2, SqlStrInsTable, TableSQLServerName)
+                            IdentityInsertTried = True
                         Else
-                            Move1 = False
+                            IdentityInsertDone = False
                         End If
-                        If Not Move1 And TblNameModifCreate Then
+                        If Not IdentityInsertDone And IdentityInsertTried Then
                             rs2 = cnn2.Execute(SqlStrInsTable)
-                            Move1 = False
+                            IdentityInsertDone = False
                         End If
                     Else
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo)
@@ -644,8 +644,8 @@ isnull:
                     If LicCheck = False And y = 2 Then Exit Do   ' If license = O.K. then No Restriction
                 Loop Until rs1.EOF = True
 
-                If TblNameModifCreate Then
-                    Move1 = is_identity_SQLServer_OFF(cnn2, rs2, TableSQLServerName)
+                If IdentityInsertTried Then
+                    IdentityInsertDone = is_identity_SQLServer_OFF(cnn2, rs2, TableSQLServerName)
                 End If
 
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", cultureInfoDisplayItem.CultureInfo)
@@ -971,10 +971,10 @@ isnull:
         Dim SqlStrInsTable2 As String
         Dim SqlStrInsTable3 As String
         Dim Temp As Object  'field content
-        Dim j, ToBeIgnored As Integer
+        Dim j, FieldIndex As Integer
         Dim rs1 As Recordset = Nothing
-        Dim Move1 As Boolean = False
-        Dim TblNameModifCreate As Boolean = False
+        Dim IdentityInsertDone As Boolean = False
+        Dim IdentityInsertTried As Boolean = False
 
         Dim dtFmt_7_121 As String = String.Empty
         Dim dtFmt_122_135 As String = String.Empty
@@ -1006,12 +1006,12 @@ isnull:
             End If
             DetermineDateTimeFormat("DateTimeFormat_" & sourceDBtype, "DateTimeFormat_" & destDBtype, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
-            ToBeIgnored = 0
+            FieldIndex = 0
             SqlStrInsTable2 = " ("
             SqlStrInsTable3 = " values ("
 
             Dim SplitCopyTableSource As String = String.Empty
-            Dim TblNameModifIns As Boolean = False
+            Dim TakeColumn As Boolean = False
             Dim SplitCopyTableActualColumnStarted As Boolean = False
             Dim i As Short = 0
             Dim SplitCopyTableDestination(MaxNoOfAttr) As String
@@ -1019,14 +1019,14 @@ isnull:
             Dim SplitCopyTableNewName As String = String.Empty
             Dim CopyColumnsNewName As String = String.Empty
             With frmDBConverter
-                InitMappingVariables(SplitCopyTableDestination, SplitCopyColumnsPart, SplitCopyTableNewName, CopyColumnsNewName, .cmbAccessTables.Text, .cmbMySQLTables.Text, TblNameModifIns)
+                InitMappingVariables(SplitCopyTableDestination, SplitCopyColumnsPart, SplitCopyTableNewName, CopyColumnsNewName, .cmbAccessTables.Text, .cmbMySQLTables.Text, TakeColumn)
                 TableSQLServerName = SQLServerName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(CopyColumnsNewName = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
                 SqlStrInsTable1 = "Insert into " & frmDBConverter.txtDatabaseDestination.Text & "." & SchemaNameDestination & "." & TableSQLServerName
                 Dim dt As DataTable = .gridData.DataSource
 
                 If SplitCopyTableNewName <> CopyColumnsNewName And CopyColumnsNewName <> "" Then
                     SplitCopyTableLastColumn = True
-                    TblNameModifIns = True
+                    TakeColumn = True
                     SplitCopyTableDestination1 = CopyColumnsNewName
                 End If
 
@@ -1040,10 +1040,10 @@ isnull:
                     If CBool(SplitCopyTableLastColumn) Then
                         CopyColumnsLastPart = SplitCopyTableDestination1
                         CopyColumnsActualPart = SplitCopyTableDestination1
-                        ToBeIgnored = -1
+                        FieldIndex = -1
                         ' Same walk as in CopyTableData_SQLServer: for "a,b,c" successive columns
                         ' resolve to positions 0, 1 and 2. Here j still selects the grid value,
-                        ' while ToBeIgnored selects the type and CopyColumnsLastPart the name.
+                        ' while FieldIndex selects the type and CopyColumnsLastPart the name.
                         Do Until InStr(CopyColumnsLastPart, "XXX") = 0 And CopyColumnsActualPart <> CopyColumnsNewName
                             If InStr(CopyColumnsActualPart, ",") > 0 Then
                                 CopyColumnsLastPart = Left(CopyColumnsActualPart, InStr(CopyColumnsActualPart, ",") - 1)
@@ -1053,14 +1053,14 @@ isnull:
                                 CopyColumnsActualPart = String.Empty
                                 SplitCopyTableLastColumn = False
                             End If
-                            ToBeIgnored = ToBeIgnored + 1
+                            FieldIndex = FieldIndex + 1
                             SplitCopyTableDestination1 = Replace(SplitCopyTableDestination1, CopyColumnsLastPart, "XXX")
                         Loop
                     End If
                     Try
                         If IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) Then
                             Temp = "" 'field contains no value
-                            ToBeIgnored = ToBeIgnored + 1
+                            FieldIndex = FieldIndex + 1
                         Else
                             Temp = NonNull(Temp)
                             If Temp <> "" Then
@@ -1069,48 +1069,48 @@ isnull:
                                 Temp = Replace(Temp, vbNullChar, "")
                                 If Not TypeOf dr.Item(dataColumns, DataRowVersion.Current) Is String Then Temp = Replace(Temp, ",", ".")
                             End If
-                            ToBeIgnored = ToBeIgnored + 1
+                            FieldIndex = FieldIndex + 1
                             ' The column keeps its own type: a value taken as a date below is converted as one.
-                            Dim TypeOfColumn As String = TypeAccess(ToBeIgnored)
-                            If ChangeTimestamp2TextColumnFormat And (TypeAccess(ToBeIgnored) <> 121 And TypeAccess(ToBeIgnored) <> 122 And TypeAccess(ToBeIgnored) <> 123 And TypeAccess(ToBeIgnored) <> 124 And TypeAccess(ToBeIgnored) <> 7 And TypeAccess(ToBeIgnored) <> 135) Then
+                            Dim TypeOfColumn As String = TypeAccess(FieldIndex)
+                            If ChangeTimestamp2TextColumnFormat And (TypeAccess(FieldIndex) <> 121 And TypeAccess(FieldIndex) <> 122 And TypeAccess(FieldIndex) <> 123 And TypeAccess(FieldIndex) <> 124 And TypeAccess(FieldIndex) <> 7 And TypeAccess(FieldIndex) <> 135) Then
                                 Dim dateValue As Date
                                 If DateTime.TryParse(Convert.ToString(Temp), dateValue) Then
-                                    TypeAccess(ToBeIgnored) = 122
+                                    TypeAccess(FieldIndex) = 122
                                     StoreDebugInfo("SUB:  CopyRowData_SQLServer - Valid date: ", Temp, "", "", "", "")
                                 Else
                                     StoreDebugInfo("SUB:  CopyRowData_SQLServer - Invalid date: ", Temp, "", "", "", "")
                                 End If
                             End If
-                            Temp = ConvDateFromSource2Targetformat(Temp, CDbl(TypeAccess(ToBeIgnored)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
+                            Temp = ConvDateFromSource2Targetformat(Temp, CDbl(TypeAccess(FieldIndex)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                             If Len(Temp) > 0 And InStr(Temp, " ") = 0 Then
-                                If TypeAccess(ToBeIgnored) = 7 Or TypeAccess(ToBeIgnored) = 121 Then
+                                If TypeAccess(FieldIndex) = 7 Or TypeAccess(FieldIndex) = 121 Then
                                     'Datum klein (MySQL-Syntax geändert)
                                     Temp = Replace(Temp, "/", ".")
                                     Temp = DateRemoveGarbage(Temp)
                                     Temp = Format$(CDate(Temp), dtFmt_7_121)
-                                ElseIf TypeAccess(ToBeIgnored) = 122 Or TypeAccess(ToBeIgnored) = 135 Then
+                                ElseIf TypeAccess(FieldIndex) = 122 Or TypeAccess(FieldIndex) = 135 Then
                                     'Datum groß (MySQL-Syntax geändert)
                                     Temp = Replace(Temp, "/", ".")
                                     Temp = DateRemoveGarbage(Temp)
                                     Temp = Format$(CDate(Temp), dtFmt_122_135)
-                                ElseIf TypeAccess(ToBeIgnored) = 123 Then
+                                ElseIf TypeAccess(FieldIndex) = 123 Then
                                     'Datum klein
                                     Temp = Replace(Temp, "/", ".")
                                     Temp = DateRemoveGarbage(Temp)
                                     Temp = Format$(CDate(Temp), dtFmt_123)
-                                ElseIf TypeAccess(ToBeIgnored) = 124 Then
+                                ElseIf TypeAccess(FieldIndex) = 124 Then
                                     'Datum groß
                                     Temp = Replace(Temp, "/", ".")
                                     Temp = DateRemoveGarbage(Temp)
                                     Temp = Format$(CDate(Temp), dtFmt_7_121)
-                                ElseIf TypeAccess(ToBeIgnored) = 125 Then
+                                ElseIf TypeAccess(FieldIndex) = 125 Then
                                     'Datum groß
                                     Temp = Replace(Temp, "/", ".")
                                     Temp = DateRemoveGarbage(Temp)
                                     Temp = Format$(CDate(Temp), dtFmt_125)
                                 End If
                             End If
-                            TypeAccess(ToBeIgnored) = TypeOfColumn
+                            TypeAccess(FieldIndex) = TypeOfColumn
                         End If
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Expression7", cultureInfoDisplayItem.CultureInfo)
                         If .cmbMappingName.Text <> msg Then
@@ -1119,7 +1119,7 @@ isnull:
                                     Exit For
                                 Else
                                     If InStr(SplitCopyTableDestination(k), dataColumns.ColumnName) > 0 Then
-                                        TblNameModifIns = True
+                                        TakeColumn = True
                                         If InStr(SplitCopyTableDestination(k), ",") > 0 Then
                                             Dim ColTemp As String = SplitCopyTableDestination(k)
                                             If i = 0 Then
@@ -1137,21 +1137,21 @@ isnull:
                                         End If
                                         Exit For
                                     Else
-                                        TblNameModifIns = False
+                                        TakeColumn = False
                                     End If
                                 End If
                             Next k
                         End If
-                        If TblNameModifIns Then
+                        If TakeColumn Then
                             If Not SplitCopyTableActualColumnStarted Or i > 1 And SplitCopyTableActualColumnStarted Then
                                 If CopyColumnsLastPart <> "" Then
                                     SqlStrInsTable2 = SqlStrInsTable2 & SQLServerName(AllowSpecialChars, AllowSpaces, CopyColumnsLastPart)
                                 Else
                                     SqlStrInsTable2 = SqlStrInsTable2 & SQLServerName(AllowSpecialChars, AllowSpaces, dt.Columns.Item(j).ColumnName)
                                 End If
-                                If TypeAccess(ToBeIgnored) = 11 And Not IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) Then
+                                If TypeAccess(FieldIndex) = 11 And Not IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) Then
                                     SqlStrInsTable3 = SqlStrInsTable3 & "'" & Temp.Trim
-                                ElseIf TypeAccess(ToBeIgnored) = 7 Or TypeAccess(ToBeIgnored) = 122 Or IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) And Not SplitCopyTableActualColumnStarted Then
+                                ElseIf TypeAccess(FieldIndex) = 7 Or TypeAccess(FieldIndex) = 122 Or IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) And Not SplitCopyTableActualColumnStarted Then
                                     If Temp.Trim.Length > 0 Then
                                         SqlStrInsTable3 = SqlStrInsTable3 & "'" & Temp.Trim
                                     Else
@@ -1162,9 +1162,9 @@ isnull:
                                 End If
 
                             ElseIf i > 0 And SplitCopyTableActualColumnStarted Then
-                                If TypeAccess(ToBeIgnored) = 11 Then
+                                If TypeAccess(FieldIndex) = 11 Then
                                     SqlStrInsTable3 = SqlStrInsTable3 & " " & Temp.Trim
-                                ElseIf TypeAccess(ToBeIgnored) = 7 Or TypeAccess(ToBeIgnored) = 122 Then
+                                ElseIf TypeAccess(FieldIndex) = 7 Or TypeAccess(FieldIndex) = 122 Then
                                     If Temp.Trim.Length > 0 Then
                                         SqlStrInsTable3 = SqlStrInsTable3 & " " & Temp.Trim
                                     Else
@@ -1176,12 +1176,12 @@ isnull:
                             End If
                             If i = 0 Or i <= 1 And SplitCopyTableActualColumnStarted Then
                                 i = 0
-                                If ToBeIgnored = dt.Columns.Count Then
+                                If FieldIndex = dt.Columns.Count Then
                                     If Right(SqlStrInsTable2, 1) = "]" Then SqlStrInsTable2 = Mid(SqlStrInsTable2, 1, SqlStrInsTable2.Length - 1)
                                     SqlStrInsTable2 = SqlStrInsTable2 & "])"
-                                    If TypeAccess(ToBeIgnored) = 11 And Not IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) Then
+                                    If TypeAccess(FieldIndex) = 11 And Not IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) Then
                                         SqlStrInsTable3 = SqlStrInsTable3 & "')"
-                                    ElseIf TypeAccess(ToBeIgnored) = 7 Or TypeAccess(ToBeIgnored) = 122 Or IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) And Not SplitCopyTableActualColumnStarted Then
+                                    ElseIf TypeAccess(FieldIndex) = 7 Or TypeAccess(FieldIndex) = 122 Or IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) And Not SplitCopyTableActualColumnStarted Then
                                         If Temp.Trim.Length > 0 Then
                                             SqlStrInsTable3 = SqlStrInsTable3 & "')"
                                         Else
@@ -1193,9 +1193,9 @@ isnull:
                                 Else
                                     If Right(SqlStrInsTable2, 1) = "]" Then SqlStrInsTable2 = Mid(SqlStrInsTable2, 1, SqlStrInsTable2.Length - 1)
                                     SqlStrInsTable2 = SqlStrInsTable2 & "],"
-                                    If TypeAccess(ToBeIgnored) = 11 And Not IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) Then
+                                    If TypeAccess(FieldIndex) = 11 And Not IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) Then
                                         SqlStrInsTable3 = SQLaddString(SqlStrInsTable3, "',")
-                                    ElseIf TypeAccess(ToBeIgnored) = 7 Or TypeAccess(ToBeIgnored) = 122 Or IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) And Not SplitCopyTableActualColumnStarted Then
+                                    ElseIf TypeAccess(FieldIndex) = 7 Or TypeAccess(FieldIndex) = 122 Or IsDBNull(dr.Item(dataColumns, DataRowVersion.Current)) And Not SplitCopyTableActualColumnStarted Then
                                         If Temp.Trim.Length > 0 Then
                                             SqlStrInsTable3 = SQLaddString(SqlStrInsTable3, "',")
                                         Else
@@ -1229,20 +1229,20 @@ isnull:
             If Not SimulateConversion Then
                 'Databases are inserted in MSSQLServer
                 StoreDebugInfo("SUB:  CopyRow_SQLServer - SQL: ", SqlStrInsTable1, "", "", "", "")
-                ' TblNameModifCreate starts False on each call. Each row is therefore passed to
+                ' IdentityInsertTried starts False on each call. Each row is therefore passed to
                 ' is_identity_SQLServer_ON and runs here only if that call returns False. The
                 ' IDENTITY_INSERT that call may switch on is switched off again, as after a table.
-                If Not TblNameModifCreate Then
-                    Move1 = is_identity_SQLServer_ON(cnn2, rs1, SqlStrInsTable1, TableSQLServerName)
-                    TblNameModifCreate = True
+                If Not IdentityInsertTried Then
+                    IdentityInsertDone = is_identity_SQLServer_ON(cnn2, rs1, SqlStrInsTable1, TableSQLServerName)
+                    IdentityInsertTried = True
                 Else
-                    Move1 = False
+                    IdentityInsertDone = False
                 End If
-                If Not Move1 And TblNameModifCreate Then
+                If Not IdentityInsertDone And IdentityInsertTried Then
                     rs1 = cnn2.Execute(SqlStrInsTable1)
-                    Move1 = False
+                    IdentityInsertDone = False
                 End If
-                Move1 = is_identity_SQLServer_OFF(cnn2, rs1, TableSQLServerName)
+                IdentityInsertDone = is_identity_SQLServer_OFF(cnn2, rs1, TableSQLServerName)
             Else
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo)
                 StoreDebugInfo("SUB:  CopyRow_SQLServer - Message   : ", msg & SqlStrInsTable1, "", "", "", "")
