@@ -70,12 +70,10 @@ Module mdlTransferData_Oracle
 
                 ' loop über alle Spalten der Quelltabelle
                 For iFields = 0 To frmDBConverter.lstAccessTable.Items.Count - 1
-                    Dim ACCESSTypeIndex As Short
                     ' TypeAccess and TypeAccessLength are 1-based while the list items start at 0,
                     ' hence iFields + 1.
-                    ACCESSTypeIndex = TypeAccess(iFields + 1)
                     ' Null-, Typ- und Längen-Charakteristik der Spalte wird ermittelt
-                    strOracleType = OracleType(ACCESSTypeIndex, iFields + 1)
+                    strOracleType = OracleType(CShort(TypeAccess(iFields + 1)), iFields + 1)
                     ' CLOB Feldtypen müssen in VARCHAR umgewandelt werden, falls sie in den 
                     ' "nicht in LOBs umwandeln" Index Array vorhanden sind.
                     If strOracleType = "LONGTEXT" Or strOracleType = "CLOB" Then
