@@ -1174,7 +1174,6 @@ Module mdlTransferData_Oracle
         Dim dt As DataTable
         Dim dRow As DataRow
         Dim dColumn As DataColumn
-        Dim strTemp As Object
         Dim dtFmt_7_121 As String = String.Empty
         Dim dtFmt_122_135 As String = String.Empty
         Dim dtFmt_123 As String = String.Empty
@@ -1258,8 +1257,7 @@ Module mdlTransferData_Oracle
                             value0 = ""
                             i = i + 1
                         Else
-                            strTemp = value0
-                            value0 = NonNull(strTemp)
+                            value0 = NonNull(value0)
                             If value0 <> "" Then
                                 value0 = Replace(value0, "'", "''")
                                 value0 = Replace(value0, Chr(18), " ")
