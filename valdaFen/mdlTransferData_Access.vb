@@ -260,14 +260,14 @@ Friend Module mdlTransferData_Access
         Dim data As String = ""
         Dim copy As Object = False
 
-        Dim FromFormat_Date As String = String.Empty
-        Dim FromFormat_Time As String = String.Empty
-        Dim FromFormat_DateTime As String = String.Empty
-        Dim FromFormat_DateTime2 As String = String.Empty
-        Dim FromFormat_DateTime3 As String = String.Empty
-        Dim ToFormat_Date As String = String.Empty
-        Dim ToFormat_Time As String = String.Empty
-        Dim ToFormat_DateTime As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim strDBTypeSource As String = String.Empty
         Dim strDBTypeDestination As String = String.Empty
 
@@ -289,7 +289,7 @@ Friend Module mdlTransferData_Access
             End If
             ' The From and To format strings are filled by reference from settings keys such as
             ' "DateTimeFormat_Access".
-            DetermineDateTimeFormat("DateTimeFormat_" & strDBTypeSource, "DateTimeFormat_" & strDBTypeDestination, FromFormat_Date, FromFormat_Time, FromFormat_DateTime, FromFormat_DateTime2, FromFormat_DateTime3, ToFormat_Date, ToFormat_Time, ToFormat_DateTime)
+            DetermineDateTimeFormat("DateTimeFormat_" & strDBTypeSource, "DateTimeFormat_" & strDBTypeDestination, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", mLanguageItem.CultureInfo)
             Dim sMessage54 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", mLanguageItem.CultureInfo)
@@ -302,10 +302,10 @@ Friend Module mdlTransferData_Access
             Dim AddFields As Boolean = False
             Dim firstcopyfield As Boolean = False
             Dim ColumnPosition As Short = 0
-            ' New String(400) gives slots 0 to 400, so at most 400 mapping entries fit from index
-            ' 1.
-            Dim TableFieldArray As String() = New String(400) {}
-            Dim ConvertTableMappingArray As String() = New String(400) {}
+            ' New String(MaxNoOfAttr) gives slots 0 to MaxNoOfAttr, so at most MaxNoOfAttr mapping
+            ' entries fit from index 1.
+            Dim TableFieldArray As String() = New String(MaxNoOfAttr) {}
+            Dim ConvertTableMappingArray As String() = New String(MaxNoOfAttr) {}
             Dim fSourceFields As String = String.Empty
             Dim fCrossLoadingTable As String = String.Empty
             Dim CrossLoadingTable As String = String.Empty
@@ -393,7 +393,7 @@ Friend Module mdlTransferData_Access
                                 Else
                                     ' Code 205 is written as 0 and skips the character cleanup, so
                                     ' such values arrive as "0".
-                                    If rs.Fields(j).Type = 205 Then 'IMAGE type in MS-SQL database
+                                    If rs.Fields(j).Type = DataTypeEnum.adLongVarBinary Then 'IMAGE type in MS-SQL database
                                         data = 0
                                     Else
                                         data = NonNull((rs.Fields(j).Value)) '' convert Null values to empty string
@@ -404,7 +404,7 @@ Friend Module mdlTransferData_Access
                                             ' carry the culture's decimal comma.
                                             data = Replace(data, "'", "''")
                                             data = Replace(data, Chr(18), " ")
-                                            data = Replace(data, Chr(0), "")
+                                            data = Replace(data, vbNullChar, "")
                                             ' Set comma in numbers to point
                                             If Not TypeOf rs.Fields(j).Value Is String Then data = Replace(data, ",", ".")
                                         End If
@@ -418,14 +418,14 @@ Friend Module mdlTransferData_Access
                                     ' code is put back after the conversion, for the next row.
                                     Dim TypeOfColumn As String = TypeAccess(j)
                                     If ChangeTimestamp2TextColumnFormat And (TypeAccess(j) <> 121 And TypeAccess(j) <> 122 And TypeAccess(j) <> 123 And TypeAccess(j) <> 124 And TypeAccess(j) <> 7 And TypeAccess(j) <> 135) Then
-                                        If DateTime.TryParse(Convert.ToString(data), Nothing) = True Then
+                                        If DateTime.TryParse(data, Nothing) = True Then
                                             TypeAccess(j) = 122
                                             modSELFMADE.StoreDebugInfo("SUB:  CopyTableData_Access - Valid date: ", data, "", "", "", "")
                                         Else
                                             modSELFMADE.StoreDebugInfo("SUB:  CopyTableData_Access - Invalid date: ", data, "", "", "", "")
                                         End If
                                     End If
-                                    data = ConvDateFromSource2Targetformat(data, CDbl(TypeAccess(j)), FromFormat_DateTime3, ToFormat_Date, ToFormat_Time, ToFormat_DateTime)
+                                    data = ConvDateFromSource2Targetformat(data, CDbl(TypeAccess(j)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                                     ' Only single-token values are reformatted. A value that still
                                     ' contains a space after conversion is kept as
                                     ' ConvDateFromSource2Targetformat returned it.
@@ -437,23 +437,23 @@ Friend Module mdlTransferData_Access
                                             ' culture.
                                             data = Replace(data, "/", ".")
                                             data = DateRemoveGarbage(data)
-                                            data = Format(CDate(data), FromFormat_Date)
+                                            data = Format(CDate(data), dtFmt_7_121)
                                         ElseIf TypeAccess(j) = 122 Or TypeAccess(j) = 135 Then
                                             data = Replace(data, "/", ".")
                                             data = DateRemoveGarbage(data)
-                                            data = Format(CDate(data), FromFormat_Time)
+                                            data = Format(CDate(data), dtFmt_122_135)
                                         ElseIf TypeAccess(j) = 123 Then
                                             data = Replace(data, "/", ".")
                                             data = DateRemoveGarbage(data)
-                                            data = Format(CDate(data), FromFormat_DateTime)
+                                            data = Format(CDate(data), dtFmt_123)
                                         ElseIf TypeAccess(j) = 124 Then
                                             data = Replace(data, "/", ".")
                                             data = DateRemoveGarbage(data)
-                                            data = Format(CDate(data), FromFormat_Date)
+                                            data = Format(CDate(data), dtFmt_7_121)
                                         ElseIf TypeAccess(j) = 125 Then
                                             data = Replace(data, "/", ".")
                                             data = DateRemoveGarbage(data)
-                                            data = Format(CDate(data), FromFormat_DateTime2)
+                                            data = Format(CDate(data), dtFmt_125)
                                         End If
                                     End If
                                     TypeAccess(j) = TypeOfColumn
@@ -763,7 +763,7 @@ InsertRow:
         Else
             strNullAble = "default NULL"
         End If
-        MsgBox(strNullAble, 64)
+        MsgBox(strNullAble, vbInformation)
         FindNullable = CStr(strNullAble)
 
     End Function
@@ -912,14 +912,14 @@ InsertRow:
         Dim dr As DataRow
         Dim dc As DataColumn
 
-        Dim FromFormat_Date As String = String.Empty
-        Dim FromFormat_Time As String = String.Empty
-        Dim FromFormat_DateTime As String = String.Empty
-        Dim FromFormat_DateTime2 As String = String.Empty
-        Dim FromFormat_DateTime3 As String = String.Empty
-        Dim ToFormat_Date As String = String.Empty
-        Dim ToFormat_Time As String = String.Empty
-        Dim ToFormat_DateTime As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim strDBTypeSource As String = String.Empty
         Dim strDBTypeDestination As String = String.Empty
 
@@ -927,10 +927,10 @@ InsertRow:
         ' Mapping Variables
         Dim ConvertTableMapping As String = String.Empty
         Dim AddFields As Boolean = False
-        Dim fsize As Boolean = False
+        Dim firstcopyfield As Boolean = False
         Dim ColumnPosition As Short = 0
-        Dim TableFieldArray As String() = New String(400) {}
-        Dim ConvertTableMappingArray As String() = New String(400) {}
+        Dim TableFieldArray As String() = New String(MaxNoOfAttr) {}
+        Dim ConvertTableMappingArray As String() = New String(MaxNoOfAttr) {}
         Dim fSourceFields As String = String.Empty
         Dim fCrossLoadingTable As String = String.Empty
         Dim CrossLoadingTable As String = String.Empty
@@ -950,7 +950,7 @@ InsertRow:
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 strDBTypeDestination = "SQLServer"
             End If
-            DetermineDateTimeFormat("DateTimeFormat_" & strDBTypeSource, "DateTimeFormat_" & strDBTypeDestination, FromFormat_Date, FromFormat_Time, FromFormat_DateTime, FromFormat_DateTime2, FromFormat_DateTime3, ToFormat_Date, ToFormat_Time, ToFormat_DateTime)
+            DetermineDateTimeFormat("DateTimeFormat_" & strDBTypeSource, "DateTimeFormat_" & strDBTypeDestination, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
             j = 0
             strSql2 = " ("
             strSql3 = " values ("
@@ -1003,7 +1003,7 @@ InsertRow:
                             If data <> "" Then
                                 data = Replace(data, "'", "''")
                                 data = Replace(data, Chr(18), " ")
-                                data = Replace(data, Chr(0), "")
+                                data = Replace(data, vbNullChar, "")
                                 ' Set comma in numbers to point
                                 If Not TypeOf dr.Item(dc, DataRowVersion.Current) Is String Then data = Replace(data, ",", ".")
                             End If
@@ -1022,28 +1022,28 @@ InsertRow:
                             End If
 
                             'Format the datetime after converting.
-                            data = ConvDateFromSource2Targetformat(data, CDbl(TypeAccess(j)), FromFormat_DateTime3, ToFormat_Date, ToFormat_Time, ToFormat_DateTime)
+                            data = ConvDateFromSource2Targetformat(data, CDbl(TypeAccess(j)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                             If Len(data) > 0 And InStr(data, " ") = 0 Then
                                 If TypeAccess(j) = 7 Or TypeAccess(j) = 121 Then
                                     data = Replace(data, "/", ".")
                                     data = DateRemoveGarbage(data)
-                                    data = Format(CDate(data), FromFormat_Date)
+                                    data = Format(CDate(data), dtFmt_7_121)
                                 ElseIf TypeAccess(j) = 122 Or TypeAccess(j) = 135 Then
                                     data = Replace(data, "/", ".")
                                     data = DateRemoveGarbage(data)
-                                    data = Format(CDate(data), FromFormat_Time)
+                                    data = Format(CDate(data), dtFmt_122_135)
                                 ElseIf TypeAccess(j) = 123 Then
                                     data = Replace(data, "/", ".")
                                     data = DateRemoveGarbage(data)
-                                    data = Format(CDate(data), FromFormat_DateTime)
+                                    data = Format(CDate(data), dtFmt_123)
                                 ElseIf TypeAccess(j) = 124 Then
                                     data = Replace(data, "/", ".")
                                     data = DateRemoveGarbage(data)
-                                    data = Format(CDate(data), FromFormat_Date)
+                                    data = Format(CDate(data), dtFmt_7_121)
                                 ElseIf TypeAccess(j) = 125 Then
                                     data = Replace(data, "/", ".")
                                     data = DateRemoveGarbage(data)
-                                    data = Format(CDate(data), FromFormat_DateTime2)
+                                    data = Format(CDate(data), dtFmt_125)
                                 End If
                             End If
                             TypeAccess(j) = TypeOfColumn
@@ -1066,9 +1066,9 @@ InsertRow:
                                         Else
                                             ColumnPosition = ColumnPosition - 1
                                         End If
-                                        fsize = True
+                                        firstcopyfield = True
                                     Else
-                                        fsize = False
+                                        firstcopyfield = False
                                     End If
                                     Exit For
                                 End If
@@ -1077,7 +1077,7 @@ InsertRow:
                         End If
 
                         If AddFields = True Then
-                            If fsize = False Or (ColumnPosition > 1 And fsize = True) Then
+                            If firstcopyfield = False Or (ColumnPosition > 1 And firstcopyfield = True) Then
                                 If cSourceFields <> "" Then
                                     strSql2 = strSql2 & "`" & cSourceFields
                                 Else
@@ -1088,7 +1088,7 @@ InsertRow:
                                 ' date literals, and everything else goes inside quotes.
                                 If TypeAccess(j) = 11 And Not IsDBNull(dr.Item(dc, DataRowVersion.Current)) Then
                                     strSql3 = strSql3 & data.Trim
-                                ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not fsize Then
+                                ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not firstcopyfield Then
                                     If data.Trim.Length > 0 Then
                                         strSql3 = strSql3 & "#" & data.Trim
                                     Else
@@ -1097,7 +1097,7 @@ InsertRow:
                                 Else
                                     strSql3 = strSql3 & "'" & data.Trim
                                 End If
-                            ElseIf ColumnPosition > 0 And fsize = True Then
+                            ElseIf ColumnPosition > 0 And firstcopyfield = True Then
                                 If TypeAccess(j) = 11 Then
                                     strSql3 = strSql3 & data.Trim
                                 ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Then
@@ -1111,13 +1111,13 @@ InsertRow:
                                 End If
                             End If
 
-                            If ColumnPosition = 0 Or (ColumnPosition <= 1 And fsize = True) Then
+                            If ColumnPosition = 0 Or (ColumnPosition <= 1 And firstcopyfield = True) Then
                                 ColumnPosition = 0
                                 If j = dt.Columns.Count Then
                                     strSql2 = strSql2 & "`)"
                                     If TypeAccess(j) = 11 And Not IsDBNull(dr.Item(dc, DataRowVersion.Current)) Then
                                         strSql3 = strSql3 & ")"
-                                    ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not fsize Then
+                                    ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not firstcopyfield Then
                                         If data.Trim.Length > 0 Then
                                             strSql3 = strSql3 & "#)"
                                         Else
@@ -1130,7 +1130,7 @@ InsertRow:
                                     strSql2 = strSql2 & "`,"
                                     If TypeAccess(j) = 11 And Not IsDBNull(dr.Item(dc, DataRowVersion.Current)) Then
                                         strSql3 = SQLaddString(strSql3, ",")
-                                    ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not fsize Then
+                                    ElseIf TypeAccess(j) = 7 Or TypeAccess(j) = 122 Or IsDBNull(dr.Item(dc, DataRowVersion.Current)) And Not firstcopyfield Then
                                         If data.Trim.Length > 0 Then
                                             strSql3 = SQLaddString(strSql3, "#,")
                                         Else

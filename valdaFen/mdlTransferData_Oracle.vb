@@ -70,12 +70,10 @@ Module mdlTransferData_Oracle
 
                 ' loop über alle Spalten der Quelltabelle
                 For iFields = 0 To frmDBConverter.lstAccessTable.Items.Count - 1
-                    Dim ACCESSTypeIndex As Short
                     ' TypeAccess and TypeAccessLength are 1-based while the list items start at 0,
                     ' hence iFields + 1.
-                    ACCESSTypeIndex = TypeAccess(iFields + 1)
                     ' Null-, Typ- und Längen-Charakteristik der Spalte wird ermittelt
-                    strOracleType = OracleType(ACCESSTypeIndex, iFields + 1)
+                    strOracleType = OracleType(CShort(TypeAccess(iFields + 1)), iFields + 1)
                     ' CLOB Feldtypen müssen in VARCHAR umgewandelt werden, falls sie in den 
                     ' "nicht in LOBs umwandeln" Index Array vorhanden sind.
                     If strOracleType = "LONGTEXT" Or strOracleType = "CLOB" Then
@@ -337,11 +335,11 @@ Module mdlTransferData_Oracle
                                 ' A failed retry is logged, and the loop goes on with the next
                                 ' index entry.
                                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message30", DBLanguage.CultureInfo)
-                                Dim Expression3 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message30", DBLanguage.CultureInfo)
+                                Dim sMessage30 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message30", DBLanguage.CultureInfo)
                                 StoreDebugInfo("SUB:  CreateTable_Oracle - Message   : ", glbSUBS.msg)
-                                StoreDebugInfo("SUB:  CreateTable_Oracle - Message   : ", Expression3)
+                                StoreDebugInfo("SUB:  CreateTable_Oracle - Message   : ", sMessage30)
                                 StoreDebugInfo("SUB:  CreateTable_Oracle - Message   : ", ex.Message)
-                                If glbSUBS.ShowErrorMsgboxes Then MsgBox(glbSUBS.msg & vbCrLf & Expression3 & vbCrLf & ex.Message, MsgBoxStyle.Critical, Nothing)
+                                If glbSUBS.ShowErrorMsgboxes Then MsgBox(glbSUBS.msg & vbCrLf & sMessage30 & vbCrLf & ex.Message, MsgBoxStyle.Critical, Nothing)
                             End Try
                         Next
 
@@ -405,16 +403,16 @@ Module mdlTransferData_Oracle
 
         value0 = ""
         Dim boolComma As Object = False
-        Dim strDatefmt_Source As String = String.Empty
-        Dim strDatefmt_Destination As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
         Dim strSourceDBTypeName As String = String.Empty
-        Dim strTimefmt_Source As String = String.Empty
-        Dim strTimefmt_Destination As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim strDestinationDBTypeName As String = String.Empty
-        Dim strDatefmt_MySQL As String = String.Empty
-        Dim strTimestampfmt_MySQL As String = String.Empty
-        Dim strTimefmt_MySQL As String = String.Empty
-        Dim strDateTimeFormat_MySQL As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
 
         Try
 
@@ -433,20 +431,20 @@ Module mdlTransferData_Oracle
                 strDestinationDBTypeName = "SQLServer"
             End If
 
-            DetermineDateTimeFormat("DateTimeFormat_" & strSourceDBTypeName, "DateTimeFormat_" & strDestinationDBTypeName, strDatefmt_MySQL, strTimestampfmt_MySQL, strTimefmt_MySQL, strDateTimeFormat_MySQL, strDatefmt_Source, strDatefmt_Destination, strTimefmt_Source, strTimefmt_Destination)
+            DetermineDateTimeFormat("DateTimeFormat_" & strSourceDBTypeName, "DateTimeFormat_" & strDestinationDBTypeName, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", DBLanguage.CultureInfo)
-            Dim Expression5 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", DBLanguage.CultureInfo) ' werden in die Tabelle
-            Dim Expression6 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message55", DBLanguage.CultureInfo) ' kopiert und neue Datensätze angelegt
-            frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & frmDBConverter.cmbAccessTables.Text & " (" & frmDBConverter.cmbSrcDBtype.Text & ") " & Expression5 & TableOracleName & " (" & frmDBConverter.cmbDestDBtype.Text & ") " & Expression6 & vbCrLf & "------------------------" & vbCrLf
+            Dim sMessage54 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", DBLanguage.CultureInfo) ' werden in die Tabelle
+            Dim sMessage55 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message55", DBLanguage.CultureInfo) ' kopiert und neue Datensätze angelegt
+            frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & frmDBConverter.cmbAccessTables.Text & " (" & frmDBConverter.cmbSrcDBtype.Text & ") " & sMessage54 & TableOracleName & " (" & frmDBConverter.cmbDestDBtype.Text & ") " & sMessage55 & vbCrLf & "------------------------" & vbCrLf
             Dim strSourceTableFieldMapping As String = String.Empty
             Dim boolMapping As Boolean = False
             Dim boolMultipleMapping As Boolean = False
             Dim shortMultiplemapping As Short = 0
             ' Slot 0 of the mapping arrays is not read by the field loop. Entries start at 1 and
-            ' the first empty slot ends the list, so at most 400 entries are seen.
-            Dim ArrayQuelltabelle(400) As String
-            Dim ArrayZieltabelle(400) As String
+            ' the first empty slot ends the list, so at most MaxNoOfAttr entries are seen.
+            Dim ArrayQuelltabelle(MaxNoOfAttr) As String
+            Dim ArrayZieltabelle(MaxNoOfAttr) As String
             Dim strSourceFieldtableName As String = String.Empty
             Dim strTargetFieldtableName As String = String.Empty
             Dim strArray As String = String.Empty
@@ -536,7 +534,7 @@ Module mdlTransferData_Oracle
                                     Else
                                         ' Fields whose ADO Type is 205 are not read. The text 0 is
                                         ' written in their place.
-                                        If .Fields(i).Type = 205 Then
+                                        If .Fields(i).Type = ADODB.DataTypeEnum.adLongVarBinary Then
                                             value0 = 0
                                         Else
                                             strTemp = .Fields(i).Value
@@ -576,14 +574,14 @@ Module mdlTransferData_Oracle
                                             ' may count as a date. Since commas were turned into
                                             ' points above, 1,5 is affected too.
                                             Dim datTestDatumWert As Date
-                                            If Date.TryParse(Convert.ToString(value0), datTestDatumWert) Then
+                                            If Date.TryParse(value0, datTestDatumWert) Then
                                                 TypeAccess(i) = 122
                                                 StoreDebugInfo("SUB:  CopyTableData_Oracle - Valid date: ", value0)
                                             Else
                                                 StoreDebugInfo("SUB:  CopyTableData_Oracle - Invalid date: ", value0)
                                             End If
                                         End If
-                                        value0 = ConvDateFromSource2Targetformat(value0, CDbl(TypeAccess(i)), strDatefmt_Source, strDatefmt_Destination, strTimefmt_Source, strTimefmt_Destination)
+                                        value0 = ConvDateFromSource2Targetformat(value0, CDbl(TypeAccess(i)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                                         '###################################
                                         ' check for DATE fields to remove garbage
                                         '###################################
@@ -597,23 +595,23 @@ Module mdlTransferData_Oracle
                                             If TypeAccess(i) = 7 Or TypeAccess(i) = 121 Then
                                                 value0 = Replace(value0, "/", ".")
                                                 value0 = DateRemoveGarbage(value0)
-                                                value0 = Format(CDate(value0), strDatefmt_MySQL)
+                                                value0 = Format(CDate(value0), dtFmt_7_121)
                                             ElseIf TypeAccess(i) = 122 Or TypeAccess(i) = 135 Then
                                                 value0 = Replace(value0, "/", ".")
                                                 value0 = DateRemoveGarbage(value0)
-                                                value0 = Format(CDate(value0), strTimestampfmt_MySQL)
+                                                value0 = Format(CDate(value0), dtFmt_122_135)
                                             ElseIf TypeAccess(i) = 123 Then
                                                 value0 = Replace(value0, "/", ".")
                                                 value0 = DateRemoveGarbage(value0)
-                                                value0 = Format(CDate(value0), strTimefmt_MySQL)
+                                                value0 = Format(CDate(value0), dtFmt_123)
                                             ElseIf TypeAccess(i) = 124 Then
                                                 value0 = Replace(value0, "/", ".")
                                                 value0 = DateRemoveGarbage(value0)
-                                                value0 = Format(CDate(value0), strDatefmt_MySQL)
+                                                value0 = Format(CDate(value0), dtFmt_7_121)
                                             ElseIf TypeAccess(i) = 125 Then
                                                 value0 = Replace(value0, "/", ".")
                                                 value0 = DateRemoveGarbage(value0)
-                                                value0 = Format(CDate(value0), strDateTimeFormat_MySQL)
+                                                value0 = Format(CDate(value0), dtFmt_125)
                                             End If
                                             ' Codes 5 and 131 get their comma back after the
                                             ' comma-to-point step: 3,14 and 3.14 both end as 3,14.
@@ -762,7 +760,7 @@ Module mdlTransferData_Oracle
                                         Exit For
                                     End If
 
-                                Catch Expression8 As Exception
+                                Catch ex As Exception
                                     ' Any error while building a field ends the copy of the
                                     ' table with its message; the row's INSERT, built only in
                                     ' part, is not sent.
@@ -886,64 +884,64 @@ Module mdlTransferData_Oracle
     ''' passes through the CLOB check in CreateTable_Oracle.
     ''' </summary>
     Private Function OracleType(ByRef iTypeAccess As Short, ByVal TypeAccessIndex As Short) As String
-        Dim Orty_pe As String
+        Dim strOracleType As String
 
         ' determine Type of field
         Select Case iTypeAccess
             ' CreateTable_Oracle also adds the identity clause for this code.
             Case 900
-                Orty_pe = "INT"
+                strOracleType = "INT"
             Case 17
-                Orty_pe = "CHAR(255)"
+                strOracleType = "CHAR(255)"
             Case 1
-                Orty_pe = "VARCHAR(" & TypeAccessLength(TypeAccessIndex) & ")"
+                strOracleType = "VARCHAR(" & TypeAccessLength(TypeAccessIndex) & ")"
             Case 2
-                Orty_pe = "SMALLINT"
+                strOracleType = "SMALLINT"
             Case 3
-                Orty_pe = "INT"
+                strOracleType = "INT"
             Case 4
-                Orty_pe = "FLOAT"
+                strOracleType = "FLOAT"
             Case 5
-                Orty_pe = "FLOAT(126)"
+                strOracleType = "FLOAT(126)"
             Case 8
-                Orty_pe = "LONG"
+                strOracleType = "LONG"
             Case 72
-                Orty_pe = "CHAR(38)"
+                strOracleType = "CHAR(38)"
             Case 131
-                Orty_pe = "FLOAT(126)"
+                strOracleType = "FLOAT(126)"
             Case 202
-                Orty_pe = "VARCHAR(" & TypeAccessLength(TypeAccessIndex) & ")"
+                strOracleType = "VARCHAR(" & TypeAccessLength(TypeAccessIndex) & ")"
             Case 203
-                Orty_pe = "CLOB"
+                strOracleType = "CLOB"
             Case 7
-                Orty_pe = "TIMESTAMP"
+                strOracleType = "TIMESTAMP"
             Case 6
-                Orty_pe = "VARCHAR(255)"
+                strOracleType = "VARCHAR(255)"
             Case 11
-                Orty_pe = "NUMBER(1,0)"
+                strOracleType = "NUMBER(1,0)"
             Case 200
-                Orty_pe = "VARCHAR(" & TypeAccessLength(TypeAccessIndex) & ")"
+                strOracleType = "VARCHAR(" & TypeAccessLength(TypeAccessIndex) & ")"
             Case 205
-                Orty_pe = "CLOB"
+                strOracleType = "CLOB"
             Case 112
-                Orty_pe = "CLOB"
+                strOracleType = "CLOB"
             Case 121
-                Orty_pe = "DATE"
+                strOracleType = "DATE"
             Case 122
-                Orty_pe = "TIMESTAMP"
+                strOracleType = "TIMESTAMP"
             Case 123
-                Orty_pe = "CHAR(50)"
+                strOracleType = "CHAR(50)"
             Case 124
-                Orty_pe = "TIMESTAMP"
+                strOracleType = "TIMESTAMP"
             Case 125
-                Orty_pe = "CHAR(50)"
+                strOracleType = "CHAR(50)"
             Case 135
-                Orty_pe = "TIMESTAMP"
+                strOracleType = "TIMESTAMP"
             Case Else
-                Orty_pe = "CLOB"
+                strOracleType = "CLOB"
         End Select
 
-        Return Orty_pe
+        Return strOracleType
 
     End Function
     Private Function FindNullable(ByRef NumOfEl As Short) As String
@@ -1176,16 +1174,15 @@ Module mdlTransferData_Oracle
         Dim dt As DataTable
         Dim dRow As DataRow
         Dim dColumn As DataColumn
-        Dim strTemp As Object
-        Dim strDatefmt_MySQL As String = String.Empty
-        Dim strTimestampfmt_MySQL As String = String.Empty
-        Dim strTimefmt_MySQL As String = String.Empty
-        Dim strDateTimeFormat_MySQL As String = String.Empty
-        Dim strDatefmt_Source As String = String.Empty
-        Dim strDatefmt_Destination As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
         Dim strSourceDBTypeName As String = String.Empty
-        Dim strTimefmt_Source As String = String.Empty
-        Dim strTimefmt_Destination As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim strDestinationDBTypeName As String = String.Empty
         Dim boolComma As Object = False
         Dim strSourceTableFieldMapping As String = String.Empty
@@ -1204,7 +1201,7 @@ Module mdlTransferData_Oracle
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 strDestinationDBTypeName = "SQLServer"
             End If
-            DetermineDateTimeFormat("DateTimeFormat_" & strSourceDBTypeName, "DateTimeFormat_" & strDestinationDBTypeName, strDatefmt_MySQL, strTimestampfmt_MySQL, strTimefmt_MySQL, strDateTimeFormat_MySQL, strDatefmt_Source, strDatefmt_Destination, strTimefmt_Source, strTimefmt_Destination)
+            DetermineDateTimeFormat("DateTimeFormat_" & strSourceDBTypeName, "DateTimeFormat_" & strDestinationDBTypeName, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             i = 0
             strSQLFields = " ("
@@ -1213,8 +1210,8 @@ Module mdlTransferData_Oracle
                 Dim boolMapping As Boolean = False
                 Dim boolMultipleMapping As Boolean = False
                 Dim shortMultiplemapping As Short = 0
-                Dim ArrayQuelltabelle(400) As String
-                Dim ArrayZieltabelle(400) As String
+                Dim ArrayQuelltabelle(MaxNoOfAttr) As String
+                Dim ArrayZieltabelle(MaxNoOfAttr) As String
                 Dim strSourceFieldtableName As String = String.Empty
                 Dim strTargetFieldtableName As String = String.Empty
                 InitMappingVariables(ArrayQuelltabelle, ArrayZieltabelle, strSourceFieldtableName, strTargetFieldtableName, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, boolMapping)
@@ -1260,8 +1257,7 @@ Module mdlTransferData_Oracle
                             value0 = ""
                             i = i + 1
                         Else
-                            strTemp = value0
-                            value0 = NonNull(strTemp)
+                            value0 = NonNull(value0)
                             If value0 <> "" Then
                                 value0 = Replace(value0, "'", "''")
                                 value0 = Replace(value0, Chr(18), " ")
@@ -1286,28 +1282,28 @@ Module mdlTransferData_Oracle
                                     StoreDebugInfo("SUB:  CopyRowData_Oracle - Invalid date: ", value0)
                                 End If
                             End If
-                            value0 = ConvDateFromSource2Targetformat(value0, CDbl(TypeAccess(i)), strDatefmt_Source, strDatefmt_Destination, strTimefmt_Source, strTimefmt_Destination)
+                            value0 = ConvDateFromSource2Targetformat(value0, CDbl(TypeAccess(i)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                             If Len(value0) > 0 And InStr(value0, " ") = 0 Then
                                 If TypeAccess(i) = 7 Or TypeAccess(i) = 121 Then
                                     value0 = Replace(value0, "/", ".")
                                     value0 = DateRemoveGarbage(value0)
-                                    value0 = Format(CDate(value0), strDatefmt_MySQL)
+                                    value0 = Format(CDate(value0), dtFmt_7_121)
                                 ElseIf TypeAccess(i) = 122 Or TypeAccess(i) = 135 Then
                                     value0 = Replace(value0, "/", ".")
                                     value0 = DateRemoveGarbage(value0)
-                                    value0 = Format(CDate(value0), strTimestampfmt_MySQL)
+                                    value0 = Format(CDate(value0), dtFmt_122_135)
                                 ElseIf TypeAccess(i) = 123 Then
                                     value0 = Replace(value0, "/", ".")
                                     value0 = DateRemoveGarbage(value0)
-                                    value0 = Format(CDate(value0), strTimefmt_MySQL)
+                                    value0 = Format(CDate(value0), dtFmt_123)
                                 ElseIf TypeAccess(i) = 124 Then
                                     value0 = Replace(value0, "/", ".")
                                     value0 = DateRemoveGarbage(value0)
-                                    value0 = Format(CDate(value0), strDatefmt_MySQL)
+                                    value0 = Format(CDate(value0), dtFmt_7_121)
                                 ElseIf TypeAccess(i) = 125 Then
                                     value0 = Replace(value0, "/", ".")
                                     value0 = DateRemoveGarbage(value0)
-                                    value0 = Format(CDate(value0), strDateTimeFormat_MySQL)
+                                    value0 = Format(CDate(value0), dtFmt_125)
                                 End If
                                 If value0 = "True" Then
                                     value0 = "1"
@@ -1417,7 +1413,7 @@ Module mdlTransferData_Oracle
                             End If
                         End If
 
-                    Catch Expression8 As Exception
+                    Catch ex As Exception
                         Throw
                     End Try
                 Next
