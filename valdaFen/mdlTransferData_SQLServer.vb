@@ -244,7 +244,7 @@ Module mdlTransferData_SQLServer
         Dim FieldIndex, y As Integer
         Dim Temp As String = ""  'field content
         Dim SplitCopyTableLastColumn As Object = False
-        Dim IdentityInsertDone As Boolean = False
+        Dim InsertDone As Boolean = False
         Dim IdentityInsertTried As Boolean = False
 
         Dim dtFmt_7_121 As String = String.Empty
@@ -615,14 +615,14 @@ isnull:
                         ' row is executed directly. IdentityInsertTried is set only outside
                         ' simulation, so a dry run also skips the OFF call after the loop.
                         If Not IdentityInsertTried Then
-                            IdentityInsertDone = is_identity_SQLServer_ON(cnn2, rs2, SqlStrInsTable, TableSQLServerName)
+                            InsertDone = is_identity_SQLServer_ON(cnn2, rs2, SqlStrInsTable, TableSQLServerName)
                             IdentityInsertTried = True
                         Else
-                            IdentityInsertDone = False
+                            InsertDone = False
                         End If
-                        If Not IdentityInsertDone And IdentityInsertTried Then
+                        If Not InsertDone And IdentityInsertTried Then
                             rs2 = cnn2.Execute(SqlStrInsTable)
-                            IdentityInsertDone = False
+                            InsertDone = False
                         End If
                     Else
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo)
@@ -645,7 +645,7 @@ isnull:
                 Loop Until rs1.EOF = True
 
                 If IdentityInsertTried Then
-                    IdentityInsertDone = is_identity_SQLServer_OFF(cnn2, rs2, TableSQLServerName)
+                    InsertDone = is_identity_SQLServer_OFF(cnn2, rs2, TableSQLServerName)
                 End If
 
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", cultureInfoDisplayItem.CultureInfo)
@@ -973,7 +973,7 @@ isnull:
         Dim Temp As Object  'field content
         Dim j, FieldIndex As Integer
         Dim rs1 As Recordset = Nothing
-        Dim IdentityInsertDone As Boolean = False
+        Dim InsertDone As Boolean = False
         Dim IdentityInsertTried As Boolean = False
 
         Dim dtFmt_7_121 As String = String.Empty
@@ -1233,16 +1233,16 @@ isnull:
                 ' is_identity_SQLServer_ON and runs here only if that call returns False. The
                 ' IDENTITY_INSERT that call may switch on is switched off again, as after a table.
                 If Not IdentityInsertTried Then
-                    IdentityInsertDone = is_identity_SQLServer_ON(cnn2, rs1, SqlStrInsTable1, TableSQLServerName)
+                    InsertDone = is_identity_SQLServer_ON(cnn2, rs1, SqlStrInsTable1, TableSQLServerName)
                     IdentityInsertTried = True
                 Else
-                    IdentityInsertDone = False
+                    InsertDone = False
                 End If
-                If Not IdentityInsertDone And IdentityInsertTried Then
+                If Not InsertDone And IdentityInsertTried Then
                     rs1 = cnn2.Execute(SqlStrInsTable1)
-                    IdentityInsertDone = False
+                    InsertDone = False
                 End If
-                IdentityInsertDone = is_identity_SQLServer_OFF(cnn2, rs1, TableSQLServerName)
+                InsertDone = is_identity_SQLServer_OFF(cnn2, rs1, TableSQLServerName)
             Else
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfoDisplayItem.CultureInfo)
                 StoreDebugInfo("SUB:  CopyRow_SQLServer - Message   : ", msg & SqlStrInsTable1, "", "", "", "")
