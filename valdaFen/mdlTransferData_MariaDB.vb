@@ -246,8 +246,8 @@ ExitSub:
             Dim bNotFound1 As Boolean = False
             Dim bMultipleMapping As Boolean = False
             Dim bMultiple As Short = 0
-            Dim strMapping(400) As String
-            Dim strMapping2(400) As String
+            Dim strMapping(MaxNoOfAttr) As String
+            Dim strMapping2(MaxNoOfAttr) As String
             Dim strMapString As String = String.Empty
             Dim strMapString2 As String = String.Empty
             Dim strMapString_Tmp As String = String.Empty
@@ -937,8 +937,8 @@ ExitSub:
                 Dim bNotFound1 As Boolean = False
                 Dim bMultipleMapping As Boolean = False
                 Dim bMultiple As Short = 0
-                Dim strMapping(400) As String
-                Dim strMapping2(400) As String
+                Dim strMapping(MaxNoOfAttr) As String
+                Dim strMapping2(MaxNoOfAttr) As String
                 Dim strMapString As String = String.Empty
                 Dim strMapString2 As String = String.Empty
 

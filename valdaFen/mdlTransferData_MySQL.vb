@@ -175,7 +175,7 @@ SubReturn:
             Dim sCleanRowContent As String = String.Empty
             Dim bFound As Boolean = False, bCommaFound As Boolean = False
             Dim iBracketCounter As Short = 0
-            Dim MappingItem(400), MappingItemName(400) As String
+            Dim MappingItem(MaxNoOfAttr), MappingItemName(MaxNoOfAttr) As String
             Dim sCleanRowContentTable, sCleanRowContentEnd, sTmpRowContent, sTmpCol, sTmpRowContentCol As String
             sCleanRowContentTable = String.Empty : sCleanRowContentEnd = String.Empty : sTmpRowContent = String.Empty
             sTmpCol = String.Empty : sTmpRowContentCol = String.Empty
@@ -726,7 +726,7 @@ SubReturn:
                 Dim sCleanRowContent As String = String.Empty
                 Dim bFound As Boolean = False, bCommaFound As Boolean = False
                 Dim iBracketCounter As Short = 0
-                Dim MappingItem(400), MappingItemName(400) As String
+                Dim MappingItem(MaxNoOfAttr), MappingItemName(MaxNoOfAttr) As String
                 Dim sCleanRowContentTable, sCleanRowContentEnd As String
                 sCleanRowContentTable = String.Empty : sCleanRowContentEnd = String.Empty
                 Call InitMappingVariables(MappingItem, MappingItemName, sCleanRowContentTable, sCleanRowContentEnd, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)

@@ -241,8 +241,8 @@ Module mdlTransferData_PostgreSQL
             Dim translate As Boolean = False
             Dim MultiMap As Boolean = False
             Dim ArrFldCnt As Short = 0
-            Dim MapIni(400) As String
-            Dim MapTrg(400) As String
+            Dim MapIni(MaxNoOfAttr) As String
+            Dim MapTrg(MaxNoOfAttr) As String
             Dim Tbl As String = String.Empty
             Dim TblA As String = String.Empty
             Dim ScanA As String = String.Empty
@@ -877,8 +877,8 @@ Module mdlTransferData_PostgreSQL
         Dim MultiMap As Boolean = False
         Dim ArrFldCnt As Short = 0
         Dim FldCnt As Integer
-        Dim MapIni(400) As String
-        Dim MapTrg(400) As String
+        Dim MapIni(MaxNoOfAttr) As String
+        Dim MapTrg(MaxNoOfAttr) As String
         Dim Tbl As String = String.Empty
         Dim TblA As String = String.Empty
         Dim ScanA As String = String.Empty

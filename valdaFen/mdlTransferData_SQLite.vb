@@ -234,8 +234,8 @@ Module mdlTransferData_SQLite
             Dim MappingAttrib As Boolean = False
             Dim MappingvalueUsed As Boolean = False
             Dim SignalCount As Int16 = 0
-            Dim MappingArray(400) As String
-            Dim MappingArray1(400) As String
+            Dim MappingArray(MaxNoOfAttr) As String
+            Dim MappingArray1(MaxNoOfAttr) As String
             Dim MappingMatchSource As String = String.Empty
             Dim MappingMatchDest As String = String.Empty
             Dim MappingMatchWork As String = String.Empty
@@ -857,8 +857,8 @@ Module mdlTransferData_SQLite
             Dim MappingAttrib As Boolean = False
             Dim MappingvalueUsed As Boolean = False
             Dim SignalCount As Int16 = 0
-            Dim MappingArray(400) As String
-            Dim MappingArray1(400) As String
+            Dim MappingArray(MaxNoOfAttr) As String
+            Dim MappingArray1(MaxNoOfAttr) As String
             Dim MappingMatchSource As String = String.Empty
             Dim MappingMatchDest As String = String.Empty
             Call InitMappingVariables(MappingArray, MappingArray1, MappingMatchSource, MappingMatchDest,
