@@ -205,14 +205,14 @@ ExitSub:
         Dim strSrcDBVar As String = String.Empty
         Dim strDestDBVar As String = String.Empty
 
-        Dim DateTimeFormatSQLServer As String = String.Empty
-        Dim DateFormatAccess As String = String.Empty
-        Dim DateTimeFormatAccess As String = String.Empty
-        Dim TimeFormatAccess As String = String.Empty
-        Dim DateFormatSQLServer As String = String.Empty
-        Dim TimeFormatSQLServer As String = String.Empty
-        Dim DateFormatMariaDB As String = String.Empty
-        Dim TimeFormatMariaDB As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
 
         Try
 
@@ -231,7 +231,7 @@ ExitSub:
             End If
 
 
-            DetermineDateTimeFormat("DateTimeFormat_" & strDestDBVar, "DateTimeFormat_" & strSrcDBVar, DateTimeFormatSQLServer, DateFormatAccess, DateTimeFormatAccess, TimeFormatAccess, DateFormatSQLServer, TimeFormatSQLServer, DateFormatMariaDB, TimeFormatMariaDB)
+            DetermineDateTimeFormat("DateTimeFormat_" & strDestDBVar, "DateTimeFormat_" & strSrcDBVar, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             ' "Copying Table data ..."
             glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", cultureInfo.CultureInfo)
@@ -369,7 +369,7 @@ ExitSub:
                                             End If
                                         End If
 
-                                        strADO1 = ConvDateFromSource2Targetformat(strADO1, CDbl(TypeAccess(i)), DateFormatSQLServer, TimeFormatSQLServer, DateFormatMariaDB, TimeFormatMariaDB)
+                                        strADO1 = ConvDateFromSource2Targetformat(strADO1, CDbl(TypeAccess(i)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
                                         If Len(strADO1) > 0 And InStr(strADO1, " ", CompareMethod.Binary) = 0 Then
 
@@ -377,24 +377,24 @@ ExitSub:
                                                 ' adDate
                                                 strADO1 = Replace(strADO1, "/", ".")
                                                 strADO1 = DateRemoveGarbage(strADO1)
-                                                strADO1 = Format(CDate(strADO1), DateTimeFormatSQLServer)
+                                                strADO1 = Format(CDate(strADO1), dtFmt_7_121)
                                             ElseIf TypeAccess(i) = 122 Or TypeAccess(i) = 135 Then
                                                 ' adDBTimeStamp
                                                 strADO1 = Replace(strADO1, "/", ".")
                                                 strADO1 = DateRemoveGarbage(strADO1)
-                                                strADO1 = Format(CDate(strADO1), DateFormatAccess)
+                                                strADO1 = Format(CDate(strADO1), dtFmt_122_135)
                                             ElseIf TypeAccess(i) = 123 Then
                                                 strADO1 = Replace(strADO1, "/", ".")
                                                 strADO1 = DateRemoveGarbage(strADO1)
-                                                strADO1 = Format(CDate(strADO1), DateTimeFormatAccess)
+                                                strADO1 = Format(CDate(strADO1), dtFmt_123)
                                             ElseIf TypeAccess(i) = 124 Then
                                                 strADO1 = Replace(strADO1, "/", ".")
                                                 strADO1 = DateRemoveGarbage(strADO1)
-                                                strADO1 = Format(CDate(strADO1), DateTimeFormatSQLServer)
+                                                strADO1 = Format(CDate(strADO1), dtFmt_7_121)
                                             ElseIf TypeAccess(i) = 125 Then
                                                 strADO1 = Replace(strADO1, "/", ".")
                                                 strADO1 = DateRemoveGarbage(strADO1)
-                                                strADO1 = Format(CDate(strADO1), TimeFormatAccess)
+                                                strADO1 = Format(CDate(strADO1), dtFmt_125)
                                             End If
 
                                         End If
@@ -893,14 +893,14 @@ ExitSub:
 
         Dim strSrcDBVar As String = String.Empty
         Dim strDestDBVar As String = String.Empty
-        Dim DateTimeFormatSQLServer As String = String.Empty
-        Dim DateFormatAccess As String = String.Empty
-        Dim DateTimeFormatAccess As String = String.Empty
-        Dim TimeFormatAccess As String = String.Empty
-        Dim DateFormatSQLServer As String = String.Empty
-        Dim TimeFormatSQLServer As String = String.Empty
-        Dim DateFormatMariaDB As String = String.Empty
-        Dim TimeFormatMariaDB As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim bolInsertMultiple As Object = False
         Dim strMapString_Tmp As String = String.Empty
         Dim strMappingArg2 As String = String.Empty
@@ -924,7 +924,7 @@ ExitSub:
             End If
 
 
-            DetermineDateTimeFormat("DateTimeFormat_" & strDestDBVar, "DateTimeFormat_" & strSrcDBVar, DateTimeFormatSQLServer, DateFormatAccess, DateTimeFormatAccess, TimeFormatAccess, DateFormatSQLServer, TimeFormatSQLServer, DateFormatMariaDB, TimeFormatMariaDB)
+            DetermineDateTimeFormat("DateTimeFormat_" & strDestDBVar, "DateTimeFormat_" & strSrcDBVar, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             ' insert record
             i = 0
@@ -1020,7 +1020,7 @@ ExitSub:
                                 End If
                             End If
 
-                            strADO1 = ConvDateFromSource2Targetformat(strADO1, CDbl(TypeAccess(i)), DateFormatSQLServer, TimeFormatSQLServer, DateFormatMariaDB, TimeFormatMariaDB)
+                            strADO1 = ConvDateFromSource2Targetformat(strADO1, CDbl(TypeAccess(i)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
                             If Len(strADO1) > 0 And InStr(strADO1, " ", CompareMethod.Binary) = 0 Then
 
@@ -1028,24 +1028,24 @@ ExitSub:
                                     ' adDate
                                     strADO1 = Replace(strADO1, "/", ".")
                                     strADO1 = DateRemoveGarbage(strADO1)
-                                    strADO1 = Format(CDate(strADO1), DateTimeFormatSQLServer)
+                                    strADO1 = Format(CDate(strADO1), dtFmt_7_121)
                                 ElseIf TypeAccess(i) = 122 Or TypeAccess(i) = 135 Then
                                     ' adDBTimeStamp
                                     strADO1 = Replace(strADO1, "/", ".")
                                     strADO1 = DateRemoveGarbage(strADO1)
-                                    strADO1 = Format(CDate(strADO1), DateFormatAccess)
+                                    strADO1 = Format(CDate(strADO1), dtFmt_122_135)
                                 ElseIf TypeAccess(i) = 123 Then
                                     strADO1 = Replace(strADO1, "/", ".")
                                     strADO1 = DateRemoveGarbage(strADO1)
-                                    strADO1 = Format(CDate(strADO1), DateTimeFormatAccess)
+                                    strADO1 = Format(CDate(strADO1), dtFmt_123)
                                 ElseIf TypeAccess(i) = 124 Then
                                     strADO1 = Replace(strADO1, "/", ".")
                                     strADO1 = DateRemoveGarbage(strADO1)
-                                    strADO1 = Format(CDate(strADO1), DateTimeFormatSQLServer)
+                                    strADO1 = Format(CDate(strADO1), dtFmt_7_121)
                                 ElseIf TypeAccess(i) = 125 Then
                                     strADO1 = Replace(strADO1, "/", ".")
                                     strADO1 = DateRemoveGarbage(strADO1)
-                                    strADO1 = Format(CDate(strADO1), TimeFormatAccess)
+                                    strADO1 = Format(CDate(strADO1), dtFmt_125)
                                 End If
 
                             End If

@@ -142,15 +142,15 @@ SubReturn:
         Dim count1, RecNum As Integer
         Dim ValueToInsert As String = ""
         Dim IsNull As Object = False
-        Dim SourceDateTimeFormat As String = String.Empty
-        Dim SourceDateFormat As String = String.Empty
-        Dim SourceTimeFormat As String = String.Empty
-        Dim DestinationDateTimeFormat As String = String.Empty
-        Dim DestinationDateFormat As String = String.Empty
-        Dim DestinationTimeFormat_TIME As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
         Dim SrcDBType As String = String.Empty
-        Dim SourceDateTimeSeparator As String = String.Empty
-        Dim DestinationDateTimeSeparator As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim DestDBType As String = String.Empty
         Dim cultureinfo As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
         Try
@@ -166,7 +166,7 @@ SubReturn:
                 DestDBType = "SQLServer"
             End If
 
-            Call modSELFMADE.DetermineDateTimeFormat("DateTimeFormat_" & SrcDBType, "DateTimeFormat_" & DestDBType, SourceDateTimeFormat, SourceDateFormat, SourceTimeFormat, DestinationDateTimeFormat, DestinationDateFormat, DestinationTimeFormat_TIME, SourceDateTimeSeparator, DestinationDateTimeSeparator)
+            Call modSELFMADE.DetermineDateTimeFormat("DateTimeFormat_" & SrcDBType, "DateTimeFormat_" & DestDBType, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", cultureinfo.CultureInfo)
             Dim msg1 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", cultureinfo.CultureInfo)
@@ -265,28 +265,28 @@ SubReturn:
                                                 StoreDebugInfo("SUB:  CopyTableData_MySQL - Invalid date: ", ValueToInsert)
                                             End If
                                         End If
-                                        ValueToInsert = mdlMainSubs.ConvDateFromSource2Targetformat(ValueToInsert, CDbl(TypeAccess(count1)), DestinationDateFormat, DestinationTimeFormat_TIME, SourceDateTimeSeparator, DestinationDateTimeSeparator)
+                                        ValueToInsert = mdlMainSubs.ConvDateFromSource2Targetformat(ValueToInsert, CDbl(TypeAccess(count1)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                                         If Len(ValueToInsert) > 0 And InStr(ValueToInsert, " ") = 0 Then
                                             If TypeAccess(count1) = 7 Or TypeAccess(count1) = 121 Then
                                                 ValueToInsert = Replace(ValueToInsert, "/", ".")
                                                 ValueToInsert = DateRemoveGarbage(ValueToInsert)
-                                                ValueToInsert = Format(CDate(ValueToInsert), SourceDateTimeFormat)
+                                                ValueToInsert = Format(CDate(ValueToInsert), dtFmt_7_121)
                                             ElseIf TypeAccess(count1) = 122 Or TypeAccess(count1) = 135 Then
                                                 ValueToInsert = Replace(ValueToInsert, "/", ".")
                                                 ValueToInsert = DateRemoveGarbage(ValueToInsert)
-                                                ValueToInsert = Format(CDate(ValueToInsert), SourceDateFormat)
+                                                ValueToInsert = Format(CDate(ValueToInsert), dtFmt_122_135)
                                             ElseIf TypeAccess(count1) = 123 Then
                                                 ValueToInsert = Replace(ValueToInsert, "/", ".")
                                                 ValueToInsert = DateRemoveGarbage(ValueToInsert)
-                                                ValueToInsert = Format(CDate(ValueToInsert), SourceTimeFormat)
+                                                ValueToInsert = Format(CDate(ValueToInsert), dtFmt_123)
                                             ElseIf TypeAccess(count1) = 124 Then
                                                 ValueToInsert = Replace(ValueToInsert, "/", ".")
                                                 ValueToInsert = DateRemoveGarbage(ValueToInsert)
-                                                ValueToInsert = Format(CDate(ValueToInsert), SourceDateTimeFormat)
+                                                ValueToInsert = Format(CDate(ValueToInsert), dtFmt_7_121)
                                             ElseIf TypeAccess(count1) = 125 Then
                                                 ValueToInsert = Replace(ValueToInsert, "/", ".")
                                                 ValueToInsert = DateRemoveGarbage(ValueToInsert)
-                                                ValueToInsert = Format(CDate(ValueToInsert), DestinationDateTimeFormat)
+                                                ValueToInsert = Format(CDate(ValueToInsert), dtFmt_125)
                                             End If
                                         End If
                                         TypeAccess(count1) = TypeOfColumn
@@ -688,15 +688,15 @@ SubReturn:
         Dim Dt As DataTable
         Dim Dr As DataRow
         Dim Dc As DataColumn
-        Dim SourceDateTimeFormat As String = String.Empty
-        Dim SourceDateFormat As String = String.Empty
-        Dim SourceTimeFormat As String = String.Empty
-        Dim DestinationDateTimeFormat As String = String.Empty
-        Dim DestinationDateFormat As String = String.Empty
-        Dim DestinationTimeFormat_TIME As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
         Dim SrcDBType As String = String.Empty
-        Dim SourceDateTimeSeparator As String = String.Empty
-        Dim DestinationDateTimeSeparator As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim DestDBType As String = String.Empty
         Dim bFoundMappingField As Object = False
         Dim sTmpRowContent As String = String.Empty
@@ -713,7 +713,7 @@ SubReturn:
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 DestDBType = "SQLServer"
             End If
-            Call modSELFMADE.DetermineDateTimeFormat("DateTimeFormat_" & SrcDBType, "DateTimeFormat_" & DestDBType, SourceDateTimeFormat, SourceDateFormat, SourceTimeFormat, DestinationDateTimeFormat, DestinationDateFormat, DestinationTimeFormat_TIME, SourceDateTimeSeparator, DestinationDateTimeSeparator)
+            Call modSELFMADE.DetermineDateTimeFormat("DateTimeFormat_" & SrcDBType, "DateTimeFormat_" & DestDBType, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             count1 = 0
             Fieldnames = " ("
@@ -789,28 +789,28 @@ SubReturn:
                                     StoreDebugInfo("SUB:  CopyRowData_MySQL - Invalid date: ", RowData)
                                 End If
                             End If
-                            RowData = mdlMainSubs.ConvDateFromSource2Targetformat(RowData, CDbl(TypeAccess(count1)), DestinationDateFormat, DestinationTimeFormat_TIME, SourceDateTimeSeparator, DestinationDateTimeSeparator)
+                            RowData = mdlMainSubs.ConvDateFromSource2Targetformat(RowData, CDbl(TypeAccess(count1)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                             If Len(RowData) > 0 And InStr(RowData, " ") = 0 Then
                                 If TypeAccess(count1) = 7 Or TypeAccess(count1) = 121 Then
                                     RowData = Replace(RowData, "/", ".")
                                     RowData = DateRemoveGarbage(RowData)
-                                    RowData = Format(CDate(RowData), SourceDateTimeFormat)
+                                    RowData = Format(CDate(RowData), dtFmt_7_121)
                                 ElseIf TypeAccess(count1) = 122 Or TypeAccess(count1) = 135 Then
                                     RowData = Replace(RowData, "/", ".")
                                     RowData = DateRemoveGarbage(RowData)
-                                    RowData = Format(CDate(RowData), SourceDateFormat)
+                                    RowData = Format(CDate(RowData), dtFmt_122_135)
                                 ElseIf TypeAccess(count1) = 123 Then
                                     RowData = Replace(RowData, "/", ".")
                                     RowData = DateRemoveGarbage(RowData)
-                                    RowData = Format(CDate(RowData), SourceTimeFormat)
+                                    RowData = Format(CDate(RowData), dtFmt_123)
                                 ElseIf TypeAccess(count1) = 124 Then
                                     RowData = Replace(RowData, "/", ".")
                                     RowData = DateRemoveGarbage(RowData)
-                                    RowData = Format(CDate(RowData), SourceDateTimeFormat)
+                                    RowData = Format(CDate(RowData), dtFmt_7_121)
                                 ElseIf TypeAccess(count1) = 125 Then
                                     RowData = Replace(RowData, "/", ".")
                                     RowData = DateRemoveGarbage(RowData)
-                                    RowData = Format(CDate(RowData), DestinationDateTimeFormat)
+                                    RowData = Format(CDate(RowData), dtFmt_125)
                                 End If
                             End If
                             TypeAccess(count1) = TypeOfColumn

@@ -202,14 +202,14 @@ Module mdlTransferData_PostgreSQL
         Dim StrToWrite As String = ""
         Dim blnInserted As Object = False
 
-        Dim DateLongFromSource As String = String.Empty
-        Dim DateShortFromSource As String = String.Empty
-        Dim TimeFromSource As String = String.Empty
-        Dim TimestampFromSource As String = String.Empty
-        Dim ConvDateLongTarget As String = String.Empty
-        Dim ConvDateShortTarget As String = String.Empty
-        Dim ConvDateTarget As String = String.Empty
-        Dim ConvTimestampTarget As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim DBsource As String = String.Empty
         Dim DBtarget As String = String.Empty
 
@@ -228,7 +228,7 @@ Module mdlTransferData_PostgreSQL
                 DBtarget = "SQLServer"
             End If
 
-            DetermineDateTimeFormat($"DateTimeFormat_{DBsource}", $"DateTimeFormat_{DBtarget}", DateLongFromSource, DateShortFromSource, TimeFromSource, TimestampFromSource, ConvDateLongTarget, ConvDateShortTarget, ConvDateTarget, ConvTimestampTarget)
+            DetermineDateTimeFormat($"DateTimeFormat_{DBsource}", $"DateTimeFormat_{DBtarget}", dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", mySelectedCultureTable.CultureInfo)
             Dim msgDataTypeMappingDBsource As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", mySelectedCultureTable.CultureInfo)
@@ -356,7 +356,7 @@ Module mdlTransferData_PostgreSQL
 
                                         End If
 
-                                        StrToWrite = ConvDateFromSource2Targetformat(StrToWrite, CDbl(TypeAccess(i)), ConvDateLongTarget, ConvDateShortTarget, ConvDateTarget, ConvTimestampTarget)
+                                        StrToWrite = ConvDateFromSource2Targetformat(StrToWrite, CDbl(TypeAccess(i)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
                                         If Len(StrToWrite) > 0 And InStr(StrToWrite, " ") = 0 Then
                                             If TypeAccess(i) = 7 Or TypeAccess(i) = 121 Then
@@ -364,35 +364,35 @@ Module mdlTransferData_PostgreSQL
                                                 StrToWrite = Replace(StrToWrite, "/", ".")
                                                 StrToWrite = DateRemoveGarbage(StrToWrite)
 
-                                                StrToWrite = Format(CDate(StrToWrite), DateLongFromSource)
+                                                StrToWrite = Format(CDate(StrToWrite), dtFmt_7_121)
 
                                             ElseIf TypeAccess(i) = 122 Or TypeAccess(i) = 135 Then
 
                                                 StrToWrite = Replace(StrToWrite, "/", ".")
                                                 StrToWrite = DateRemoveGarbage(StrToWrite)
 
-                                                StrToWrite = Format(CDate(StrToWrite), DateShortFromSource)
+                                                StrToWrite = Format(CDate(StrToWrite), dtFmt_122_135)
 
                                             ElseIf TypeAccess(i) = 123 Then
 
                                                 StrToWrite = Replace(StrToWrite, "/", ".")
                                                 StrToWrite = DateRemoveGarbage(StrToWrite)
 
-                                                StrToWrite = Format(CDate(StrToWrite), TimeFromSource)
+                                                StrToWrite = Format(CDate(StrToWrite), dtFmt_123)
 
                                             ElseIf TypeAccess(i) = 124 Then
 
                                                 StrToWrite = Replace(StrToWrite, "/", ".")
                                                 StrToWrite = DateRemoveGarbage(StrToWrite)
 
-                                                StrToWrite = Format(CDate(StrToWrite), DateLongFromSource)
+                                                StrToWrite = Format(CDate(StrToWrite), dtFmt_7_121)
 
                                             ElseIf TypeAccess(i) = 125 Then
 
                                                 StrToWrite = Replace(StrToWrite, "/", ".")
                                                 StrToWrite = DateRemoveGarbage(StrToWrite)
 
-                                                StrToWrite = Format(CDate(StrToWrite), TimestampFromSource)
+                                                StrToWrite = Format(CDate(StrToWrite), dtFmt_125)
 
                                             End If
                                         End If
@@ -861,14 +861,14 @@ Module mdlTransferData_PostgreSQL
         Dim rs2 As Recordset
         Dim i As Integer
         Dim objCol As Object
-        Dim DateLongFromSource As String = String.Empty
-        Dim DateShortFromSource As String = String.Empty
-        Dim TimeFromSource As String = String.Empty
-        Dim TimestampFromSource As String = String.Empty
-        Dim ConvDateLongTarget As String = String.Empty
-        Dim ConvDateShortTarget As String = String.Empty
-        Dim ConvDateTarget As String = String.Empty
-        Dim ConvTimestampTarget As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim DBsource As String = String.Empty
         Dim DBtarget As String = String.Empty
         Dim blnInserted As Object = False
@@ -903,7 +903,7 @@ Module mdlTransferData_PostgreSQL
                 DBtarget = "SQLServer"
             End If
 
-            DetermineDateTimeFormat($"DateTimeFormat_{DBsource}", $"DateTimeFormat_{DBtarget}", DateLongFromSource, DateShortFromSource, TimeFromSource, TimestampFromSource, ConvDateLongTarget, ConvDateShortTarget, ConvDateTarget, ConvTimestampTarget)
+            DetermineDateTimeFormat($"DateTimeFormat_{DBsource}", $"DateTimeFormat_{DBtarget}", dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             'Write the selected row into the PostgreSQL DB
             i = 0
@@ -976,38 +976,38 @@ Module mdlTransferData_PostgreSQL
 
                             End If
 
-                            objCol = ConvDateFromSource2Targetformat(objCol, CDbl(TypeAccess(i)), ConvDateLongTarget, ConvDateShortTarget, ConvDateTarget, ConvTimestampTarget)
+                            objCol = ConvDateFromSource2Targetformat(objCol, CDbl(TypeAccess(i)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
                             If Len(objCol) > 0 And InStr(objCol, " ") = 0 Then
                                 If TypeAccess(i) = 7 Or TypeAccess(i) = 121 Then
 
                                     objCol = Replace(objCol, "/", ".")
                                     objCol = DateRemoveGarbage(objCol)
-                                    objCol = Format(CDate(objCol), DateLongFromSource)
+                                    objCol = Format(CDate(objCol), dtFmt_7_121)
 
                                 ElseIf TypeAccess(i) = 122 Or TypeAccess(i) = 135 Then
 
                                     objCol = Replace(objCol, "/", ".")
                                     objCol = DateRemoveGarbage(objCol)
-                                    objCol = Format(CDate(objCol), DateShortFromSource)
+                                    objCol = Format(CDate(objCol), dtFmt_122_135)
 
                                 ElseIf TypeAccess(i) = 123 Then
 
                                     objCol = Replace(objCol, "/", ".")
                                     objCol = DateRemoveGarbage(objCol)
-                                    objCol = Format(CDate(objCol), TimeFromSource)
+                                    objCol = Format(CDate(objCol), dtFmt_123)
 
                                 ElseIf TypeAccess(i) = 124 Then
 
                                     objCol = Replace(objCol, "/", ".")
                                     objCol = DateRemoveGarbage(objCol)
-                                    objCol = Format(CDate(objCol), DateLongFromSource)
+                                    objCol = Format(CDate(objCol), dtFmt_7_121)
 
                                 ElseIf TypeAccess(i) = 125 Then
 
                                     objCol = Replace(objCol, "/", ".")
                                     objCol = DateRemoveGarbage(objCol)
-                                    objCol = Format(CDate(objCol), TimestampFromSource)
+                                    objCol = Format(CDate(objCol), dtFmt_125)
 
                                 End If
                             End If

@@ -193,15 +193,15 @@ Module mdlTransferData_SQLite
         Dim j As Integer
         Dim Temp As String = ""
         Dim Flag As Object = False
-        Dim TimestampFormat As String = String.Empty
-        Dim TimestampFormat1 As String = String.Empty
-        Dim DateFormat As String = String.Empty
-        Dim DateTimeFormat As String = String.Empty
-        Dim DateTimeFormat1 As String = String.Empty
-        Dim DateTimeFormat2 As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
         Dim SourceInfo As String = String.Empty
-        Dim DateTimeFormat3 As String = String.Empty
-        Dim DateTimeFormat4 As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim DestInfo As String = String.Empty
 
         Try
@@ -219,8 +219,8 @@ Module mdlTransferData_SQLite
             End If
 
             DetermineDateTimeFormat("DateTimeFormat_" & SourceInfo, "DateTimeFormat_" & DestInfo,
-                TimestampFormat, TimestampFormat1, DateFormat, DateTimeFormat, DateTimeFormat1,
-                DateTimeFormat2, DateTimeFormat3, DateTimeFormat4)
+                dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture,
+                sourceDTfmt, targetCulture, targetDTfmt)
 
             msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", cci2.CultureInfo)
             Dim Message54 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", cci2.CultureInfo)
@@ -338,34 +338,34 @@ Module mdlTransferData_SQLite
                                         End If
 
                                         Temp = ConvDateFromSource2Targetformat(Temp, TypeAccess(j),
-                                            DateTimeFormat1, DateTimeFormat2, DateTimeFormat3, DateTimeFormat4)
+                                            sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
                                         'Add 'on either side of string (e.g. for check on space)
                                         If Len(Temp) > 0 And InStr(Temp, " ") = 0 Then
                                             If TypeAccess(j) = 7 Or TypeAccess(j) = 121 Then
                                                 Temp = Replace(Temp, "/", ".")
                                                 Temp = DateRemoveGarbage(Temp)
-                                                Temp = Format(CDate(Temp), TimestampFormat)
+                                                Temp = Format(CDate(Temp), dtFmt_7_121)
 
                                             ElseIf TypeAccess(j) = 122 Or TypeAccess(j) = 135 Then
                                                 Temp = Replace(Temp, "/", ".")
                                                 Temp = DateRemoveGarbage(Temp)
-                                                Temp = Format(CDate(Temp), TimestampFormat1)
+                                                Temp = Format(CDate(Temp), dtFmt_122_135)
 
                                             ElseIf TypeAccess(j) = 123 Then
                                                 Temp = Replace(Temp, "/", ".")
                                                 Temp = DateRemoveGarbage(Temp)
-                                                Temp = Format(CDate(Temp), DateFormat)
+                                                Temp = Format(CDate(Temp), dtFmt_123)
 
                                             ElseIf TypeAccess(j) = 124 Then
                                                 Temp = Replace(Temp, "/", ".")
                                                 Temp = DateRemoveGarbage(Temp)
-                                                Temp = Format(CDate(Temp), TimestampFormat)
+                                                Temp = Format(CDate(Temp), dtFmt_7_121)
 
                                             ElseIf TypeAccess(j) = 125 Then
                                                 Temp = Replace(Temp, "/", ".")
                                                 Temp = DateRemoveGarbage(Temp)
-                                                Temp = Format(CDate(Temp), DateTimeFormat)
+                                                Temp = Format(CDate(Temp), dtFmt_125)
                                             End If
                                         End If
                                         TypeAccess(j) = TypeOfColumn
@@ -817,14 +817,14 @@ Module mdlTransferData_SQLite
         Dim dtTable As System.Data.DataTable
         Dim dtRow As System.Data.DataRow
         Dim dtColumn As System.Data.DataColumn
-        Dim TimestampFormat As String = String.Empty
-        Dim TimestampFormat1 As String = String.Empty
-        Dim DateFormat As String = String.Empty
-        Dim DateTimeFormat As String = String.Empty
-        Dim DateTimeFormat1 As String = String.Empty
-        Dim DateTimeFormat2 As String = String.Empty
-        Dim DateTimeFormat3 As String = String.Empty
-        Dim DateTimeFormat4 As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim Flag As Object = False
         Dim SourceInfo As String = String.Empty
         Dim DestInfo As String = String.Empty
@@ -847,8 +847,8 @@ Module mdlTransferData_SQLite
             End If
 
             DetermineDateTimeFormat("DateTimeFormat_" & SourceInfo, "DateTimeFormat_" & DestInfo,
-                TimestampFormat, TimestampFormat1, DateFormat, DateTimeFormat, DateTimeFormat1,
-                DateTimeFormat2, DateTimeFormat3, DateTimeFormat4)
+                dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture,
+                sourceDTfmt, targetCulture, targetDTfmt)
 
             j = 0 'make sure to complete timestamp-fields
             SQLString3 = " ("
@@ -930,30 +930,30 @@ Module mdlTransferData_SQLite
                             End If
                         End If
 
-                        Temp = ConvDateFromSource2Targetformat(Temp, TypeAccess(j), DateTimeFormat1,
-                            DateTimeFormat2, DateTimeFormat3, DateTimeFormat4)
+                        Temp = ConvDateFromSource2Targetformat(Temp, TypeAccess(j), sourceCulture,
+                            sourceDTfmt, targetCulture, targetDTfmt)
 
                         If Len(Temp) > 0 And InStr(Temp, " ") = 0 Then
                             If TypeAccess(j) = 7 Or TypeAccess(j) = 121 Then
                                 Temp = Replace(Temp, "/", ".")
                                 Temp = DateRemoveGarbage(Temp)
-                                Temp = Format(CDate(Temp), TimestampFormat)
+                                Temp = Format(CDate(Temp), dtFmt_7_121)
                             ElseIf TypeAccess(j) = 122 Or TypeAccess(j) = 135 Then
                                 Temp = Replace(Temp, "/", ".")
                                 Temp = DateRemoveGarbage(Temp)
-                                Temp = Format(CDate(Temp), TimestampFormat1)
+                                Temp = Format(CDate(Temp), dtFmt_122_135)
                             ElseIf TypeAccess(j) = 123 Then
                                 Temp = Replace(Temp, "/", ".")
                                 Temp = DateRemoveGarbage(Temp)
-                                Temp = Format(CDate(Temp), DateFormat)
+                                Temp = Format(CDate(Temp), dtFmt_123)
                             ElseIf TypeAccess(j) = 124 Then
                                 Temp = Replace(Temp, "/", ".")
                                 Temp = DateRemoveGarbage(Temp)
-                                Temp = Format(CDate(Temp), TimestampFormat)
+                                Temp = Format(CDate(Temp), dtFmt_7_121)
                             ElseIf TypeAccess(j) = 125 Then
                                 Temp = Replace(Temp, "/", ".")
                                 Temp = DateRemoveGarbage(Temp)
-                                Temp = Format(CDate(Temp), DateTimeFormat)
+                                Temp = Format(CDate(Temp), dtFmt_125)
                             End If
 
                         End If
