@@ -334,7 +334,7 @@ ExitSub:
                                         i = i + 1
                                     Else
 
-                                        If .Fields(i).Type = 205 Then
+                                        If .Fields(i).Type = ADODB.DataTypeEnum.adLongVarBinary Then
                                             strADO1 = 0
                                         Else
                                             Dim ADODBFieldValue As Object = .Fields(i).Value

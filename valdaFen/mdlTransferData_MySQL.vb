@@ -336,7 +336,7 @@ SubReturn:
                                             End If
                                             If .Fields(count1 - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(.Fields(count1 - 1).Value) Then
                                                 Fieldvalues &= ValueToInsert.Trim
-                                            ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = 135 Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
+                                            ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = DataTypeEnum.adDBTimeStamp Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
                                                 If ValueToInsert.Trim.Length > 0 Then
                                                     Fieldvalues &= "'" & ValueToInsert.Trim
                                                 Else
@@ -356,7 +356,7 @@ SubReturn:
 
                                             If .Fields(count1 - 1).Type = DataTypeEnum.adBoolean Then
                                                 Fieldvalues &= ValueToInsert.Trim
-                                            ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = 135 Then
+                                            ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = DataTypeEnum.adDBTimeStamp Then
                                                 If ValueToInsert.Trim.Length > 0 Then
                                                     Fieldvalues &= " " & ValueToInsert.Trim
                                                 Else
@@ -383,7 +383,7 @@ SubReturn:
                                                 Fieldnames &= "`)"
                                                 If .Fields(count1 - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(.Fields(count1 - 1).Value) Then
                                                     Fieldvalues &= ")"
-                                                ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = 135 Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
+                                                ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = DataTypeEnum.adDBTimeStamp Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
                                                     If ValueToInsert.Trim.Length > 0 Then
                                                         Fieldvalues &= "')"
                                                     Else
@@ -397,7 +397,7 @@ SubReturn:
                                                 Fieldnames &= "`,"
                                                 If .Fields(count1 - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(.Fields(count1 - 1).Value) Then
                                                     Fieldvalues = SQLaddString(Fieldvalues, ",")
-                                                ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = 135 Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
+                                                ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = DataTypeEnum.adDBTimeStamp Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
                                                     If ValueToInsert.Trim.Length > 0 Then
                                                         Fieldvalues = SQLaddString(Fieldvalues, "',")
                                                     Else

@@ -322,7 +322,7 @@ Module mdlTransferData_PostgreSQL
 
                                     Else
 
-                                        If .Fields(i).Type = 205 Then
+                                        If .Fields(i).Type = DataTypeEnum.adLongVarBinary Then
                                             StrToWrite = 0
                                         Else
                                             StrToWrite = NonNull((.Fields(i).Value))
@@ -434,16 +434,16 @@ Module mdlTransferData_PostgreSQL
                                             Else
                                                 strFieldList = strFieldList & PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, .Fields(i - 1).Name)
                                             End If
-                                            If .Fields(i - 1).Type = 11 And Not IsDBNull(.Fields(i - 1).Value) Then
+                                            If .Fields(i - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(.Fields(i - 1).Value) Then
                                                 strValues = strValues & StrToWrite.Trim
-                                            ElseIf .Fields(i - 1).Type = 7 Or .Fields(i - 1).Type = 135 Or IsDBNull(.Fields(i - 1).Value) And Not MultiMap Then
+                                            ElseIf .Fields(i - 1).Type = DataTypeEnum.adDate Or .Fields(i - 1).Type = DataTypeEnum.adDBTimeStamp Or IsDBNull(.Fields(i - 1).Value) And Not MultiMap Then
                                                 If StrToWrite.Trim.Length > 0 Then
                                                     strValues = strValues & "'" & StrToWrite.Trim
                                                 Else
                                                     strValues = strValues & "NULL"
                                                 End If
                                             Else
-                                                If .Fields(i - 1).Type = 3 Then
+                                                If .Fields(i - 1).Type = DataTypeEnum.adInteger Then
                                                     If StrToWrite.Trim.Length = 0 Then
 
                                                         strValues = strValues & "'0"
@@ -456,16 +456,16 @@ Module mdlTransferData_PostgreSQL
                                                 End If
                                             End If
                                         ElseIf ArrFldCnt > 0 And MultiMap = True Then
-                                            If .Fields(i - 1).Type = 11 Then
+                                            If .Fields(i - 1).Type = DataTypeEnum.adBoolean Then
                                                 strValues = strValues & StrToWrite.Trim
-                                            ElseIf .Fields(i - 1).Type = 7 Or .Fields(i - 1).Type = 135 Then
+                                            ElseIf .Fields(i - 1).Type = DataTypeEnum.adDate Or .Fields(i - 1).Type = DataTypeEnum.adDBTimeStamp Then
                                                 If StrToWrite.Trim.Length > 0 Then
                                                     strValues = strValues & " " & StrToWrite.Trim
                                                 Else
                                                     strValues = strValues & "NULL"
                                                 End If
                                             Else
-                                                If .Fields(i - 1).Type = 3 Then
+                                                If .Fields(i - 1).Type = DataTypeEnum.adInteger Then
                                                     If StrToWrite.Trim.Length = 0 Then
 
                                                         strValues = strValues & " " & "0"
@@ -485,9 +485,9 @@ Module mdlTransferData_PostgreSQL
                                                 If Right(strFieldList, 1) = Chr(34) Then strFieldList = Mid(strFieldList, 1, strFieldList.Length - 1)
 
                                                 strFieldList = strFieldList & Chr(34) & ")"
-                                                If .Fields(i - 1).Type = 11 And Not IsDBNull(.Fields(i - 1).Value) Then
+                                                If .Fields(i - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(.Fields(i - 1).Value) Then
                                                     strValues = strValues & ")"
-                                                ElseIf .Fields(i - 1).Type = 7 Or .Fields(i - 1).Type = 135 Or IsDBNull(.Fields(i - 1).Value) And Not MultiMap Then
+                                                ElseIf .Fields(i - 1).Type = DataTypeEnum.adDate Or .Fields(i - 1).Type = DataTypeEnum.adDBTimeStamp Or IsDBNull(.Fields(i - 1).Value) And Not MultiMap Then
                                                     If StrToWrite.Trim.Length > 0 Then
                                                         strValues = strValues & "')"
                                                     Else
@@ -500,9 +500,9 @@ Module mdlTransferData_PostgreSQL
                                                 If Right(strFieldList, 1) = Chr(34) Then strFieldList = Mid(strFieldList, 1, strFieldList.Length - 1)
 
                                                 strFieldList = strFieldList & Chr(34) & ","
-                                                If .Fields(i - 1).Type = 11 And Not IsDBNull(.Fields(i - 1).Value) Then
+                                                If .Fields(i - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(.Fields(i - 1).Value) Then
                                                     strValues = SQLaddString(strValues, ",")
-                                                ElseIf .Fields(i - 1).Type = 7 Or .Fields(i - 1).Type = 135 Or IsDBNull(.Fields(i - 1).Value) And Not MultiMap Then
+                                                ElseIf .Fields(i - 1).Type = DataTypeEnum.adDate Or .Fields(i - 1).Type = DataTypeEnum.adDBTimeStamp Or IsDBNull(.Fields(i - 1).Value) And Not MultiMap Then
                                                     If StrToWrite.Trim.Length > 0 Then
                                                         strValues = SQLaddString(strValues, "',")
                                                     Else

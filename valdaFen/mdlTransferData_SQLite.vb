@@ -309,7 +309,7 @@ Module mdlTransferData_SQLite
                                         j += 1
 
                                     Else
-                                        If rsAccess.Fields(j).Type = 205 Then
+                                        If rsAccess.Fields(j).Type = ADODB.DataTypeEnum.adLongVarBinary Then
                                             Temp = "0"
                                         Else
                                             Temp = NonNull(rsAccess.Fields(j).Value)
