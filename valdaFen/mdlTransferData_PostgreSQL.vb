@@ -330,7 +330,7 @@ Module mdlTransferData_PostgreSQL
                                             If StrToWrite <> "" Then
                                                 StrToWrite = Replace(StrToWrite, Chr(39), "''")
                                                 StrToWrite = Replace(StrToWrite, Chr(18), " ")
-                                                StrToWrite = Replace(StrToWrite, Chr(0), "")
+                                                StrToWrite = Replace(StrToWrite, vbNullChar, "")
                                                 If Not TypeOf .Fields(i).Value Is String Then StrToWrite = Replace(StrToWrite, ",", ".")
                                             End If
                                         End If
@@ -952,7 +952,7 @@ Module mdlTransferData_PostgreSQL
                             If objCol <> "" Then
                                 objCol = Replace(objCol, Chr(39), "''")
                                 objCol = Replace(objCol, Chr(18), " ")
-                                objCol = Replace(objCol, Chr(0), "")
+                                objCol = Replace(objCol, vbNullChar, "")
                                 If Not TypeOf dr.Item(col, DataRowVersion.Current) Is String Then objCol = Replace(objCol, ",", ".")
                             End If
 

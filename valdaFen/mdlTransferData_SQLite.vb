@@ -316,7 +316,7 @@ Module mdlTransferData_SQLite
                                             If Temp <> "" Then
                                                 Temp = Replace(Temp, "'", "''")
                                                 Temp = Replace(Temp, Chr(18), " ")
-                                                Temp = Replace(Temp, Chr(0), "")
+                                                Temp = Replace(Temp, vbNullChar, "")
                                                 If Not TypeOf rsAccess.Fields(j).Value Is String Then Temp = Replace(Temp, ",", ".")
                                             End If
                                         End If
@@ -911,7 +911,7 @@ Module mdlTransferData_SQLite
                         If Temp <> "" Then
                             Temp = Replace(Temp, "'", "''")
                             Temp = Replace(Temp, Chr(18), " ")
-                            Temp = Replace(Temp, Chr(0), "")
+                            Temp = Replace(Temp, vbNullChar, "")
                             If Not TypeOf dtRow(dtColumn, DataRowVersion.Current) Is String Then Temp = Replace(Temp, ",", ".")
                         End If
                         j = j + 1
