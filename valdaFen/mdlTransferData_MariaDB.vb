@@ -361,7 +361,7 @@ ExitSub:
                                         If glbSUBS.ChangeTimestamp2TextColumnFormat = True And TypeAccess(i) <> 121 And TypeAccess(i) <> 122 And TypeAccess(i) <> 123 And TypeAccess(i) <> 124 And TypeAccess(i) <> 7 And TypeAccess(i) <> 135 Then
 
                                             Dim parsedDate As Date
-                                            If DateTime.TryParse(Convert.ToString(strADO1), parsedDate) = True Then
+                                            If DateTime.TryParse(strADO1, parsedDate) = True Then
                                                 TypeAccess(i) = 122
                                                 StoreDebugInfo("SUB:  CopyTableData_MariaDB - Valid date: ", strADO1)
                                             Else

@@ -258,7 +258,7 @@ SubReturn:
                                         ' The column keeps its own type: a value taken as a date below is converted as one.
                                         Dim TypeOfColumn As String = TypeAccess(count1)
                                         If ChangeTimestamp2TextColumnFormat And Not (TypeAccess(count1) = 121 Or TypeAccess(count1) = 122 Or TypeAccess(count1) = 123 Or TypeAccess(count1) = 124 Or TypeAccess(count1) = 7 Or TypeAccess(count1) = 135) Then
-                                            If DateTime.TryParse(Convert.ToString(ValueToInsert), Nothing) Then
+                                            If DateTime.TryParse(ValueToInsert, Nothing) Then
                                                 TypeAccess(count1) = 122
                                                 StoreDebugInfo("SUB:  CopyTableData_MySQL - Valid date: ", ValueToInsert)
                                             Else

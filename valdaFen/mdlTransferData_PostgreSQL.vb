@@ -344,7 +344,7 @@ Module mdlTransferData_PostgreSQL
 
                                             ' Versuche den Wert als Datum zu parsen
                                             Dim [date] As DateTime
-                                            If DateTime.TryParse(Convert.ToString(StrToWrite), [date]) Then
+                                            If DateTime.TryParse(StrToWrite, [date]) Then
                                                 ' StrTowrite enthält ein gültiges Datum
                                                 TypeAccess(i) = CStr(122)
 

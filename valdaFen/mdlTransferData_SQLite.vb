@@ -329,7 +329,7 @@ Module mdlTransferData_SQLite
                                            TypeAccess(j) <> 123 And TypeAccess(j) <> 124 And
                                            TypeAccess(j) <> 7 And TypeAccess(j) <> 135) Then
                                             Dim TempDate As DateTime
-                                            If Date.TryParse(Convert.ToString(Temp), TempDate) Then
+                                            If Date.TryParse(Temp, TempDate) Then
                                                 TypeAccess(j) = 122
                                                 StoreDebugInfo("SUB:  CopyTableData_SQLite - Valid date: ", Temp, "", "", "", "")
                                             Else
