@@ -202,8 +202,8 @@ ExitSub:
         Dim strSQL1 As String
         Dim strSQL2 As String
         Dim strSQL3 As String
-        Dim strSrcDBVar As String = String.Empty
         Dim strDestDBVar As String = String.Empty
+        Dim strSrcDBVar As String = String.Empty
 
         Dim dtFmt_7_121 As String = String.Empty
         Dim dtFmt_122_135 As String = String.Empty
@@ -216,22 +216,22 @@ ExitSub:
 
         Try
 
-            strDestDBVar = frmDBConverter.cmbSrcDBtype.Text
-            strSrcDBVar = frmDBConverter.cmbDestDBtype.Text
+            strSrcDBVar = frmDBConverter.cmbSrcDBtype.Text
+            strDestDBVar = frmDBConverter.cmbDestDBtype.Text
 
 
             If frmDBConverter.cmbSrcDBtype.Text = "MS Access" Then
-                strDestDBVar = "Access"
-            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
                 strSrcDBVar = "Access"
+            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
+                strDestDBVar = "Access"
             ElseIf frmDBConverter.cmbSrcDBtype.Text = "MS SQL Server" Then
-                strDestDBVar = "SQLServer"
-            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 strSrcDBVar = "SQLServer"
+            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
+                strDestDBVar = "SQLServer"
             End If
 
 
-            DetermineDateTimeFormat("DateTimeFormat_" & strDestDBVar, "DateTimeFormat_" & strSrcDBVar, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
+            DetermineDateTimeFormat("DateTimeFormat_" & strSrcDBVar, "DateTimeFormat_" & strDestDBVar, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             ' "Copying Table data ..."
             glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", cultureInfo.CultureInfo)
@@ -891,8 +891,8 @@ ExitSub:
         Dim dc As DataColumn
         Dim dt As DataTable
 
-        Dim strSrcDBVar As String = String.Empty
         Dim strDestDBVar As String = String.Empty
+        Dim strSrcDBVar As String = String.Empty
         Dim dtFmt_7_121 As String = String.Empty
         Dim dtFmt_122_135 As String = String.Empty
         Dim dtFmt_123 As String = String.Empty
@@ -909,22 +909,22 @@ ExitSub:
 
         Try
 
-            strDestDBVar = frmDBConverter.cmbSrcDBtype.Text
-            strSrcDBVar = frmDBConverter.cmbDestDBtype.Text
+            strSrcDBVar = frmDBConverter.cmbSrcDBtype.Text
+            strDestDBVar = frmDBConverter.cmbDestDBtype.Text
 
 
             If frmDBConverter.cmbSrcDBtype.Text = "MS Access" Then
-                strDestDBVar = "Access"
-            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
                 strSrcDBVar = "Access"
+            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
+                strDestDBVar = "Access"
             ElseIf frmDBConverter.cmbSrcDBtype.Text = "MS SQL Server" Then
-                strDestDBVar = "SQLServer"
-            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 strSrcDBVar = "SQLServer"
+            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
+                strDestDBVar = "SQLServer"
             End If
 
 
-            DetermineDateTimeFormat("DateTimeFormat_" & strDestDBVar, "DateTimeFormat_" & strSrcDBVar, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
+            DetermineDateTimeFormat("DateTimeFormat_" & strSrcDBVar, "DateTimeFormat_" & strDestDBVar, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             ' insert record
             i = 0
