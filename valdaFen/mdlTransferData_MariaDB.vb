@@ -798,15 +798,15 @@ ExitSub:
                 CreateDB_MariaDB = True
                 If SimulateConversion Then SchemaNameDestination = NewDBMariaDBName : Exit Function
 
-                Dim srcDBType As String = frmDBConverter.cmbDestDBtype.Text
-                Dim srcDSN As String = frmDBConverter.cmbDestDSN.Text
-                Dim srcPasswd As String = frmDBConverter.txtPasswordDestination.Text
+                Dim destDBType As String = frmDBConverter.cmbDestDBtype.Text
+                Dim destDSN As String = frmDBConverter.cmbDestDSN.Text
+                Dim destPasswd As String = frmDBConverter.txtPasswordDestination.Text
 
                 Call frmDBConverter.cmdDisconnectDestDB_Click(frmDBConverter.cmdDisconnectDestDB, New System.EventArgs())
 
-                frmDBConverter.cmbDestDBtype.Text = srcDBType
-                frmDBConverter.cmbDestDSN.Text = srcDSN
-                frmDBConverter.txtPasswordDestination.Text = srcPasswd
+                frmDBConverter.cmbDestDBtype.Text = destDBType
+                frmDBConverter.cmbDestDSN.Text = destDSN
+                frmDBConverter.txtPasswordDestination.Text = destPasswd
                 frmDBConverter.txtDestDBName.Text = NewDBMariaDBName
 
                 Call frmDBConverter.cmdConnectDestDB_Click(frmDBConverter.cmdConnectDestDB, New System.EventArgs())
