@@ -194,7 +194,7 @@ ExitSub:
             lngCounter As Integer
         Dim strADO1 As String = ""
 
-        Dim strFieldLength As ADODB.Field
+        Dim fld As ADODB.Field
         Dim bolInsertMultiple As Object = False
 
         Dim tt As TextBox
@@ -300,7 +300,7 @@ ExitSub:
 
                         Do
                             ' create SQL Insert string
-                            For Each strFieldLength In .Fields
+                            For Each fld In .Fields
 
                                 ' evaluate Mapping string
                                 If bolInsertMultiple Then
