@@ -243,7 +243,7 @@ ExitSub:
                 tmpMsg1 & TableMariaDBName & " (" & frmDBConverter.cmbDestDBtype.Text & ") " & tmpMsg2 & vbCrLf & "------------------------" & vbCrLf
 
             Dim strAllStandardMapping As String = String.Empty
-            Dim bNotFound1 As Boolean = False
+            Dim bFound As Boolean = False
             Dim bMultipleMapping As Boolean = False
             Dim bMultiple As Short = 0
             Dim strMapping(MaxNoOfAttr) As String
@@ -254,7 +254,7 @@ ExitSub:
             Dim strMappingArg2 As String = String.Empty
             Dim strMapString3 As String = String.Empty
 
-            InitMappingVariables(strMapping, strMapping2, strMapString, strMapString2, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bNotFound1)
+            InitMappingVariables(strMapping, strMapping2, strMapString, strMapString2, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)
 
             ' retrieve Data from Source Table
             sdtsrc = retrieveDataFromSourceTable(strMapString, glbSUBS.SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text)
@@ -294,7 +294,7 @@ ExitSub:
                         If strMapString <> strMapString2 And strMapString2 <> "" Then
                             ' MultipleMapping found
                             bolInsertMultiple = True
-                            bNotFound1 = True
+                            bFound = True
                             strMapString_Tmp = strMapString2
                         End If
 
@@ -410,7 +410,7 @@ ExitSub:
 
                                             If InStr(strMapping(bFnd), .Fields(i - 1).Name, CompareMethod.Binary) > 0 Then
 
-                                                bNotFound1 = True
+                                                bFound = True
 
                                                 If InStr(strMapping(bFnd), ",", CompareMethod.Binary) > 0 Then
 
@@ -436,13 +436,13 @@ ExitSub:
 
                                                 Exit For
                                             Else
-                                                bNotFound1 = False
+                                                bFound = False
                                             End If
                                         Next bFnd
                                     End If
 
                                     ' only add fields and values which are standard specified
-                                    If bNotFound1 = True Then
+                                    If bFound = True Then
 
                                         If bMultipleMapping = False Or (bMultiple > 1 And bMultipleMapping = True) Then
                                             ' not a multiple column insert
@@ -934,7 +934,7 @@ ExitSub:
 
                 Dim strAllStandardMapping As String = String.Empty
 
-                Dim bNotFound1 As Boolean = False
+                Dim bFound As Boolean = False
                 Dim bMultipleMapping As Boolean = False
                 Dim bMultiple As Short = 0
                 Dim strMapping(MaxNoOfAttr) As String
@@ -942,7 +942,7 @@ ExitSub:
                 Dim strMapString As String = String.Empty
                 Dim strMapString2 As String = String.Empty
 
-                InitMappingVariables(strMapping, strMapping2, strMapString, strMapString2, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bNotFound1)
+                InitMappingVariables(strMapping, strMapping2, strMapString, strMapString2, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)
                 TableMariaDBName = MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strMapString2 = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
                 strSQL1 = "Insert into " & glbSUBS.SchemaNameDestination & "." & TableMariaDBName    ' wechseln
 
@@ -951,7 +951,7 @@ ExitSub:
                 If strMapString <> strMapString2 And strMapString2 <> "" Then
                     ' MultipleMapping found
                     bolInsertMultiple = True
-                    bNotFound1 = True
+                    bFound = True
                     strMapString_Tmp = strMapString2
                 End If
 
@@ -1061,7 +1061,7 @@ ExitSub:
 
                                 If InStr(strMapping(bFnd), dc.ColumnName, CompareMethod.Binary) > 0 Then
 
-                                    bNotFound1 = True
+                                    bFound = True
 
                                     If InStr(strMapping(bFnd), ",", CompareMethod.Binary) > 0 Then
 
@@ -1087,13 +1087,13 @@ ExitSub:
 
                                     Exit For
                                 Else
-                                    bNotFound1 = False
+                                    bFound = False
                                 End If
                             Next bFnd
                         End If
 
                         ' only add fields and values which are standard specified
-                        If bNotFound1 = True Then
+                        If bFound = True Then
 
                             If bMultipleMapping = False Or (bMultiple > 1 And bMultipleMapping = True) Then
                                 ' No Multiple Column Insert
