@@ -14,8 +14,6 @@ Friend Module mdlTransferData_MariaDB
 
         Dim rst As ADODB.Recordset
 
-        Dim tt As TextBox
-
         Try
 
             With frmDBConverter
@@ -27,15 +25,13 @@ Friend Module mdlTransferData_MariaDB
 
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message41", cultureInfo.CultureInfo)
 
-                tt = .txtStatus
-                tt.Text = tt.Text & glbSUBS.msg & TableMariaDBName & vbCrLf
+                .txtStatus.Text = .txtStatus.Text & glbSUBS.msg & TableMariaDBName & vbCrLf
 
                 strTemp = "Create Table " & glbSUBS.SchemaNameDestination & "." & MariaDBName(glbSUBS.AllowSpecialChars, glbSUBS.AllowSpaces, TableMariaDBName) & " ("
 
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message42", cultureInfo.CultureInfo)
 
-                tt = .txtStatus
-                tt.Text = tt.Text & glbSUBS.msg & vbCrLf & "-----------------------" & vbCrLf
+                .txtStatus.Text = .txtStatus.Text & glbSUBS.msg & vbCrLf & "-----------------------" & vbCrLf
 
                 Application.DoEvents()
 
@@ -87,8 +83,7 @@ Friend Module mdlTransferData_MariaDB
                     End If
 
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", cultureInfo.CultureInfo)
-                    tt = .txtStatus
-                    tt.Text = tt.Text & glbSUBS.msg & .lstAccessTable.Items(i) & "/" & MariaDBType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
+                    .txtStatus.Text = .txtStatus.Text & glbSUBS.msg & .lstAccessTable.Items(i) & "/" & MariaDBType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
                 Next i
 
                 ' Index für Primary bzw. Unique
@@ -149,8 +144,7 @@ Friend Module mdlTransferData_MariaDB
                     .cmbMySQLTables.Text = TableMariaDBName
 
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message38", cultureInfo.CultureInfo)
-                    tt = .txtStatus
-                    tt.Text = tt.Text & glbSUBS.msg & TableMariaDBName & vbCrLf
+                    .txtStatus.Text = .txtStatus.Text & glbSUBS.msg & TableMariaDBName & vbCrLf
                 End If
 
             End With
@@ -164,8 +158,7 @@ Friend Module mdlTransferData_MariaDB
         Catch ex As Exception
 
             glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message28", cultureInfo.CultureInfo)
-            tt = frmDBConverter.txtStatus
-            tt.Text = tt.Text & glbSUBS.msg & TableMariaDBName & "." & vbCrLf
+            frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & TableMariaDBName & "." & vbCrLf
 
             glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message26", cultureInfo.CultureInfo)
             StoreDebugInfo("Function:  CreateTable_MariaDB - Message   : ", glbSUBS.msg)
@@ -196,8 +189,6 @@ ExitSub:
 
         Dim fld As ADODB.Field
         Dim bolInsertMultiple As Object = False
-
-        Dim tt As TextBox
 
         Dim strSQL1 As String
         Dim strSQL2 As String
@@ -238,8 +229,7 @@ ExitSub:
             Dim tmpMsg1 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", cultureInfo.CultureInfo)
             Dim tmpMsg2 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message55", cultureInfo.CultureInfo)
 
-            tt = frmDBConverter.txtStatus
-            tt.Text = tt.Text & glbSUBS.msg & frmDBConverter.cmbAccessTables.Text & " (" & frmDBConverter.cmbSrcDBtype.Text & ") " &
+            frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & frmDBConverter.cmbAccessTables.Text & " (" & frmDBConverter.cmbSrcDBtype.Text & ") " &
                 tmpMsg1 & TableMariaDBName & " (" & frmDBConverter.cmbDestDBtype.Text & ") " & tmpMsg2 & vbCrLf & "------------------------" & vbCrLf
 
             Dim strAllStandardMapping As String = String.Empty
@@ -280,8 +270,7 @@ ExitSub:
                     Do
                         ' "copying record"
                         glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", cultureInfo.CultureInfo)
-                        tt = frmDBConverter.txtStatus
-                        tt.Text = tt.Text & glbSUBS.msg & lngCounter & vbCrLf & "------------" & vbCrLf
+                        frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & lngCounter & vbCrLf & "------------" & vbCrLf
 
                         TableMariaDBName = MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strMapString2 = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
 
@@ -538,8 +527,7 @@ ExitSub:
                                     End If
 
                                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message47", cultureInfo.CultureInfo)
-                                    tt = frmDBConverter.txtStatus
-                                    tt.Text = tt.Text & "   " & i & glbSUBS.msg & vbCrLf
+                                    frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & "   " & i & glbSUBS.msg & vbCrLf
 
                                     If strMapString <> strMapString2 And strMapString2 <> "" Then Exit For
 
@@ -553,8 +541,7 @@ ExitSub:
 
                         ' Insert Record Command
                         glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message48", cultureInfo.CultureInfo)
-                        tt = frmDBConverter.txtStatus
-                        tt.Text = tt.Text & "SQL-String OK!" & vbCrLf & glbSUBS.msg & vbCrLf
+                        frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & "SQL-String OK!" & vbCrLf & glbSUBS.msg & vbCrLf
 
                         ' A last field left out of the mapping leaves both lists open after a comma.
                         If Right(strSQL2, 1) = "," Then strSQL2 = Left(strSQL2, strSQL2.Length - 1) & ")"
@@ -575,8 +562,7 @@ ExitSub:
                         If StopProcessing = True Then Exit Sub
 
                         glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message49", cultureInfo.CultureInfo)
-                        tt = frmDBConverter.txtStatus
-                        tt.Text = tt.Text & glbSUBS.msg & vbCrLf
+                        frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbCrLf
 
                         .MoveNext()     ' get next Record
                         lngCounter = lngCounter + 1
@@ -591,16 +577,14 @@ ExitSub:
                 End With
 
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", cultureInfo.CultureInfo)
-                tt = frmDBConverter.txtStatus
-                tt.Text = tt.Text & glbSUBS.msg & vbCrLf & vbCrLf & "Total : " & (lngCounter - 1) & " record copied." & vbCrLf
+                frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbCrLf & vbCrLf & "Total : " & (lngCounter - 1) & " record copied." & vbCrLf
 
             End If
 
             If frmDBConverter.optDataDelete.Checked = True And rst.EOF Then
 
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message39", cultureInfo.CultureInfo)
-                tt = frmDBConverter.txtStatus
-                tt.Text = tt.Text & glbSUBS.msg & vbCrLf & "-------------" & vbCrLf
+                frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbCrLf & "-------------" & vbCrLf
 
                 sdtdest = Replace(retrieveDataFromSourceTable("*", glbSUBS.SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
                 If SimulateConversion = False Then
@@ -615,8 +599,7 @@ ExitSub:
                 If StopProcessing = True Then Exit Sub
 
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message40", cultureInfo.CultureInfo)
-                tt = frmDBConverter.txtStatus
-                tt.Text = tt.Text & glbSUBS.msg & vbCrLf & "-------------" & vbCrLf
+                frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbCrLf & "-------------" & vbCrLf
 
             End If
 
