@@ -53,8 +53,7 @@ Friend Module mdlTransferData_MariaDB
 
                 ' Sourceverknüpfung Destination
                 For i = 0 To (.lstAccessTable.Items.Count - 1)
-                    Dim k1 As Short = TypeAccess(i + 1)
-                    strTempIndex = MariaDBType(k1, i + 1)
+                    strTempIndex = MariaDBType(CShort(TypeAccess(i + 1)), i + 1)
 
                     If (strTempIndex = "LONGTEXT") Or (strTempIndex = "CLOB") Then
                         Dim u As Short = UBound(TypeMariaDBIndex)
