@@ -141,7 +141,7 @@ SubReturn:
         Dim accessRstIn, mySQLRstOut As Recordset
         Dim count1, RecNum As Integer
         Dim ValueToInsert As String = ""
-        Dim IsNull As Object = False
+        Dim bFoundMappingField As Object = False
         Dim dtFmt_7_121 As String = String.Empty
         Dim dtFmt_122_135 As String = String.Empty
         Dim dtFmt_123 As String = String.Empty
@@ -207,14 +207,14 @@ SubReturn:
                         Fieldvalues = " values ("
 
                         If sCleanRowContentTable <> sCleanRowContentEnd And sCleanRowContentEnd <> "" Then
-                            IsNull = True
+                            bFoundMappingField = True
                             bFound = True
                             sTmpRowContent = sCleanRowContentEnd
 
                         End If
                         Do
                             For Each acField In .Fields
-                                If IsNull Then
+                                If bFoundMappingField Then
                                     sTmpCol = sTmpRowContent
                                     sTmpRowContentCol = sTmpRowContent
                                     count1 = -1
@@ -225,7 +225,7 @@ SubReturn:
                                         Else
                                             sTmpCol = sTmpRowContentCol
                                             sTmpRowContentCol = String.Empty
-                                            IsNull = False
+                                            bFoundMappingField = False
                                         End If
                                         count1 = count1 + 1
                                         sTmpRowContent = Replace(sTmpRowContent, sTmpCol, "XXX")
@@ -418,7 +418,7 @@ SubReturn:
                                     Throw
                                 End Try
                             Next acField
-                        Loop Until IsNull = False
+                        Loop Until bFoundMappingField = False
 CopyNextRecord:
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message48", cultureinfo.CultureInfo)
                         frmDBConverter.txtStatus.Text &= "SQL-String OK!" & vbCrLf & msg & vbCrLf
@@ -683,7 +683,7 @@ SubReturn:
         Dim cultureinfo As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
         Dim sqlTarget, Fieldnames, Fieldvalues As String
         Dim RowData As Object
-        Dim value1, count1 As Integer
+        Dim iCol, count1 As Integer
         Dim mySQLRstOut As Recordset
         Dim Dt As DataTable
         Dim Dr As DataRow
@@ -739,9 +739,9 @@ SubReturn:
                     bFound = True
                     sTmpRowContent = sCleanRowContentEnd
                 End If
-                For value1 = 0 To Dt.Columns.Count - 1
+                For iCol = 0 To Dt.Columns.Count - 1
                     Dr = Dt.Rows(.gridData.CurrentRowIndex)
-                    Dc = Dt.Columns(value1)
+                    Dc = Dt.Columns(iCol)
                     RowData = Dr(Dc, DataRowVersion.Current).ToString
 
                     If bFoundMappingField Then
@@ -856,7 +856,7 @@ SubReturn:
                                     'Mapped column: use the column name from the mapping
                                     Fieldnames = Fieldnames & MySQLName(AllowSpecialChars, AllowSpaces, sTmpCol)
                                 Else 'all other normal cases
-                                    Fieldnames = Fieldnames & MySQLName(AllowSpecialChars, AllowSpaces, Dt.Columns(value1).ColumnName)
+                                    Fieldnames = Fieldnames & MySQLName(AllowSpecialChars, AllowSpaces, Dt.Columns(iCol).ColumnName)
                                 End If
                                 If TypeAccess(count1) = 11 And Not IsDBNull(Dr(Dc, DataRowVersion.Current)) Then
                                     Fieldvalues = Fieldvalues & RowData.Trim
@@ -925,7 +925,7 @@ SubReturn:
                         Throw
                     End Try
 SkipToNextRecord:
-                Next value1
+                Next iCol
             End With
             If Right(Fieldnames, 1) = "," Then
                 Fieldnames = Left(Fieldnames, Fieldnames.Length - 1)
