@@ -119,13 +119,13 @@ Module mdlTransferData_MySQL
             End With
             CreateTable_MySQL = True
             Application.DoEvents()
-        Catch Exception1 As Exception
+        Catch ex As Exception
             msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message28", cultureinfo.CultureInfo)
             frmDBConverter.txtStatus.Text &= msg & TableMySQLName & "." & vbCrLf
             msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message26", cultureinfo.CultureInfo)
             StoreDebugInfo("Function:  CreateTable_MySQL - Message   : ", msg)
-            StoreDebugInfo("Function:  CreateTable_MySQL - Message   : ", Exception1.Message)
-            If ShowErrorMsgboxes = True Then MsgBox(msg & Exception1.Message, vbCritical)
+            StoreDebugInfo("Function:  CreateTable_MySQL - Message   : ", ex.Message)
+            If ShowErrorMsgboxes = True Then MsgBox(msg & ex.Message, vbCritical)
             CreateTable_MySQL = False
             SimulateConversionSuccess = False
         End Try
