@@ -179,7 +179,7 @@ ExitSub:
         Dim cultureInfo As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
 
         Dim sdtsrc As String
-        Dim sdtdest As String
+        Dim sqlDelete As String
         Dim rst As ADODB.Recordset
         Dim rst3 As ADODB.Recordset
         Dim i As Integer,
@@ -585,13 +585,13 @@ ExitSub:
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message39", cultureInfo.CultureInfo)
                 frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbCrLf & "-------------" & vbCrLf
 
-                sdtdest = Replace(retrieveDataFromSourceTable("*", glbSUBS.SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
+                sqlDelete = Replace(retrieveDataFromSourceTable("*", glbSUBS.SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
                 If SimulateConversion = False Then
-                    StoreDebugInfo("SUB:  CopyTableData_MariaDB - SQL: ", sdtdest)
-                    rst = cnn.Execute(sdtdest)
+                    StoreDebugInfo("SUB:  CopyTableData_MariaDB - SQL: ", sqlDelete)
+                    rst = cnn.Execute(sqlDelete)
                 Else
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfo.CultureInfo)
-                    StoreDebugInfo("SUB:  CopyTableData_MariaDB - Message   : ", glbSUBS.msg & sdtdest)
+                    StoreDebugInfo("SUB:  CopyTableData_MariaDB - Message   : ", glbSUBS.msg & sqlDelete)
                 End If
 
                 'Check if user wants to cancel the process

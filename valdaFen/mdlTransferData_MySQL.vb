@@ -136,7 +136,7 @@ SubReturn:
         'Created     : 26-10-2014
         'Description: Read records from the source table and store them in the MySQL database.
 
-        Dim sql, sqlTarget, Value, Fieldnames, Fieldvalues As String
+        Dim sql, sqlTarget, sqlDelete, Fieldnames, Fieldvalues As String
         Dim acField As Field
         Dim accessRstIn, mySQLRstOut As Recordset
         Dim count1, RecNum As Integer
@@ -454,14 +454,14 @@ CopyNextRecord:
             If frmDBConverter.optDataDelete.Checked And accessRstIn.EOF Then
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message39", cultureinfo.CultureInfo)
                 frmDBConverter.txtStatus.Text &= msg & vbCrLf & "-------------" & vbCrLf
-                Value = Replace(retrieveDataFromSourceTable("*", SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
+                sqlDelete = Replace(retrieveDataFromSourceTable("*", SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
                 '******************************************************
                 If (SimulateConversion = False) Then
-                    StoreDebugInfo("SUB:  CopyTableData_MySQL - SQL: ", Value)
-                    accessRstIn = cnn.Execute(Value)
+                    StoreDebugInfo("SUB:  CopyTableData_MySQL - SQL: ", sqlDelete)
+                    accessRstIn = cnn.Execute(sqlDelete)
                 Else
                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureinfo.CultureInfo)
-                    StoreDebugInfo("SUB:  CopyTableData_MySQL - Message   : ", msg & Value)
+                    StoreDebugInfo("SUB:  CopyTableData_MySQL - Message   : ", msg & sqlDelete)
                 End If
                 '******************************************************
                 If StopProcessing = True Then GoTo SubReturn
