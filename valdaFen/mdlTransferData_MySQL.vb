@@ -176,13 +176,13 @@ SubReturn:
             Dim bFound As Boolean = False, bCommaFound As Boolean = False
             Dim iBracketCounter As Short = 0
             Dim MappingItem(MaxNoOfAttr), MappingItemName(MaxNoOfAttr) As String
-            Dim sCleanRowContentTable, sCleanRowContentEnd, sTmpRowContent, sTmpCol, sTmpRowContentCol As String
-            sCleanRowContentTable = String.Empty : sCleanRowContentEnd = String.Empty : sTmpRowContent = String.Empty
+            Dim sSourceColumns, sTargetColumns, sTmpRowContent, sTmpCol, sTmpRowContentCol As String
+            sSourceColumns = String.Empty : sTargetColumns = String.Empty : sTmpRowContent = String.Empty
             sTmpCol = String.Empty : sTmpRowContentCol = String.Empty
 
-            Call InitMappingVariables(MappingItem, MappingItemName, sCleanRowContentTable, sCleanRowContentEnd, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)
+            Call InitMappingVariables(MappingItem, MappingItemName, sSourceColumns, sTargetColumns, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)
 
-            sql = retrieveDataFromSourceTable(sCleanRowContentTable, SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text)
+            sql = retrieveDataFromSourceTable(sSourceColumns, SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text)
 
             '******************************************************
             StoreDebugInfo("SUB:  CopyTableData_MySQL - SQL: ", sql)
@@ -200,16 +200,16 @@ SubReturn:
                     Do
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", cultureinfo.CultureInfo)
                         frmDBConverter.txtStatus.Text &= msg & RecNum & vbCrLf & "------------" & vbCrLf
-                        TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sCleanRowContentEnd = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
+                        TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sTargetColumns = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
                         count1 = 0
                         sqlTarget = "Insert into " & SchemaNameDestination & "." & TableMySQLName
                         Fieldnames = " ("
                         Fieldvalues = " values ("
 
-                        If sCleanRowContentTable <> sCleanRowContentEnd And sCleanRowContentEnd <> "" Then
+                        If sSourceColumns <> sTargetColumns And sTargetColumns <> "" Then
                             bFoundMappingField = True
                             bFound = True
-                            sTmpRowContent = sCleanRowContentEnd
+                            sTmpRowContent = sTargetColumns
 
                         End If
                         Do
@@ -218,7 +218,7 @@ SubReturn:
                                     sTmpCol = sTmpRowContent
                                     sTmpRowContentCol = sTmpRowContent
                                     count1 = -1
-                                    Do Until InStr(sTmpCol, "XXX") = 0 And sTmpRowContentCol <> sCleanRowContentEnd
+                                    Do Until InStr(sTmpCol, "XXX") = 0 And sTmpRowContentCol <> sTargetColumns
                                         If InStr(sTmpRowContentCol, ",") > 0 Then
                                             sTmpCol = Left(sTmpRowContentCol, InStr(sTmpRowContentCol, ",") - 1)
                                             sTmpRowContentCol = Mid(sTmpRowContentCol, InStr(sTmpRowContentCol, ",") + 1)
@@ -413,7 +413,7 @@ SubReturn:
                                     End If
                                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message47", cultureinfo.CultureInfo)
                                     frmDBConverter.txtStatus.Text &= "   " & count1 & msg & vbCrLf
-                                    If sCleanRowContentTable <> sCleanRowContentEnd And sCleanRowContentEnd <> "" Then Exit For
+                                    If sSourceColumns <> sTargetColumns And sTargetColumns <> "" Then Exit For
                                 Catch ex As Exception
                                     Throw
                                 End Try
@@ -727,17 +727,17 @@ SubReturn:
                 Dim bFound As Boolean = False, bCommaFound As Boolean = False
                 Dim iBracketCounter As Short = 0
                 Dim MappingItem(MaxNoOfAttr), MappingItemName(MaxNoOfAttr) As String
-                Dim sCleanRowContentTable, sCleanRowContentEnd As String
-                sCleanRowContentTable = String.Empty : sCleanRowContentEnd = String.Empty
-                Call InitMappingVariables(MappingItem, MappingItemName, sCleanRowContentTable, sCleanRowContentEnd, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)
-                TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sCleanRowContentEnd = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                Dim sSourceColumns, sTargetColumns As String
+                sSourceColumns = String.Empty : sTargetColumns = String.Empty
+                Call InitMappingVariables(MappingItem, MappingItemName, sSourceColumns, sTargetColumns, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)
+                TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sTargetColumns = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
                 sqlTarget = "Insert into " & SchemaNameDestination & "." & TableMySQLName
 
                 Dt = CType(.gridData.DataSource, DataTable)
-                If sCleanRowContentTable <> sCleanRowContentEnd And sCleanRowContentEnd <> "" Then
+                If sSourceColumns <> sTargetColumns And sTargetColumns <> "" Then
                     bFoundMappingField = True
                     bFound = True
-                    sTmpRowContent = sCleanRowContentEnd
+                    sTmpRowContent = sTargetColumns
                 End If
                 For iCol = 0 To Dt.Columns.Count - 1
                     Dr = Dt.Rows(.gridData.CurrentRowIndex)
@@ -748,7 +748,7 @@ SubReturn:
                         sTmpCol = sTmpRowContent
                         sTmpRowContentCol = sTmpRowContent
                         count1 = -1
-                        Do Until InStr(sTmpCol, "XXX") = 0 And sTmpRowContentCol <> sCleanRowContentEnd
+                        Do Until InStr(sTmpCol, "XXX") = 0 And sTmpRowContentCol <> sTargetColumns
                             If InStr(sTmpRowContentCol, ",") > 0 Then
                                 sTmpCol = Left(sTmpRowContentCol, InStr(sTmpRowContentCol, ",") - 1)
                                 sTmpRowContentCol = Mid(sTmpRowContentCol, InStr(sTmpRowContentCol, ",") + 1)
