@@ -200,7 +200,7 @@ Module mdlTransferData_PostgreSQL
         Dim iCounter As Integer
 
         Dim StrToWrite As String = ""
-        Dim blnInserted As Object = False
+        Dim bolInsertMultiple As Object = False
 
         Dim dtFmt_7_121 As String = String.Empty
         Dim dtFmt_122_135 As String = String.Empty
@@ -237,7 +237,7 @@ Module mdlTransferData_PostgreSQL
                 .Text = .Text & msg & frmDBConverter.cmbAccessTables.Text & " (" & frmDBConverter.cmbSrcDBtype.Text & ") " & msgDataTypeMappingDBsource & TablePostgreSQLName & " (" & frmDBConverter.cmbDestDBtype.Text & ") " & msgDataTypeMappingDBTarget & vbCrLf & "------------------------" & vbCrLf
             End With
 
-            Dim MapiFlds As String = String.Empty
+            Dim MappingColumnDest As String = String.Empty
             Dim translate As Boolean = False
             Dim MultiMap As Boolean = False
             Dim ArrFldCnt As Short = 0
@@ -284,7 +284,7 @@ Module mdlTransferData_PostgreSQL
                         strValues = " values ("
 
                         If TblA <> Tbl And Tbl <> "" Then
-                            blnInserted = True
+                            bolInsertMultiple = True
 
                             translate = True
 
@@ -295,21 +295,21 @@ Module mdlTransferData_PostgreSQL
 
                             For Each Field In .Fields
 
-                                If blnInserted Then
-                                    MapiFlds = Tmp
+                                If bolInsertMultiple Then
+                                    MappingColumnDest = Tmp
                                     ScanT = Tmp
                                     i = -1
-                                    While Not (InStr(MapiFlds, "XXX") = 0 And ScanT <> Tbl)
+                                    While Not (InStr(MappingColumnDest, "XXX") = 0 And ScanT <> Tbl)
                                         If InStr(ScanT, ",") > 0 Then
-                                            MapiFlds = Left(ScanT, InStr(ScanT, ",") - 1)
+                                            MappingColumnDest = Left(ScanT, InStr(ScanT, ",") - 1)
                                             ScanT = Mid(ScanT, InStr(ScanT, ",") + 1)
                                         Else
-                                            MapiFlds = ScanT
+                                            MappingColumnDest = ScanT
                                             ScanT = String.Empty
-                                            blnInserted = False
+                                            bolInsertMultiple = False
                                         End If
                                         i = i + 1
-                                        Tmp = Replace(Tmp, MapiFlds, "XXX")
+                                        Tmp = Replace(Tmp, MappingColumnDest, "XXX")
                                     End While
                                 End If
 
@@ -429,8 +429,8 @@ Module mdlTransferData_PostgreSQL
 
                                     If translate = True Then
                                         If MultiMap = False Or (ArrFldCnt > 1 And MultiMap = True) Then
-                                            If MapiFlds <> "" Then
-                                                strFieldList = strFieldList & PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, MapiFlds)
+                                            If MappingColumnDest <> "" Then
+                                                strFieldList = strFieldList & PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, MappingColumnDest)
                                             Else
                                                 strFieldList = strFieldList & PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, .Fields(i - 1).Name)
                                             End If
@@ -529,7 +529,7 @@ Module mdlTransferData_PostgreSQL
 
                             Next Field
 
-                        Loop Until blnInserted = False
+                        Loop Until bolInsertMultiple = False
 
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message48", mySelectedCultureTable.CultureInfo)
                         frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & "SQL-String OK!" & vbCrLf & msg & vbCrLf
@@ -871,8 +871,8 @@ Module mdlTransferData_PostgreSQL
         Dim targetDTfmt As String = String.Empty
         Dim DBsource As String = String.Empty
         Dim DBtarget As String = String.Empty
-        Dim blnInserted As Object = False
-        Dim MapiFlds As String = String.Empty
+        Dim bolInsertMultiple As Object = False
+        Dim MappingColumnDest As String = String.Empty
         Dim translate As Boolean = False
         Dim MultiMap As Boolean = False
         Dim ArrFldCnt As Short = 0
@@ -917,7 +917,7 @@ Module mdlTransferData_PostgreSQL
             With frmDBConverter
                 dt = .gridData.DataSource
                 If TblA <> Tbl And Tbl <> "" Then
-                    blnInserted = True
+                    bolInsertMultiple = True
                     translate = True
                     Tmp = Tbl
                 End If
@@ -926,21 +926,21 @@ Module mdlTransferData_PostgreSQL
                     col = dt.Columns(FldCnt)
                     objCol = dr.Item(col, DataRowVersion.Current).ToString
 
-                    If blnInserted Then
-                        MapiFlds = Tmp
+                    If bolInsertMultiple Then
+                        MappingColumnDest = Tmp
                         ScanT = Tmp
                         i = -1
-                        While Not (InStr(MapiFlds, "XXX") = 0 And ScanT <> Tbl)
+                        While Not (InStr(MappingColumnDest, "XXX") = 0 And ScanT <> Tbl)
                             If InStr(ScanT, ",") > 0 Then
-                                MapiFlds = Left(ScanT, InStr(ScanT, ",") - 1)
+                                MappingColumnDest = Left(ScanT, InStr(ScanT, ",") - 1)
                                 ScanT = Mid(ScanT, InStr(ScanT, ",") + 1)
                             Else
-                                MapiFlds = ScanT
+                                MappingColumnDest = ScanT
                                 ScanT = String.Empty
-                                blnInserted = False
+                                bolInsertMultiple = False
                             End If
                             i = i + 1
-                            Tmp = Replace(Tmp, MapiFlds, "XXX")
+                            Tmp = Replace(Tmp, MappingColumnDest, "XXX")
                         End While
                     End If
                     Try
@@ -1044,8 +1044,8 @@ Module mdlTransferData_PostgreSQL
 
                         If translate = True Then
                             If MultiMap = False Or (ArrFldCnt > 1 And MultiMap = True) Then
-                                If MapiFlds <> "" Then
-                                    strFieldList = strFieldList & PostgreSQLName(AllowSpecialChars, AllowSpaces, MapiFlds)
+                                If MappingColumnDest <> "" Then
+                                    strFieldList = strFieldList & PostgreSQLName(AllowSpecialChars, AllowSpaces, MappingColumnDest)
                                 Else
                                     strFieldList = strFieldList & PostgreSQLName(AllowSpecialChars, AllowSpaces, dt.Columns(FldCnt).ColumnName)
                                 End If
