@@ -243,14 +243,14 @@ Module mdlTransferData_PostgreSQL
             Dim ArrFldCnt As Short = 0
             Dim MapIni(MaxNoOfAttr) As String
             Dim MapTrg(MaxNoOfAttr) As String
-            Dim Tbl As String = String.Empty
-            Dim TblA As String = String.Empty
+            Dim sTargetColumns As String = String.Empty
+            Dim sSourceColumns As String = String.Empty
             Dim ScanA As String = String.Empty
             Dim ScanT As String = String.Empty
             Dim Tmp As String = String.Empty
 
-            InitMappingVariables(MapIni, MapTrg, TblA, Tbl, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, translate)
-            strSQL = retrieveDataFromSourceTable(TblA, SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text)
+            InitMappingVariables(MapIni, MapTrg, sSourceColumns, sTargetColumns, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, translate)
+            strSQL = retrieveDataFromSourceTable(sSourceColumns, SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text)
 
             StoreDebugInfo("SUB:  CopyTableData_PostgreSQL - SQL: ", strSQL)
 
@@ -277,18 +277,18 @@ Module mdlTransferData_PostgreSQL
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", mySelectedCultureTable.CultureInfo)
                         frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & msg & iCounter & vbCrLf & "------------" & vbCrLf
 
-                        TablePostgreSQLName = PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(Tbl = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
+                        TablePostgreSQLName = PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sTargetColumns = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
                         i = 0
                         strInto = "Insert into " & SchemaNameDestination & "." & TablePostgreSQLName
                         strFieldList = " ("
                         strValues = " values ("
 
-                        If TblA <> Tbl And Tbl <> "" Then
+                        If sSourceColumns <> sTargetColumns And sTargetColumns <> "" Then
                             bolInsertMultiple = True
 
                             translate = True
 
-                            Tmp = Tbl
+                            Tmp = sTargetColumns
                         End If
 
                         Do
@@ -299,7 +299,7 @@ Module mdlTransferData_PostgreSQL
                                     MappingColumnDest = Tmp
                                     ScanT = Tmp
                                     i = -1
-                                    While Not (InStr(MappingColumnDest, "XXX") = 0 And ScanT <> Tbl)
+                                    While Not (InStr(MappingColumnDest, "XXX") = 0 And ScanT <> sTargetColumns)
                                         If InStr(ScanT, ",") > 0 Then
                                             MappingColumnDest = Left(ScanT, InStr(ScanT, ",") - 1)
                                             ScanT = Mid(ScanT, InStr(ScanT, ",") + 1)
@@ -519,7 +519,7 @@ Module mdlTransferData_PostgreSQL
                                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message47", mySelectedCultureTable.CultureInfo)
                                     frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & "   " & i & msg & vbCrLf
 
-                                    If TblA <> Tbl And Tbl <> "" Then
+                                    If sSourceColumns <> sTargetColumns And sTargetColumns <> "" Then
                                         Exit For
                                     End If
 
@@ -879,8 +879,8 @@ Module mdlTransferData_PostgreSQL
         Dim FldCnt As Integer
         Dim MapIni(MaxNoOfAttr) As String
         Dim MapTrg(MaxNoOfAttr) As String
-        Dim Tbl As String = String.Empty
-        Dim TblA As String = String.Empty
+        Dim sTargetColumns As String = String.Empty
+        Dim sSourceColumns As String = String.Empty
         Dim ScanA As String = String.Empty
         Dim ScanT As String = String.Empty
         Dim Tmp As String = String.Empty
@@ -910,16 +910,16 @@ Module mdlTransferData_PostgreSQL
             strFieldList = " ("
             strValues = " values ("
 
-            InitMappingVariables(MapIni, MapTrg, TblA, Tbl, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, translate)
-            TablePostgreSQLName = PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(Tbl = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+            InitMappingVariables(MapIni, MapTrg, sSourceColumns, sTargetColumns, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, translate)
+            TablePostgreSQLName = PostgreSQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sTargetColumns = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
             strInto = "Insert into " & SchemaNameDestination & "." & TablePostgreSQLName
 
             With frmDBConverter
                 dt = .gridData.DataSource
-                If TblA <> Tbl And Tbl <> "" Then
+                If sSourceColumns <> sTargetColumns And sTargetColumns <> "" Then
                     bolInsertMultiple = True
                     translate = True
-                    Tmp = Tbl
+                    Tmp = sTargetColumns
                 End If
                 For FldCnt = 0 To dt.Columns.Count - 1
                     dr = dt.Rows(.gridData.CurrentRowIndex)
@@ -930,7 +930,7 @@ Module mdlTransferData_PostgreSQL
                         MappingColumnDest = Tmp
                         ScanT = Tmp
                         i = -1
-                        While Not (InStr(MappingColumnDest, "XXX") = 0 And ScanT <> Tbl)
+                        While Not (InStr(MappingColumnDest, "XXX") = 0 And ScanT <> sTargetColumns)
                             If InStr(ScanT, ",") > 0 Then
                                 MappingColumnDest = Left(ScanT, InStr(ScanT, ",") - 1)
                                 ScanT = Mid(ScanT, InStr(ScanT, ",") + 1)
