@@ -736,10 +736,8 @@ Module mdlTransferData_PostgreSQL
 
     Private Function ReservedWords(ByRef strTemp) As Boolean
         ReservedWords = True
-        Dim ScnRet
         'https://www.postgresql.org/docs/13/sql-keywords-appendix.html
-        ScnRet = LCase(strTemp)
-        Select Case ScnRet 'Is it a word recently used in a SQL Statement?
+        Select Case LCase(strTemp) 'Is it a word recently used in a SQL Statement?
             Case "int"
                 ReservedWords = False
             Case "bigint"
