@@ -2,7 +2,6 @@
 
 Imports ADODB
 Imports System.Globalization
-Imports recordset = ADODB.recordset
 Imports System.Windows.Forms
 
 #End Region
@@ -18,7 +17,7 @@ Module mdlTransferData_PostgreSQL
         Dim strSQL As String
         Dim i As Int16
         Dim FieldType As String
-        Dim rs As recordset
+        Dim rs As Recordset
 
         Try
 
@@ -194,8 +193,8 @@ Module mdlTransferData_PostgreSQL
         Dim strValues As String
         Dim strFieldList As String
         Dim Field As ADODB.Field
-        Dim rs As recordset
-        Dim rs2 As recordset
+        Dim rs As Recordset
+        Dim rs2 As Recordset
         Dim i As Integer
         Dim iCounter As Integer
 
