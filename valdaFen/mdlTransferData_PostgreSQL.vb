@@ -72,7 +72,7 @@ Module mdlTransferData_PostgreSQL
             If SimulateConversion = False Then
                 StoreDebugInfo("SUB:  CreateTable_PostgreSQL - SQL: ", strSQL)
 
-                rs = cnn2.Execute(strSQL, System.Reflection.Missing.Value)
+                rs = cnn2.Execute(strSQL)
 
             Else
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", mySelectedCultureTable.CultureInfo)
@@ -130,7 +130,7 @@ Module mdlTransferData_PostgreSQL
                             If SimulateConversion = False Then
                                 StoreDebugInfo("Sub:  CreateTable_PostgreSQL - SQL: ", strSQL)
 
-                                rs = cnn2.Execute(strSQL, System.Reflection.Missing.Value)
+                                rs = cnn2.Execute(strSQL)
 
                             Else
                                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", mySelectedCultureTable.CultureInfo)
@@ -253,7 +253,7 @@ Module mdlTransferData_PostgreSQL
 
             StoreDebugInfo("SUB:  CopyTableData_PostgreSQL - SQL: ", strSQL)
 
-            rs = cnn.Execute(strSQL, , -1)
+            rs = cnn.Execute(strSQL)
 
             If StopProcessing = True Then Exit Sub
 
@@ -543,7 +543,7 @@ Module mdlTransferData_PostgreSQL
                         If SimulateConversion = False Then
                             StoreDebugInfo("SUB:  CopyTableData_PostgreSQL - SQL: ", strSQL)
 
-                            rs2 = cnn2.Execute(strSQL, System.Reflection.Missing.Value)
+                            rs2 = cnn2.Execute(strSQL)
 
                         Else
                             msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", mySelectedCultureTable.CultureInfo)
@@ -587,7 +587,7 @@ Module mdlTransferData_PostgreSQL
                 If SimulateConversion = False Then
                     StoreDebugInfo("SUB:  CopyTableData_PostgreSQL - SQL: ", strSQL)
 
-                    rs = cnn.Execute(strSQL, , -1)
+                    rs = cnn.Execute(strSQL)
                 Else
                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", mySelectedCultureTable.CultureInfo)
 
@@ -780,7 +780,7 @@ Module mdlTransferData_PostgreSQL
                 If SimulateConversion = False Then
                     StoreDebugInfo("SUB:  CreateDB_PostgreSQL - SQL: ", strSQL)
 
-                    rs = cnn2.Execute(strSQL, System.Reflection.Missing.Value)
+                    rs = cnn2.Execute(strSQL)
 
                 Else
                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", mySelectedCultureTable.CultureInfo)
@@ -1128,7 +1128,7 @@ Module mdlTransferData_PostgreSQL
             If SimulateConversion = False Then
                 StoreDebugInfo("SUB:  CopyRow_PostgreSQL - SQL: ", strSQL)
 
-                rs2 = cnn2.Execute(strSQL, System.Reflection.Missing.Value)
+                rs2 = cnn2.Execute(strSQL)
             Else
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", mySelectedCultureTable.CultureInfo)
 
