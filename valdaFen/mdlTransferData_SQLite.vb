@@ -192,7 +192,7 @@ Module mdlTransferData_SQLite
         Dim i As Integer
         Dim j As Integer
         Dim Temp As String = ""
-        Dim Flag As Object = False
+        Dim bolInsertMultiple As Object = False
         Dim dtFmt_7_121 As String = String.Empty
         Dim dtFmt_122_135 As String = String.Empty
         Dim dtFmt_123 As String = String.Empty
@@ -239,7 +239,7 @@ Module mdlTransferData_SQLite
             Dim MappingMatchSource As String = String.Empty
             Dim MappingMatchDest As String = String.Empty
             Dim MappingMatchWork As String = String.Empty
-            Dim TempDateDest As String = String.Empty
+            Dim MappingColumnDest As String = String.Empty
             Dim TempStr2 As String = String.Empty
 
             Call InitMappingVariables(MappingArray, MappingArray1, MappingMatchSource, MappingMatchDest,
@@ -278,28 +278,28 @@ Module mdlTransferData_SQLite
                         SQLString4 = " values ("
 
                         If MappingMatchSource <> MappingMatchDest And MappingMatchDest <> "" Then
-                            Flag = True
+                            bolInsertMultiple = True
                             MappingAttrib = True
                             MappingMatchWork = MappingMatchDest
                         End If
 
                         Do
                             For Each fld In rsAccess.Fields
-                                If Flag Then
-                                    TempDateDest = MappingMatchWork
+                                If bolInsertMultiple Then
+                                    MappingColumnDest = MappingMatchWork
                                     TempStr2 = MappingMatchWork
                                     j = -1
-                                    Do Until InStr(TempDateDest, "XXX") = 0 And TempStr2 <> MappingMatchDest
+                                    Do Until InStr(MappingColumnDest, "XXX") = 0 And TempStr2 <> MappingMatchDest
                                         If InStr(TempStr2, ",") > 0 Then
-                                            TempDateDest = Left(TempStr2, InStr(TempStr2, ",") - 1)
+                                            MappingColumnDest = Left(TempStr2, InStr(TempStr2, ",") - 1)
                                             TempStr2 = Mid(TempStr2, InStr(TempStr2, ",") + 1)
                                         Else
-                                            TempDateDest = TempStr2
+                                            MappingColumnDest = TempStr2
                                             TempStr2 = String.Empty
-                                            Flag = False
+                                            bolInsertMultiple = False
                                         End If
                                         j += 1
-                                        MappingMatchWork = Replace(MappingMatchWork, TempDateDest, "XXX")
+                                        MappingMatchWork = Replace(MappingMatchWork, MappingColumnDest, "XXX")
                                     Loop
                                 End If
 
@@ -408,9 +408,9 @@ Module mdlTransferData_SQLite
                                     'Only process if Attribute is not in Mapping-Array or at number of comma-separated attribute
                                     If MappingAttrib Then
                                         If MappingvalueUsed = False Or SignalCount > 1 And MappingvalueUsed Then
-                                            If TempDateDest <> "" Then
+                                            If MappingColumnDest <> "" Then
                                                 SQLString3 &= SQLiteName(frmDBConverter.chkAllowSpecialChars.Checked,
-                                                    frmDBConverter.chkAllowSpaces.Checked, TempDateDest)
+                                                    frmDBConverter.chkAllowSpaces.Checked, MappingColumnDest)
                                             Else
                                                 SQLString3 &= SQLiteName(frmDBConverter.chkAllowSpecialChars.Checked,
                                                     frmDBConverter.chkAllowSpaces.Checked, rsAccess.Fields(j - 1).Name)
@@ -510,7 +510,7 @@ Module mdlTransferData_SQLite
                                     Throw
                                 End Try 'Exception handling for name attribute
                             Next
-                        Loop Until Flag = False
+                        Loop Until bolInsertMultiple = False
 
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message48", cci2.CultureInfo)
                         frmDBConverter.txtStatus.Text &= "SQL-String OK!" & vbNewLine & msg & vbNewLine
@@ -825,11 +825,11 @@ Module mdlTransferData_SQLite
         Dim sourceDTfmt As String = String.Empty
         Dim targetCulture As String = String.Empty
         Dim targetDTfmt As String = String.Empty
-        Dim Flag As Object = False
+        Dim bolInsertMultiple As Object = False
         Dim SourceInfo As String = String.Empty
         Dim DestInfo As String = String.Empty
         Dim MappingMatchWork As String = String.Empty
-        Dim TempDateDest As String = String.Empty
+        Dim MappingColumnDest As String = String.Empty
         Dim TempStr2 As String = String.Empty
 
         Try
@@ -870,7 +870,7 @@ Module mdlTransferData_SQLite
             dtTable = frmDBConverter.gridData.DataSource
 
             If MappingMatchSource <> MappingMatchDest And MappingMatchDest <> "" Then
-                Flag = True
+                bolInsertMultiple = True
                 MappingAttrib = True
                 MappingMatchWork = MappingMatchDest
 
@@ -882,21 +882,21 @@ Module mdlTransferData_SQLite
                 dtColumn = dtTable.Columns(i)
                 Temp = dtRow(dtColumn, DataRowVersion.Current).ToString
 
-                If Flag Then
-                    TempDateDest = MappingMatchWork
+                If bolInsertMultiple Then
+                    MappingColumnDest = MappingMatchWork
                     TempStr2 = MappingMatchWork
                     j = -1
-                    Do Until InStr(TempDateDest, "XXX") = 0 And TempStr2 <> MappingMatchDest
+                    Do Until InStr(MappingColumnDest, "XXX") = 0 And TempStr2 <> MappingMatchDest
                         If InStr(TempStr2, ",") > 0 Then
-                            TempDateDest = Left(TempStr2, InStr(TempStr2, ",") - 1)
+                            MappingColumnDest = Left(TempStr2, InStr(TempStr2, ",") - 1)
                             TempStr2 = Mid(TempStr2, InStr(TempStr2, ",") + 1)
                         Else
-                            TempDateDest = TempStr2
+                            MappingColumnDest = TempStr2
                             TempStr2 = String.Empty
-                            Flag = False
+                            bolInsertMultiple = False
                         End If
                         j = j + 1
-                        MappingMatchWork = Replace(MappingMatchWork, TempDateDest, "XXX")
+                        MappingMatchWork = Replace(MappingMatchWork, MappingColumnDest, "XXX")
                     Loop
                 End If
 
@@ -995,9 +995,9 @@ Module mdlTransferData_SQLite
                     'Only process if Attribute is not in Mapping-Array or at number of comma-separated attribute
                     If MappingAttrib Then
                         If MappingvalueUsed = False Or SignalCount > 1 And MappingvalueUsed Then
-                            If TempDateDest <> "" Then
+                            If MappingColumnDest <> "" Then
                                 SQLString3 &= SQLiteName(AllowSpecialChars, AllowSpaces,
-                                    TempDateDest)
+                                    MappingColumnDest)
                             Else
                                 SQLString3 &= SQLiteName(AllowSpecialChars, AllowSpaces,
                                     dtTable.Columns(i).ColumnName)
