@@ -713,7 +713,7 @@ Module mdlTransferData_SQLite
     End Function
 
     Public Function CreateDB_SQLite(ByRef cnn As ADODB.Connection, ByVal dbName As String,
-            ByVal NewDNSName As String) As Boolean
+            ByVal NewDSNName As String) As Boolean
         Dim cci2 = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
         Dim Ret As Boolean = False
         Try
