@@ -684,9 +684,7 @@ Module mdlTransferData_SQLite
     Private Function DeterminePrimaryKey(PrimaryKey As String, AttribName As String,
             TypeSQLiteIndex() As String) As String
         Dim i As Int16
-        Dim UBnd As Int16
-        UBnd = UBound(TypeSQLiteIndex)
-        For i = 1 To UBnd
+        For i = 1 To UBound(TypeSQLiteIndex)
             If InStr(TypeSQLiteIndex(i), "PRIMARY KEY (" & AttribName & ")") > 0 Then
                 ' The key names the column as CREATE TABLE names it.
                 If PrimaryKey.Length = 0 Then
