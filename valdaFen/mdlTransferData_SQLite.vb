@@ -206,8 +206,8 @@ Module mdlTransferData_SQLite
 
         Try
             'Deterine Sourcedatabase Type
-            SourceInfo = "" & frmDBConverter.cmbSrcDBtype.Text
-            DestInfo = "" & frmDBConverter.cmbDestDBtype.Text
+            SourceInfo = frmDBConverter.cmbSrcDBtype.Text
+            DestInfo = frmDBConverter.cmbDestDBtype.Text
             If frmDBConverter.cmbSrcDBtype.Text = "MS Access" Then
                 SourceInfo = "Access"
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
@@ -832,8 +832,8 @@ Module mdlTransferData_SQLite
 
         Try
             'Deterine Sourcedatabase Type
-            SourceInfo = "" & frmDBConverter.cmbSrcDBtype.Text
-            DestInfo = "" & frmDBConverter.cmbDestDBtype.Text
+            SourceInfo = frmDBConverter.cmbSrcDBtype.Text
+            DestInfo = frmDBConverter.cmbDestDBtype.Text
             If frmDBConverter.cmbSrcDBtype.Text = "MS Access" Then
                 SourceInfo = "Access"
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
