@@ -758,7 +758,7 @@ Module mdlTransferData_SQLite
 
             Dim cmdString As String = Chr(34) & HOMEPath & IO.Path.DirectorySeparatorChar & "bin" & IO.Path.DirectorySeparatorChar &
                 "sqlite3.exe" & Chr(34) & " " & Chr(34) & dbName & Chr(34) & " < " & Chr(34) & fileName & Chr(34)
-            Dim sw = New System.IO.StreamWriter(CType(fileStream, System.IO.Stream))
+            Dim sw = New System.IO.StreamWriter(fileStream)
             sw.WriteLine(cmdString)
             sw.Flush()
             sw.Close()
