@@ -382,7 +382,7 @@ Module mdlTransferData_SQLite
                                                 If InStr(MappingArray(UAttrib), ",") > 0 Then
                                                     Dim TempStr As String = MappingArray(UAttrib)
                                                     If SignalCount = 0 Then
-                                                        While InStr(TempStr, ",") <> vbFalse
+                                                        While InStr(TempStr, ",") <> 0
                                                             TempStr = Mid(TempStr, InStr(TempStr, ",") + 1)
                                                             SignalCount += 1
                                                             If InStr(TempStr, ",") = 0 Then
@@ -969,7 +969,7 @@ Module mdlTransferData_SQLite
                                 If InStr(MappingArray(UAttrib), ",") > 0 Then
                                     Dim TempStr1 As String = MappingArray(UAttrib)
                                     If SignalCount = 0 Then
-                                        While InStr(TempStr1, ",") <> vbFalse
+                                        While InStr(TempStr1, ",") <> 0
                                             TempStr1 = Mid(TempStr1, InStr(TempStr1, ",") + 1)
                                             SignalCount += 1
                                             If InStr(TempStr1, ",") = 0 Then
