@@ -14,8 +14,6 @@ Friend Module mdlTransferData_MariaDB
 
         Dim rst As ADODB.Recordset
 
-        Dim tt As TextBox
-
         Try
 
             With frmDBConverter
@@ -27,15 +25,13 @@ Friend Module mdlTransferData_MariaDB
 
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message41", cultureInfo.CultureInfo)
 
-                tt = .txtStatus
-                tt.Text = tt.Text & glbSUBS.msg & TableMariaDBName & vbCrLf
+                .txtStatus.Text = .txtStatus.Text & glbSUBS.msg & TableMariaDBName & vbCrLf
 
                 strTemp = "Create Table " & glbSUBS.SchemaNameDestination & "." & MariaDBName(glbSUBS.AllowSpecialChars, glbSUBS.AllowSpaces, TableMariaDBName) & " ("
 
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message42", cultureInfo.CultureInfo)
 
-                tt = .txtStatus
-                tt.Text = tt.Text & glbSUBS.msg & vbCrLf & "-----------------------" & vbCrLf
+                .txtStatus.Text = .txtStatus.Text & glbSUBS.msg & vbCrLf & "-----------------------" & vbCrLf
 
                 Application.DoEvents()
 
@@ -57,8 +53,7 @@ Friend Module mdlTransferData_MariaDB
 
                 ' Sourceverknüpfung Destination
                 For i = 0 To (.lstAccessTable.Items.Count - 1)
-                    Dim k1 As Short = TypeAccess(i + 1)
-                    strTempIndex = MariaDBType(k1, i + 1)
+                    strTempIndex = MariaDBType(CShort(TypeAccess(i + 1)), i + 1)
 
                     If (strTempIndex = "LONGTEXT") Or (strTempIndex = "CLOB") Then
                         Dim u As Short = UBound(TypeMariaDBIndex)
@@ -87,8 +82,7 @@ Friend Module mdlTransferData_MariaDB
                     End If
 
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message43", cultureInfo.CultureInfo)
-                    tt = .txtStatus
-                    tt.Text = tt.Text & glbSUBS.msg & .lstAccessTable.Items(i) & "/" & MariaDBType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
+                    .txtStatus.Text = .txtStatus.Text & glbSUBS.msg & .lstAccessTable.Items(i) & "/" & MariaDBType(CInt(TypeAccess(i + 1)), i + 1) & vbCrLf
                 Next i
 
                 ' Index für Primary bzw. Unique
@@ -149,8 +143,7 @@ Friend Module mdlTransferData_MariaDB
                     .cmbMySQLTables.Text = TableMariaDBName
 
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message38", cultureInfo.CultureInfo)
-                    tt = .txtStatus
-                    tt.Text = tt.Text & glbSUBS.msg & TableMariaDBName & vbCrLf
+                    .txtStatus.Text = .txtStatus.Text & glbSUBS.msg & TableMariaDBName & vbCrLf
                 End If
 
             End With
@@ -164,8 +157,7 @@ Friend Module mdlTransferData_MariaDB
         Catch ex As Exception
 
             glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message28", cultureInfo.CultureInfo)
-            tt = frmDBConverter.txtStatus
-            tt.Text = tt.Text & glbSUBS.msg & TableMariaDBName & "." & vbCrLf
+            frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & TableMariaDBName & "." & vbCrLf
 
             glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message26", cultureInfo.CultureInfo)
             StoreDebugInfo("Function:  CreateTable_MariaDB - Message   : ", glbSUBS.msg)
@@ -187,74 +179,71 @@ ExitSub:
         Dim cultureInfo As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
 
         Dim sdtsrc As String
-        Dim sdtdest As String
+        Dim sqlDelete As String
         Dim rst As ADODB.Recordset
         Dim rst3 As ADODB.Recordset
         Dim i As Integer,
             lngCounter As Integer
         Dim strADO1 As String = ""
 
-        Dim strFieldLength As ADODB.Field
+        Dim fld As ADODB.Field
         Dim bolInsertMultiple As Object = False
-
-        Dim tt As TextBox
 
         Dim strSQL1 As String
         Dim strSQL2 As String
         Dim strSQL3 As String
-        Dim strSrcDBVar As String = String.Empty
         Dim strDestDBVar As String = String.Empty
+        Dim strSrcDBVar As String = String.Empty
 
-        Dim DateTimeFormatSQLServer As String = String.Empty
-        Dim DateFormatAccess As String = String.Empty
-        Dim DateTimeFormatAccess As String = String.Empty
-        Dim TimeFormatAccess As String = String.Empty
-        Dim DateFormatSQLServer As String = String.Empty
-        Dim TimeFormatSQLServer As String = String.Empty
-        Dim DateFormatMariaDB As String = String.Empty
-        Dim TimeFormatMariaDB As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
 
         Try
 
-            strDestDBVar = frmDBConverter.cmbSrcDBtype.Text
-            strSrcDBVar = frmDBConverter.cmbDestDBtype.Text
+            strSrcDBVar = frmDBConverter.cmbSrcDBtype.Text
+            strDestDBVar = frmDBConverter.cmbDestDBtype.Text
 
 
             If frmDBConverter.cmbSrcDBtype.Text = "MS Access" Then
-                strDestDBVar = "Access"
-            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
                 strSrcDBVar = "Access"
+            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
+                strDestDBVar = "Access"
             ElseIf frmDBConverter.cmbSrcDBtype.Text = "MS SQL Server" Then
-                strDestDBVar = "SQLServer"
-            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 strSrcDBVar = "SQLServer"
+            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
+                strDestDBVar = "SQLServer"
             End If
 
 
-            DetermineDateTimeFormat("DateTimeFormat_" & strDestDBVar, "DateTimeFormat_" & strSrcDBVar, DateTimeFormatSQLServer, DateFormatAccess, DateTimeFormatAccess, TimeFormatAccess, DateFormatSQLServer, TimeFormatSQLServer, DateFormatMariaDB, TimeFormatMariaDB)
+            DetermineDateTimeFormat("DateTimeFormat_" & strSrcDBVar, "DateTimeFormat_" & strDestDBVar, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             ' "Copying Table data ..."
             glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", cultureInfo.CultureInfo)
             Dim tmpMsg1 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", cultureInfo.CultureInfo)
             Dim tmpMsg2 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message55", cultureInfo.CultureInfo)
 
-            tt = frmDBConverter.txtStatus
-            tt.Text = tt.Text & glbSUBS.msg & frmDBConverter.cmbAccessTables.Text & " (" & frmDBConverter.cmbSrcDBtype.Text & ") " &
+            frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & frmDBConverter.cmbAccessTables.Text & " (" & frmDBConverter.cmbSrcDBtype.Text & ") " &
                 tmpMsg1 & TableMariaDBName & " (" & frmDBConverter.cmbDestDBtype.Text & ") " & tmpMsg2 & vbCrLf & "------------------------" & vbCrLf
 
             Dim strAllStandardMapping As String = String.Empty
-            Dim bNotFound1 As Boolean = False
+            Dim bFound As Boolean = False
             Dim bMultipleMapping As Boolean = False
             Dim bMultiple As Short = 0
-            Dim strMapping(400) As String
-            Dim strMapping2(400) As String
+            Dim strMapping(MaxNoOfAttr) As String
+            Dim strMapping2(MaxNoOfAttr) As String
             Dim strMapString As String = String.Empty
             Dim strMapString2 As String = String.Empty
             Dim strMapString_Tmp As String = String.Empty
             Dim strMappingArg2 As String = String.Empty
             Dim strMapString3 As String = String.Empty
 
-            InitMappingVariables(strMapping, strMapping2, strMapString, strMapString2, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bNotFound1)
+            InitMappingVariables(strMapping, strMapping2, strMapString, strMapString2, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)
 
             ' retrieve Data from Source Table
             sdtsrc = retrieveDataFromSourceTable(strMapString, glbSUBS.SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text)
@@ -280,8 +269,7 @@ ExitSub:
                     Do
                         ' "copying record"
                         glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", cultureInfo.CultureInfo)
-                        tt = frmDBConverter.txtStatus
-                        tt.Text = tt.Text & glbSUBS.msg & lngCounter & vbCrLf & "------------" & vbCrLf
+                        frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & lngCounter & vbCrLf & "------------" & vbCrLf
 
                         TableMariaDBName = MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strMapString2 = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
 
@@ -294,13 +282,13 @@ ExitSub:
                         If strMapString <> strMapString2 And strMapString2 <> "" Then
                             ' MultipleMapping found
                             bolInsertMultiple = True
-                            bNotFound1 = True
+                            bFound = True
                             strMapString_Tmp = strMapString2
                         End If
 
                         Do
                             ' create SQL Insert string
-                            For Each strFieldLength In .Fields
+                            For Each fld In .Fields
 
                                 ' evaluate Mapping string
                                 If bolInsertMultiple Then
@@ -334,7 +322,7 @@ ExitSub:
                                         i = i + 1
                                     Else
 
-                                        If .Fields(i).Type = 205 Then
+                                        If .Fields(i).Type = ADODB.DataTypeEnum.adLongVarBinary Then
                                             strADO1 = 0
                                         Else
                                             Dim ADODBFieldValue As Object = .Fields(i).Value
@@ -361,7 +349,7 @@ ExitSub:
                                         If glbSUBS.ChangeTimestamp2TextColumnFormat = True And TypeAccess(i) <> 121 And TypeAccess(i) <> 122 And TypeAccess(i) <> 123 And TypeAccess(i) <> 124 And TypeAccess(i) <> 7 And TypeAccess(i) <> 135 Then
 
                                             Dim parsedDate As Date
-                                            If DateTime.TryParse(Convert.ToString(strADO1), parsedDate) = True Then
+                                            If DateTime.TryParse(strADO1, parsedDate) = True Then
                                                 TypeAccess(i) = 122
                                                 StoreDebugInfo("SUB:  CopyTableData_MariaDB - Valid date: ", strADO1)
                                             Else
@@ -369,7 +357,7 @@ ExitSub:
                                             End If
                                         End If
 
-                                        strADO1 = ConvDateFromSource2Targetformat(strADO1, CDbl(TypeAccess(i)), DateFormatSQLServer, TimeFormatSQLServer, DateFormatMariaDB, TimeFormatMariaDB)
+                                        strADO1 = ConvDateFromSource2Targetformat(strADO1, CDbl(TypeAccess(i)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
                                         If Len(strADO1) > 0 And InStr(strADO1, " ", CompareMethod.Binary) = 0 Then
 
@@ -377,24 +365,24 @@ ExitSub:
                                                 ' adDate
                                                 strADO1 = Replace(strADO1, "/", ".")
                                                 strADO1 = DateRemoveGarbage(strADO1)
-                                                strADO1 = Format(CDate(strADO1), DateTimeFormatSQLServer)
+                                                strADO1 = Format(CDate(strADO1), dtFmt_7_121)
                                             ElseIf TypeAccess(i) = 122 Or TypeAccess(i) = 135 Then
                                                 ' adDBTimeStamp
                                                 strADO1 = Replace(strADO1, "/", ".")
                                                 strADO1 = DateRemoveGarbage(strADO1)
-                                                strADO1 = Format(CDate(strADO1), DateFormatAccess)
+                                                strADO1 = Format(CDate(strADO1), dtFmt_122_135)
                                             ElseIf TypeAccess(i) = 123 Then
                                                 strADO1 = Replace(strADO1, "/", ".")
                                                 strADO1 = DateRemoveGarbage(strADO1)
-                                                strADO1 = Format(CDate(strADO1), DateTimeFormatAccess)
+                                                strADO1 = Format(CDate(strADO1), dtFmt_123)
                                             ElseIf TypeAccess(i) = 124 Then
                                                 strADO1 = Replace(strADO1, "/", ".")
                                                 strADO1 = DateRemoveGarbage(strADO1)
-                                                strADO1 = Format(CDate(strADO1), DateTimeFormatSQLServer)
+                                                strADO1 = Format(CDate(strADO1), dtFmt_7_121)
                                             ElseIf TypeAccess(i) = 125 Then
                                                 strADO1 = Replace(strADO1, "/", ".")
                                                 strADO1 = DateRemoveGarbage(strADO1)
-                                                strADO1 = Format(CDate(strADO1), TimeFormatAccess)
+                                                strADO1 = Format(CDate(strADO1), dtFmt_125)
                                             End If
 
                                         End If
@@ -410,7 +398,7 @@ ExitSub:
 
                                             If InStr(strMapping(bFnd), .Fields(i - 1).Name, CompareMethod.Binary) > 0 Then
 
-                                                bNotFound1 = True
+                                                bFound = True
 
                                                 If InStr(strMapping(bFnd), ",", CompareMethod.Binary) > 0 Then
 
@@ -436,13 +424,13 @@ ExitSub:
 
                                                 Exit For
                                             Else
-                                                bNotFound1 = False
+                                                bFound = False
                                             End If
                                         Next bFnd
                                     End If
 
                                     ' only add fields and values which are standard specified
-                                    If bNotFound1 = True Then
+                                    If bFound = True Then
 
                                         If bMultipleMapping = False Or (bMultiple > 1 And bMultipleMapping = True) Then
                                             ' not a multiple column insert
@@ -538,8 +526,7 @@ ExitSub:
                                     End If
 
                                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message47", cultureInfo.CultureInfo)
-                                    tt = frmDBConverter.txtStatus
-                                    tt.Text = tt.Text & "   " & i & glbSUBS.msg & vbCrLf
+                                    frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & "   " & i & glbSUBS.msg & vbCrLf
 
                                     If strMapString <> strMapString2 And strMapString2 <> "" Then Exit For
 
@@ -553,8 +540,7 @@ ExitSub:
 
                         ' Insert Record Command
                         glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message48", cultureInfo.CultureInfo)
-                        tt = frmDBConverter.txtStatus
-                        tt.Text = tt.Text & "SQL-String OK!" & vbCrLf & glbSUBS.msg & vbCrLf
+                        frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & "SQL-String OK!" & vbCrLf & glbSUBS.msg & vbCrLf
 
                         ' A last field left out of the mapping leaves both lists open after a comma.
                         If Right(strSQL2, 1) = "," Then strSQL2 = Left(strSQL2, strSQL2.Length - 1) & ")"
@@ -575,8 +561,7 @@ ExitSub:
                         If StopProcessing = True Then Exit Sub
 
                         glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message49", cultureInfo.CultureInfo)
-                        tt = frmDBConverter.txtStatus
-                        tt.Text = tt.Text & glbSUBS.msg & vbCrLf
+                        frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbCrLf
 
                         .MoveNext()     ' get next Record
                         lngCounter = lngCounter + 1
@@ -591,32 +576,29 @@ ExitSub:
                 End With
 
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message51", cultureInfo.CultureInfo)
-                tt = frmDBConverter.txtStatus
-                tt.Text = tt.Text & glbSUBS.msg & vbCrLf & vbCrLf & "Total : " & (lngCounter - 1) & " record copied." & vbCrLf
+                frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbCrLf & vbCrLf & "Total : " & (lngCounter - 1) & " record copied." & vbCrLf
 
             End If
 
             If frmDBConverter.optDataDelete.Checked = True And rst.EOF Then
 
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message39", cultureInfo.CultureInfo)
-                tt = frmDBConverter.txtStatus
-                tt.Text = tt.Text & glbSUBS.msg & vbCrLf & "-------------" & vbCrLf
+                frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbCrLf & "-------------" & vbCrLf
 
-                sdtdest = Replace(retrieveDataFromSourceTable("*", glbSUBS.SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
+                sqlDelete = Replace(retrieveDataFromSourceTable("*", glbSUBS.SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
                 If SimulateConversion = False Then
-                    StoreDebugInfo("SUB:  CopyTableData_MariaDB - SQL: ", sdtdest)
-                    rst = cnn.Execute(sdtdest)
+                    StoreDebugInfo("SUB:  CopyTableData_MariaDB - SQL: ", sqlDelete)
+                    rst = cnn.Execute(sqlDelete)
                 Else
                     glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureInfo.CultureInfo)
-                    StoreDebugInfo("SUB:  CopyTableData_MariaDB - Message   : ", glbSUBS.msg & sdtdest)
+                    StoreDebugInfo("SUB:  CopyTableData_MariaDB - Message   : ", glbSUBS.msg & sqlDelete)
                 End If
 
                 'Check if user wants to cancel the process
                 If StopProcessing = True Then Exit Sub
 
                 glbSUBS.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message40", cultureInfo.CultureInfo)
-                tt = frmDBConverter.txtStatus
-                tt.Text = tt.Text & glbSUBS.msg & vbCrLf & "-------------" & vbCrLf
+                frmDBConverter.txtStatus.Text = frmDBConverter.txtStatus.Text & glbSUBS.msg & vbCrLf & "-------------" & vbCrLf
 
             End If
 
@@ -798,15 +780,15 @@ ExitSub:
                 CreateDB_MariaDB = True
                 If SimulateConversion Then SchemaNameDestination = NewDBMariaDBName : Exit Function
 
-                Dim srcDBType As String = frmDBConverter.cmbDestDBtype.Text
-                Dim srcDSN As String = frmDBConverter.cmbDestDSN.Text
-                Dim srcPasswd As String = frmDBConverter.txtPasswordDestination.Text
+                Dim destDBType As String = frmDBConverter.cmbDestDBtype.Text
+                Dim destDSN As String = frmDBConverter.cmbDestDSN.Text
+                Dim destPasswd As String = frmDBConverter.txtPasswordDestination.Text
 
                 Call frmDBConverter.cmdDisconnectDestDB_Click(frmDBConverter.cmdDisconnectDestDB, New System.EventArgs())
 
-                frmDBConverter.cmbDestDBtype.Text = srcDBType
-                frmDBConverter.cmbDestDSN.Text = srcDSN
-                frmDBConverter.txtPasswordDestination.Text = srcPasswd
+                frmDBConverter.cmbDestDBtype.Text = destDBType
+                frmDBConverter.cmbDestDSN.Text = destDSN
+                frmDBConverter.txtPasswordDestination.Text = destPasswd
                 frmDBConverter.txtDestDBName.Text = NewDBMariaDBName
 
                 Call frmDBConverter.cmdConnectDestDB_Click(frmDBConverter.cmdConnectDestDB, New System.EventArgs())
@@ -891,16 +873,16 @@ ExitSub:
         Dim dc As DataColumn
         Dim dt As DataTable
 
-        Dim strSrcDBVar As String = String.Empty
         Dim strDestDBVar As String = String.Empty
-        Dim DateTimeFormatSQLServer As String = String.Empty
-        Dim DateFormatAccess As String = String.Empty
-        Dim DateTimeFormatAccess As String = String.Empty
-        Dim TimeFormatAccess As String = String.Empty
-        Dim DateFormatSQLServer As String = String.Empty
-        Dim TimeFormatSQLServer As String = String.Empty
-        Dim DateFormatMariaDB As String = String.Empty
-        Dim TimeFormatMariaDB As String = String.Empty
+        Dim strSrcDBVar As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim bolInsertMultiple As Object = False
         Dim strMapString_Tmp As String = String.Empty
         Dim strMappingArg2 As String = String.Empty
@@ -909,22 +891,22 @@ ExitSub:
 
         Try
 
-            strDestDBVar = frmDBConverter.cmbSrcDBtype.Text
-            strSrcDBVar = frmDBConverter.cmbDestDBtype.Text
+            strSrcDBVar = frmDBConverter.cmbSrcDBtype.Text
+            strDestDBVar = frmDBConverter.cmbDestDBtype.Text
 
 
             If frmDBConverter.cmbSrcDBtype.Text = "MS Access" Then
-                strDestDBVar = "Access"
-            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
                 strSrcDBVar = "Access"
+            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
+                strDestDBVar = "Access"
             ElseIf frmDBConverter.cmbSrcDBtype.Text = "MS SQL Server" Then
-                strDestDBVar = "SQLServer"
-            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 strSrcDBVar = "SQLServer"
+            ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
+                strDestDBVar = "SQLServer"
             End If
 
 
-            DetermineDateTimeFormat("DateTimeFormat_" & strDestDBVar, "DateTimeFormat_" & strSrcDBVar, DateTimeFormatSQLServer, DateFormatAccess, DateTimeFormatAccess, TimeFormatAccess, DateFormatSQLServer, TimeFormatSQLServer, DateFormatMariaDB, TimeFormatMariaDB)
+            DetermineDateTimeFormat("DateTimeFormat_" & strSrcDBVar, "DateTimeFormat_" & strDestDBVar, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             ' insert record
             i = 0
@@ -934,15 +916,15 @@ ExitSub:
 
                 Dim strAllStandardMapping As String = String.Empty
 
-                Dim bNotFound1 As Boolean = False
+                Dim bFound As Boolean = False
                 Dim bMultipleMapping As Boolean = False
                 Dim bMultiple As Short = 0
-                Dim strMapping(400) As String
-                Dim strMapping2(400) As String
+                Dim strMapping(MaxNoOfAttr) As String
+                Dim strMapping2(MaxNoOfAttr) As String
                 Dim strMapString As String = String.Empty
                 Dim strMapString2 As String = String.Empty
 
-                InitMappingVariables(strMapping, strMapping2, strMapString, strMapString2, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bNotFound1)
+                InitMappingVariables(strMapping, strMapping2, strMapString, strMapString2, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)
                 TableMariaDBName = MariaDBName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(strMapString2 = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
                 strSQL1 = "Insert into " & glbSUBS.SchemaNameDestination & "." & TableMariaDBName    ' wechseln
 
@@ -951,7 +933,7 @@ ExitSub:
                 If strMapString <> strMapString2 And strMapString2 <> "" Then
                     ' MultipleMapping found
                     bolInsertMultiple = True
-                    bNotFound1 = True
+                    bFound = True
                     strMapString_Tmp = strMapString2
                 End If
 
@@ -1020,7 +1002,7 @@ ExitSub:
                                 End If
                             End If
 
-                            strADO1 = ConvDateFromSource2Targetformat(strADO1, CDbl(TypeAccess(i)), DateFormatSQLServer, TimeFormatSQLServer, DateFormatMariaDB, TimeFormatMariaDB)
+                            strADO1 = ConvDateFromSource2Targetformat(strADO1, CDbl(TypeAccess(i)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
                             If Len(strADO1) > 0 And InStr(strADO1, " ", CompareMethod.Binary) = 0 Then
 
@@ -1028,24 +1010,24 @@ ExitSub:
                                     ' adDate
                                     strADO1 = Replace(strADO1, "/", ".")
                                     strADO1 = DateRemoveGarbage(strADO1)
-                                    strADO1 = Format(CDate(strADO1), DateTimeFormatSQLServer)
+                                    strADO1 = Format(CDate(strADO1), dtFmt_7_121)
                                 ElseIf TypeAccess(i) = 122 Or TypeAccess(i) = 135 Then
                                     ' adDBTimeStamp
                                     strADO1 = Replace(strADO1, "/", ".")
                                     strADO1 = DateRemoveGarbage(strADO1)
-                                    strADO1 = Format(CDate(strADO1), DateFormatAccess)
+                                    strADO1 = Format(CDate(strADO1), dtFmt_122_135)
                                 ElseIf TypeAccess(i) = 123 Then
                                     strADO1 = Replace(strADO1, "/", ".")
                                     strADO1 = DateRemoveGarbage(strADO1)
-                                    strADO1 = Format(CDate(strADO1), DateTimeFormatAccess)
+                                    strADO1 = Format(CDate(strADO1), dtFmt_123)
                                 ElseIf TypeAccess(i) = 124 Then
                                     strADO1 = Replace(strADO1, "/", ".")
                                     strADO1 = DateRemoveGarbage(strADO1)
-                                    strADO1 = Format(CDate(strADO1), DateTimeFormatSQLServer)
+                                    strADO1 = Format(CDate(strADO1), dtFmt_7_121)
                                 ElseIf TypeAccess(i) = 125 Then
                                     strADO1 = Replace(strADO1, "/", ".")
                                     strADO1 = DateRemoveGarbage(strADO1)
-                                    strADO1 = Format(CDate(strADO1), TimeFormatAccess)
+                                    strADO1 = Format(CDate(strADO1), dtFmt_125)
                                 End If
 
                             End If
@@ -1061,7 +1043,7 @@ ExitSub:
 
                                 If InStr(strMapping(bFnd), dc.ColumnName, CompareMethod.Binary) > 0 Then
 
-                                    bNotFound1 = True
+                                    bFound = True
 
                                     If InStr(strMapping(bFnd), ",", CompareMethod.Binary) > 0 Then
 
@@ -1087,13 +1069,13 @@ ExitSub:
 
                                     Exit For
                                 Else
-                                    bNotFound1 = False
+                                    bFound = False
                                 End If
                             Next bFnd
                         End If
 
                         ' only add fields and values which are standard specified
-                        If bNotFound1 = True Then
+                        If bFound = True Then
 
                             If bMultipleMapping = False Or (bMultiple > 1 And bMultipleMapping = True) Then
                                 ' No Multiple Column Insert

@@ -119,13 +119,13 @@ Module mdlTransferData_MySQL
             End With
             CreateTable_MySQL = True
             Application.DoEvents()
-        Catch Exception1 As Exception
+        Catch ex As Exception
             msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message28", cultureinfo.CultureInfo)
             frmDBConverter.txtStatus.Text &= msg & TableMySQLName & "." & vbCrLf
             msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message26", cultureinfo.CultureInfo)
             StoreDebugInfo("Function:  CreateTable_MySQL - Message   : ", msg)
-            StoreDebugInfo("Function:  CreateTable_MySQL - Message   : ", Exception1.Message)
-            If ShowErrorMsgboxes = True Then MsgBox(msg & Exception1.Message, vbCritical)
+            StoreDebugInfo("Function:  CreateTable_MySQL - Message   : ", ex.Message)
+            If ShowErrorMsgboxes = True Then MsgBox(msg & ex.Message, vbCritical)
             CreateTable_MySQL = False
             SimulateConversionSuccess = False
         End Try
@@ -136,21 +136,21 @@ SubReturn:
         'Created     : 26-10-2014
         'Description: Read records from the source table and store them in the MySQL database.
 
-        Dim sql, sqlTarget, Value, Fieldnames, Fieldvalues As String
+        Dim sql, sqlTarget, sqlDelete, Fieldnames, Fieldvalues As String
         Dim acField As Field
         Dim accessRstIn, mySQLRstOut As Recordset
         Dim count1, RecNum As Integer
         Dim ValueToInsert As String = ""
-        Dim IsNull As Object = False
-        Dim SourceDateTimeFormat As String = String.Empty
-        Dim SourceDateFormat As String = String.Empty
-        Dim SourceTimeFormat As String = String.Empty
-        Dim DestinationDateTimeFormat As String = String.Empty
-        Dim DestinationDateFormat As String = String.Empty
-        Dim DestinationTimeFormat_TIME As String = String.Empty
+        Dim bFoundMappingField As Object = False
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
         Dim SrcDBType As String = String.Empty
-        Dim SourceDateTimeSeparator As String = String.Empty
-        Dim DestinationDateTimeSeparator As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim DestDBType As String = String.Empty
         Dim cultureinfo As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
         Try
@@ -166,7 +166,7 @@ SubReturn:
                 DestDBType = "SQLServer"
             End If
 
-            Call modSELFMADE.DetermineDateTimeFormat("DateTimeFormat_" & SrcDBType, "DateTimeFormat_" & DestDBType, SourceDateTimeFormat, SourceDateFormat, SourceTimeFormat, DestinationDateTimeFormat, DestinationDateFormat, DestinationTimeFormat_TIME, SourceDateTimeSeparator, DestinationDateTimeSeparator)
+            Call modSELFMADE.DetermineDateTimeFormat("DateTimeFormat_" & SrcDBType, "DateTimeFormat_" & DestDBType, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", cultureinfo.CultureInfo)
             Dim msg1 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", cultureinfo.CultureInfo)
@@ -175,14 +175,14 @@ SubReturn:
             Dim sCleanRowContent As String = String.Empty
             Dim bFound As Boolean = False, bCommaFound As Boolean = False
             Dim iBracketCounter As Short = 0
-            Dim MappingItem(400), MappingItemName(400) As String
-            Dim sCleanRowContentTable, sCleanRowContentEnd, sTmpRowContent, sTmpCol, sTmpRowContentCol As String
-            sCleanRowContentTable = String.Empty : sCleanRowContentEnd = String.Empty : sTmpRowContent = String.Empty
+            Dim MappingItem(MaxNoOfAttr), MappingItemName(MaxNoOfAttr) As String
+            Dim sSourceColumns, sTargetColumns, sTmpRowContent, sTmpCol, sTmpRowContentCol As String
+            sSourceColumns = String.Empty : sTargetColumns = String.Empty : sTmpRowContent = String.Empty
             sTmpCol = String.Empty : sTmpRowContentCol = String.Empty
 
-            Call InitMappingVariables(MappingItem, MappingItemName, sCleanRowContentTable, sCleanRowContentEnd, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)
+            Call InitMappingVariables(MappingItem, MappingItemName, sSourceColumns, sTargetColumns, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)
 
-            sql = retrieveDataFromSourceTable(sCleanRowContentTable, SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text)
+            sql = retrieveDataFromSourceTable(sSourceColumns, SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text)
 
             '******************************************************
             StoreDebugInfo("SUB:  CopyTableData_MySQL - SQL: ", sql)
@@ -200,32 +200,32 @@ SubReturn:
                     Do
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message52", cultureinfo.CultureInfo)
                         frmDBConverter.txtStatus.Text &= msg & RecNum & vbCrLf & "------------" & vbCrLf
-                        TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sCleanRowContentEnd = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
+                        TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sTargetColumns = "", If(frmDBConverter.txtNewTableDestination.Text = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.txtNewTableDestination.Text), frmDBConverter.cmbMySQLTables.Text))
                         count1 = 0
                         sqlTarget = "Insert into " & SchemaNameDestination & "." & TableMySQLName
                         Fieldnames = " ("
                         Fieldvalues = " values ("
 
-                        If sCleanRowContentTable <> sCleanRowContentEnd And sCleanRowContentEnd <> "" Then
-                            IsNull = True
+                        If sSourceColumns <> sTargetColumns And sTargetColumns <> "" Then
+                            bFoundMappingField = True
                             bFound = True
-                            sTmpRowContent = sCleanRowContentEnd
+                            sTmpRowContent = sTargetColumns
 
                         End If
                         Do
                             For Each acField In .Fields
-                                If IsNull Then
+                                If bFoundMappingField Then
                                     sTmpCol = sTmpRowContent
                                     sTmpRowContentCol = sTmpRowContent
                                     count1 = -1
-                                    Do Until InStr(sTmpCol, "XXX") = 0 And sTmpRowContentCol <> sCleanRowContentEnd
+                                    Do Until InStr(sTmpCol, "XXX") = 0 And sTmpRowContentCol <> sTargetColumns
                                         If InStr(sTmpRowContentCol, ",") > 0 Then
                                             sTmpCol = Left(sTmpRowContentCol, InStr(sTmpRowContentCol, ",") - 1)
                                             sTmpRowContentCol = Mid(sTmpRowContentCol, InStr(sTmpRowContentCol, ",") + 1)
                                         Else
                                             sTmpCol = sTmpRowContentCol
                                             sTmpRowContentCol = String.Empty
-                                            IsNull = False
+                                            bFoundMappingField = False
                                         End If
                                         count1 = count1 + 1
                                         sTmpRowContent = Replace(sTmpRowContent, sTmpCol, "XXX")
@@ -258,35 +258,35 @@ SubReturn:
                                         ' The column keeps its own type: a value taken as a date below is converted as one.
                                         Dim TypeOfColumn As String = TypeAccess(count1)
                                         If ChangeTimestamp2TextColumnFormat And Not (TypeAccess(count1) = 121 Or TypeAccess(count1) = 122 Or TypeAccess(count1) = 123 Or TypeAccess(count1) = 124 Or TypeAccess(count1) = 7 Or TypeAccess(count1) = 135) Then
-                                            If DateTime.TryParse(Convert.ToString(ValueToInsert), Nothing) Then
+                                            If DateTime.TryParse(ValueToInsert, Nothing) Then
                                                 TypeAccess(count1) = 122
                                                 StoreDebugInfo("SUB:  CopyTableData_MySQL - Valid date: ", ValueToInsert)
                                             Else
                                                 StoreDebugInfo("SUB:  CopyTableData_MySQL - Invalid date: ", ValueToInsert)
                                             End If
                                         End If
-                                        ValueToInsert = mdlMainSubs.ConvDateFromSource2Targetformat(ValueToInsert, CDbl(TypeAccess(count1)), DestinationDateFormat, DestinationTimeFormat_TIME, SourceDateTimeSeparator, DestinationDateTimeSeparator)
+                                        ValueToInsert = mdlMainSubs.ConvDateFromSource2Targetformat(ValueToInsert, CDbl(TypeAccess(count1)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                                         If Len(ValueToInsert) > 0 And InStr(ValueToInsert, " ") = 0 Then
                                             If TypeAccess(count1) = 7 Or TypeAccess(count1) = 121 Then
                                                 ValueToInsert = Replace(ValueToInsert, "/", ".")
                                                 ValueToInsert = DateRemoveGarbage(ValueToInsert)
-                                                ValueToInsert = Format(CDate(ValueToInsert), SourceDateTimeFormat)
+                                                ValueToInsert = Format(CDate(ValueToInsert), dtFmt_7_121)
                                             ElseIf TypeAccess(count1) = 122 Or TypeAccess(count1) = 135 Then
                                                 ValueToInsert = Replace(ValueToInsert, "/", ".")
                                                 ValueToInsert = DateRemoveGarbage(ValueToInsert)
-                                                ValueToInsert = Format(CDate(ValueToInsert), SourceDateFormat)
+                                                ValueToInsert = Format(CDate(ValueToInsert), dtFmt_122_135)
                                             ElseIf TypeAccess(count1) = 123 Then
                                                 ValueToInsert = Replace(ValueToInsert, "/", ".")
                                                 ValueToInsert = DateRemoveGarbage(ValueToInsert)
-                                                ValueToInsert = Format(CDate(ValueToInsert), SourceTimeFormat)
+                                                ValueToInsert = Format(CDate(ValueToInsert), dtFmt_123)
                                             ElseIf TypeAccess(count1) = 124 Then
                                                 ValueToInsert = Replace(ValueToInsert, "/", ".")
                                                 ValueToInsert = DateRemoveGarbage(ValueToInsert)
-                                                ValueToInsert = Format(CDate(ValueToInsert), SourceDateTimeFormat)
+                                                ValueToInsert = Format(CDate(ValueToInsert), dtFmt_7_121)
                                             ElseIf TypeAccess(count1) = 125 Then
                                                 ValueToInsert = Replace(ValueToInsert, "/", ".")
                                                 ValueToInsert = DateRemoveGarbage(ValueToInsert)
-                                                ValueToInsert = Format(CDate(ValueToInsert), DestinationDateTimeFormat)
+                                                ValueToInsert = Format(CDate(ValueToInsert), dtFmt_125)
                                             End If
                                         End If
                                         TypeAccess(count1) = TypeOfColumn
@@ -336,7 +336,7 @@ SubReturn:
                                             End If
                                             If .Fields(count1 - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(.Fields(count1 - 1).Value) Then
                                                 Fieldvalues &= ValueToInsert.Trim
-                                            ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = 135 Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
+                                            ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = DataTypeEnum.adDBTimeStamp Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
                                                 If ValueToInsert.Trim.Length > 0 Then
                                                     Fieldvalues &= "'" & ValueToInsert.Trim
                                                 Else
@@ -356,7 +356,7 @@ SubReturn:
 
                                             If .Fields(count1 - 1).Type = DataTypeEnum.adBoolean Then
                                                 Fieldvalues &= ValueToInsert.Trim
-                                            ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = 135 Then
+                                            ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = DataTypeEnum.adDBTimeStamp Then
                                                 If ValueToInsert.Trim.Length > 0 Then
                                                     Fieldvalues &= " " & ValueToInsert.Trim
                                                 Else
@@ -383,7 +383,7 @@ SubReturn:
                                                 Fieldnames &= "`)"
                                                 If .Fields(count1 - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(.Fields(count1 - 1).Value) Then
                                                     Fieldvalues &= ")"
-                                                ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = 135 Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
+                                                ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = DataTypeEnum.adDBTimeStamp Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
                                                     If ValueToInsert.Trim.Length > 0 Then
                                                         Fieldvalues &= "')"
                                                     Else
@@ -397,7 +397,7 @@ SubReturn:
                                                 Fieldnames &= "`,"
                                                 If .Fields(count1 - 1).Type = DataTypeEnum.adBoolean And Not IsDBNull(.Fields(count1 - 1).Value) Then
                                                     Fieldvalues = SQLaddString(Fieldvalues, ",")
-                                                ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = 135 Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
+                                                ElseIf .Fields(count1 - 1).Type = DataTypeEnum.adDate Or .Fields(count1 - 1).Type = DataTypeEnum.adDBTimeStamp Or IsDBNull(.Fields(count1 - 1).Value) And Not bCommaFound Then
                                                     If ValueToInsert.Trim.Length > 0 Then
                                                         Fieldvalues = SQLaddString(Fieldvalues, "',")
                                                     Else
@@ -413,12 +413,12 @@ SubReturn:
                                     End If
                                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message47", cultureinfo.CultureInfo)
                                     frmDBConverter.txtStatus.Text &= "   " & count1 & msg & vbCrLf
-                                    If sCleanRowContentTable <> sCleanRowContentEnd And sCleanRowContentEnd <> "" Then Exit For
+                                    If sSourceColumns <> sTargetColumns And sTargetColumns <> "" Then Exit For
                                 Catch ex As Exception
                                     Throw
                                 End Try
                             Next acField
-                        Loop Until IsNull = False
+                        Loop Until bFoundMappingField = False
 CopyNextRecord:
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message48", cultureinfo.CultureInfo)
                         frmDBConverter.txtStatus.Text &= "SQL-String OK!" & vbCrLf & msg & vbCrLf
@@ -454,14 +454,14 @@ CopyNextRecord:
             If frmDBConverter.optDataDelete.Checked And accessRstIn.EOF Then
                 msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message39", cultureinfo.CultureInfo)
                 frmDBConverter.txtStatus.Text &= msg & vbCrLf & "-------------" & vbCrLf
-                Value = Replace(retrieveDataFromSourceTable("*", SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
+                sqlDelete = Replace(retrieveDataFromSourceTable("*", SchemaNameSource, frmDBConverter.cmbSrcDBtype.Text, frmDBConverter.cmbAccessTables.Text), "Select * from", "Delete from")
                 '******************************************************
                 If (SimulateConversion = False) Then
-                    StoreDebugInfo("SUB:  CopyTableData_MySQL - SQL: ", Value)
-                    accessRstIn = cnn.Execute(Value)
+                    StoreDebugInfo("SUB:  CopyTableData_MySQL - SQL: ", sqlDelete)
+                    accessRstIn = cnn.Execute(sqlDelete)
                 Else
                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message32", cultureinfo.CultureInfo)
-                    StoreDebugInfo("SUB:  CopyTableData_MySQL - Message   : ", msg & Value)
+                    StoreDebugInfo("SUB:  CopyTableData_MySQL - Message   : ", msg & sqlDelete)
                 End If
                 '******************************************************
                 If StopProcessing = True Then GoTo SubReturn
@@ -683,20 +683,20 @@ SubReturn:
         Dim cultureinfo As Object = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
         Dim sqlTarget, Fieldnames, Fieldvalues As String
         Dim RowData As Object
-        Dim value1, count1 As Integer
+        Dim iCol, count1 As Integer
         Dim mySQLRstOut As Recordset
         Dim Dt As DataTable
         Dim Dr As DataRow
         Dim Dc As DataColumn
-        Dim SourceDateTimeFormat As String = String.Empty
-        Dim SourceDateFormat As String = String.Empty
-        Dim SourceTimeFormat As String = String.Empty
-        Dim DestinationDateTimeFormat As String = String.Empty
-        Dim DestinationDateFormat As String = String.Empty
-        Dim DestinationTimeFormat_TIME As String = String.Empty
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
         Dim SrcDBType As String = String.Empty
-        Dim SourceDateTimeSeparator As String = String.Empty
-        Dim DestinationDateTimeSeparator As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim DestDBType As String = String.Empty
         Dim bFoundMappingField As Object = False
         Dim sTmpRowContent As String = String.Empty
@@ -713,7 +713,7 @@ SubReturn:
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS SQL Server" Then
                 DestDBType = "SQLServer"
             End If
-            Call modSELFMADE.DetermineDateTimeFormat("DateTimeFormat_" & SrcDBType, "DateTimeFormat_" & DestDBType, SourceDateTimeFormat, SourceDateFormat, SourceTimeFormat, DestinationDateTimeFormat, DestinationDateFormat, DestinationTimeFormat_TIME, SourceDateTimeSeparator, DestinationDateTimeSeparator)
+            Call modSELFMADE.DetermineDateTimeFormat("DateTimeFormat_" & SrcDBType, "DateTimeFormat_" & DestDBType, dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
             count1 = 0
             Fieldnames = " ("
@@ -726,29 +726,29 @@ SubReturn:
                 Dim sCleanRowContent As String = String.Empty
                 Dim bFound As Boolean = False, bCommaFound As Boolean = False
                 Dim iBracketCounter As Short = 0
-                Dim MappingItem(400), MappingItemName(400) As String
-                Dim sCleanRowContentTable, sCleanRowContentEnd As String
-                sCleanRowContentTable = String.Empty : sCleanRowContentEnd = String.Empty
-                Call InitMappingVariables(MappingItem, MappingItemName, sCleanRowContentTable, sCleanRowContentEnd, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)
-                TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sCleanRowContentEnd = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
+                Dim MappingItem(MaxNoOfAttr), MappingItemName(MaxNoOfAttr) As String
+                Dim sSourceColumns, sTargetColumns As String
+                sSourceColumns = String.Empty : sTargetColumns = String.Empty
+                Call InitMappingVariables(MappingItem, MappingItemName, sSourceColumns, sTargetColumns, frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text, bFound)
+                TableMySQLName = MySQLName(frmDBConverter.chkAllowSpecialChars.Checked, frmDBConverter.chkAllowSpaces.Checked, If(sTargetColumns = "", frmDBConverter.cmbAccessTables.Text, frmDBConverter.cmbMySQLTables.Text))
                 sqlTarget = "Insert into " & SchemaNameDestination & "." & TableMySQLName
 
                 Dt = CType(.gridData.DataSource, DataTable)
-                If sCleanRowContentTable <> sCleanRowContentEnd And sCleanRowContentEnd <> "" Then
+                If sSourceColumns <> sTargetColumns And sTargetColumns <> "" Then
                     bFoundMappingField = True
                     bFound = True
-                    sTmpRowContent = sCleanRowContentEnd
+                    sTmpRowContent = sTargetColumns
                 End If
-                For value1 = 0 To Dt.Columns.Count - 1
+                For iCol = 0 To Dt.Columns.Count - 1
                     Dr = Dt.Rows(.gridData.CurrentRowIndex)
-                    Dc = Dt.Columns(value1)
+                    Dc = Dt.Columns(iCol)
                     RowData = Dr(Dc, DataRowVersion.Current).ToString
 
                     If bFoundMappingField Then
                         sTmpCol = sTmpRowContent
                         sTmpRowContentCol = sTmpRowContent
                         count1 = -1
-                        Do Until InStr(sTmpCol, "XXX") = 0 And sTmpRowContentCol <> sCleanRowContentEnd
+                        Do Until InStr(sTmpCol, "XXX") = 0 And sTmpRowContentCol <> sTargetColumns
                             If InStr(sTmpRowContentCol, ",") > 0 Then
                                 sTmpCol = Left(sTmpRowContentCol, InStr(sTmpRowContentCol, ",") - 1)
                                 sTmpRowContentCol = Mid(sTmpRowContentCol, InStr(sTmpRowContentCol, ",") + 1)
@@ -789,28 +789,28 @@ SubReturn:
                                     StoreDebugInfo("SUB:  CopyRowData_MySQL - Invalid date: ", RowData)
                                 End If
                             End If
-                            RowData = mdlMainSubs.ConvDateFromSource2Targetformat(RowData, CDbl(TypeAccess(count1)), DestinationDateFormat, DestinationTimeFormat_TIME, SourceDateTimeSeparator, DestinationDateTimeSeparator)
+                            RowData = mdlMainSubs.ConvDateFromSource2Targetformat(RowData, CDbl(TypeAccess(count1)), sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
                             If Len(RowData) > 0 And InStr(RowData, " ") = 0 Then
                                 If TypeAccess(count1) = 7 Or TypeAccess(count1) = 121 Then
                                     RowData = Replace(RowData, "/", ".")
                                     RowData = DateRemoveGarbage(RowData)
-                                    RowData = Format(CDate(RowData), SourceDateTimeFormat)
+                                    RowData = Format(CDate(RowData), dtFmt_7_121)
                                 ElseIf TypeAccess(count1) = 122 Or TypeAccess(count1) = 135 Then
                                     RowData = Replace(RowData, "/", ".")
                                     RowData = DateRemoveGarbage(RowData)
-                                    RowData = Format(CDate(RowData), SourceDateFormat)
+                                    RowData = Format(CDate(RowData), dtFmt_122_135)
                                 ElseIf TypeAccess(count1) = 123 Then
                                     RowData = Replace(RowData, "/", ".")
                                     RowData = DateRemoveGarbage(RowData)
-                                    RowData = Format(CDate(RowData), SourceTimeFormat)
+                                    RowData = Format(CDate(RowData), dtFmt_123)
                                 ElseIf TypeAccess(count1) = 124 Then
                                     RowData = Replace(RowData, "/", ".")
                                     RowData = DateRemoveGarbage(RowData)
-                                    RowData = Format(CDate(RowData), SourceDateTimeFormat)
+                                    RowData = Format(CDate(RowData), dtFmt_7_121)
                                 ElseIf TypeAccess(count1) = 125 Then
                                     RowData = Replace(RowData, "/", ".")
                                     RowData = DateRemoveGarbage(RowData)
-                                    RowData = Format(CDate(RowData), DestinationDateTimeFormat)
+                                    RowData = Format(CDate(RowData), dtFmt_125)
                                 End If
                             End If
                             TypeAccess(count1) = TypeOfColumn
@@ -856,7 +856,7 @@ SubReturn:
                                     'Mapped column: use the column name from the mapping
                                     Fieldnames = Fieldnames & MySQLName(AllowSpecialChars, AllowSpaces, sTmpCol)
                                 Else 'all other normal cases
-                                    Fieldnames = Fieldnames & MySQLName(AllowSpecialChars, AllowSpaces, Dt.Columns(value1).ColumnName)
+                                    Fieldnames = Fieldnames & MySQLName(AllowSpecialChars, AllowSpaces, Dt.Columns(iCol).ColumnName)
                                 End If
                                 If TypeAccess(count1) = 11 And Not IsDBNull(Dr(Dc, DataRowVersion.Current)) Then
                                     Fieldvalues = Fieldvalues & RowData.Trim
@@ -925,7 +925,7 @@ SubReturn:
                         Throw
                     End Try
 SkipToNextRecord:
-                Next value1
+                Next iCol
             End With
             If Right(Fieldnames, 1) = "," Then
                 Fieldnames = Left(Fieldnames, Fieldnames.Length - 1)

@@ -192,22 +192,22 @@ Module mdlTransferData_SQLite
         Dim i As Integer
         Dim j As Integer
         Dim Temp As String = ""
-        Dim Flag As Object = False
-        Dim TimestampFormat As String = String.Empty
-        Dim TimestampFormat1 As String = String.Empty
-        Dim DateFormat As String = String.Empty
-        Dim DateTimeFormat As String = String.Empty
-        Dim DateTimeFormat1 As String = String.Empty
-        Dim DateTimeFormat2 As String = String.Empty
+        Dim bolInsertMultiple As Object = False
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
         Dim SourceInfo As String = String.Empty
-        Dim DateTimeFormat3 As String = String.Empty
-        Dim DateTimeFormat4 As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
         Dim DestInfo As String = String.Empty
 
         Try
             'Deterine Sourcedatabase Type
-            SourceInfo = "" & frmDBConverter.cmbSrcDBtype.Text
-            DestInfo = "" & frmDBConverter.cmbDestDBtype.Text
+            SourceInfo = frmDBConverter.cmbSrcDBtype.Text
+            DestInfo = frmDBConverter.cmbDestDBtype.Text
             If frmDBConverter.cmbSrcDBtype.Text = "MS Access" Then
                 SourceInfo = "Access"
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
@@ -219,8 +219,8 @@ Module mdlTransferData_SQLite
             End If
 
             DetermineDateTimeFormat("DateTimeFormat_" & SourceInfo, "DateTimeFormat_" & DestInfo,
-                TimestampFormat, TimestampFormat1, DateFormat, DateTimeFormat, DateTimeFormat1,
-                DateTimeFormat2, DateTimeFormat3, DateTimeFormat4)
+                dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture,
+                sourceDTfmt, targetCulture, targetDTfmt)
 
             msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message53", cci2.CultureInfo)
             Dim Message54 As String = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message54", cci2.CultureInfo)
@@ -234,12 +234,12 @@ Module mdlTransferData_SQLite
             Dim MappingAttrib As Boolean = False
             Dim MappingvalueUsed As Boolean = False
             Dim SignalCount As Int16 = 0
-            Dim MappingArray(400) As String
-            Dim MappingArray1(400) As String
+            Dim MappingArray(MaxNoOfAttr) As String
+            Dim MappingArray1(MaxNoOfAttr) As String
             Dim MappingMatchSource As String = String.Empty
             Dim MappingMatchDest As String = String.Empty
             Dim MappingMatchWork As String = String.Empty
-            Dim TempDateDest As String = String.Empty
+            Dim MappingColumnDest As String = String.Empty
             Dim TempStr2 As String = String.Empty
 
             Call InitMappingVariables(MappingArray, MappingArray1, MappingMatchSource, MappingMatchDest,
@@ -278,28 +278,28 @@ Module mdlTransferData_SQLite
                         SQLString4 = " values ("
 
                         If MappingMatchSource <> MappingMatchDest And MappingMatchDest <> "" Then
-                            Flag = True
+                            bolInsertMultiple = True
                             MappingAttrib = True
                             MappingMatchWork = MappingMatchDest
                         End If
 
                         Do
                             For Each fld In rsAccess.Fields
-                                If Flag Then
-                                    TempDateDest = MappingMatchWork
+                                If bolInsertMultiple Then
+                                    MappingColumnDest = MappingMatchWork
                                     TempStr2 = MappingMatchWork
                                     j = -1
-                                    Do Until InStr(TempDateDest, "XXX") = 0 And TempStr2 <> MappingMatchDest
+                                    Do Until InStr(MappingColumnDest, "XXX") = 0 And TempStr2 <> MappingMatchDest
                                         If InStr(TempStr2, ",") > 0 Then
-                                            TempDateDest = Left(TempStr2, InStr(TempStr2, ",") - 1)
+                                            MappingColumnDest = Left(TempStr2, InStr(TempStr2, ",") - 1)
                                             TempStr2 = Mid(TempStr2, InStr(TempStr2, ",") + 1)
                                         Else
-                                            TempDateDest = TempStr2
+                                            MappingColumnDest = TempStr2
                                             TempStr2 = String.Empty
-                                            Flag = False
+                                            bolInsertMultiple = False
                                         End If
                                         j += 1
-                                        MappingMatchWork = Replace(MappingMatchWork, TempDateDest, "XXX")
+                                        MappingMatchWork = Replace(MappingMatchWork, MappingColumnDest, "XXX")
                                     Loop
                                 End If
 
@@ -309,14 +309,14 @@ Module mdlTransferData_SQLite
                                         j += 1
 
                                     Else
-                                        If rsAccess.Fields(j).Type = 205 Then
+                                        If rsAccess.Fields(j).Type = ADODB.DataTypeEnum.adLongVarBinary Then
                                             Temp = "0"
                                         Else
                                             Temp = NonNull(rsAccess.Fields(j).Value)
                                             If Temp <> "" Then
                                                 Temp = Replace(Temp, "'", "''")
                                                 Temp = Replace(Temp, Chr(18), " ")
-                                                Temp = Replace(Temp, Chr(0), "")
+                                                Temp = Replace(Temp, vbNullChar, "")
                                                 If Not TypeOf rsAccess.Fields(j).Value Is String Then Temp = Replace(Temp, ",", ".")
                                             End If
                                         End If
@@ -329,7 +329,7 @@ Module mdlTransferData_SQLite
                                            TypeAccess(j) <> 123 And TypeAccess(j) <> 124 And
                                            TypeAccess(j) <> 7 And TypeAccess(j) <> 135) Then
                                             Dim TempDate As DateTime
-                                            If Date.TryParse(Convert.ToString(Temp), TempDate) Then
+                                            If Date.TryParse(Temp, TempDate) Then
                                                 TypeAccess(j) = 122
                                                 StoreDebugInfo("SUB:  CopyTableData_SQLite - Valid date: ", Temp, "", "", "", "")
                                             Else
@@ -338,34 +338,34 @@ Module mdlTransferData_SQLite
                                         End If
 
                                         Temp = ConvDateFromSource2Targetformat(Temp, TypeAccess(j),
-                                            DateTimeFormat1, DateTimeFormat2, DateTimeFormat3, DateTimeFormat4)
+                                            sourceCulture, sourceDTfmt, targetCulture, targetDTfmt)
 
                                         'Add 'on either side of string (e.g. for check on space)
                                         If Len(Temp) > 0 And InStr(Temp, " ") = 0 Then
                                             If TypeAccess(j) = 7 Or TypeAccess(j) = 121 Then
                                                 Temp = Replace(Temp, "/", ".")
                                                 Temp = DateRemoveGarbage(Temp)
-                                                Temp = Format(CDate(Temp), TimestampFormat)
+                                                Temp = Format(CDate(Temp), dtFmt_7_121)
 
                                             ElseIf TypeAccess(j) = 122 Or TypeAccess(j) = 135 Then
                                                 Temp = Replace(Temp, "/", ".")
                                                 Temp = DateRemoveGarbage(Temp)
-                                                Temp = Format(CDate(Temp), TimestampFormat1)
+                                                Temp = Format(CDate(Temp), dtFmt_122_135)
 
                                             ElseIf TypeAccess(j) = 123 Then
                                                 Temp = Replace(Temp, "/", ".")
                                                 Temp = DateRemoveGarbage(Temp)
-                                                Temp = Format(CDate(Temp), DateFormat)
+                                                Temp = Format(CDate(Temp), dtFmt_123)
 
                                             ElseIf TypeAccess(j) = 124 Then
                                                 Temp = Replace(Temp, "/", ".")
                                                 Temp = DateRemoveGarbage(Temp)
-                                                Temp = Format(CDate(Temp), TimestampFormat)
+                                                Temp = Format(CDate(Temp), dtFmt_7_121)
 
                                             ElseIf TypeAccess(j) = 125 Then
                                                 Temp = Replace(Temp, "/", ".")
                                                 Temp = DateRemoveGarbage(Temp)
-                                                Temp = Format(CDate(Temp), DateTimeFormat)
+                                                Temp = Format(CDate(Temp), dtFmt_125)
                                             End If
                                         End If
                                         TypeAccess(j) = TypeOfColumn
@@ -382,7 +382,7 @@ Module mdlTransferData_SQLite
                                                 If InStr(MappingArray(UAttrib), ",") > 0 Then
                                                     Dim TempStr As String = MappingArray(UAttrib)
                                                     If SignalCount = 0 Then
-                                                        While InStr(TempStr, ",") <> vbFalse
+                                                        While InStr(TempStr, ",") <> 0
                                                             TempStr = Mid(TempStr, InStr(TempStr, ",") + 1)
                                                             SignalCount += 1
                                                             If InStr(TempStr, ",") = 0 Then
@@ -408,9 +408,9 @@ Module mdlTransferData_SQLite
                                     'Only process if Attribute is not in Mapping-Array or at number of comma-separated attribute
                                     If MappingAttrib Then
                                         If MappingvalueUsed = False Or SignalCount > 1 And MappingvalueUsed Then
-                                            If TempDateDest <> "" Then
+                                            If MappingColumnDest <> "" Then
                                                 SQLString3 &= SQLiteName(frmDBConverter.chkAllowSpecialChars.Checked,
-                                                    frmDBConverter.chkAllowSpaces.Checked, TempDateDest)
+                                                    frmDBConverter.chkAllowSpaces.Checked, MappingColumnDest)
                                             Else
                                                 SQLString3 &= SQLiteName(frmDBConverter.chkAllowSpecialChars.Checked,
                                                     frmDBConverter.chkAllowSpaces.Checked, rsAccess.Fields(j - 1).Name)
@@ -510,7 +510,7 @@ Module mdlTransferData_SQLite
                                     Throw
                                 End Try 'Exception handling for name attribute
                             Next
-                        Loop Until Flag = False
+                        Loop Until bolInsertMultiple = False
 
                         msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frmDBConverter, "Message48", cci2.CultureInfo)
                         frmDBConverter.txtStatus.Text &= "SQL-String OK!" & vbNewLine & msg & vbNewLine
@@ -684,9 +684,7 @@ Module mdlTransferData_SQLite
     Private Function DeterminePrimaryKey(PrimaryKey As String, AttribName As String,
             TypeSQLiteIndex() As String) As String
         Dim i As Int16
-        Dim UBnd As Int16
-        UBnd = UBound(TypeSQLiteIndex)
-        For i = 1 To UBnd
+        For i = 1 To UBound(TypeSQLiteIndex)
             If InStr(TypeSQLiteIndex(i), "PRIMARY KEY (" & AttribName & ")") > 0 Then
                 ' The key names the column as CREATE TABLE names it.
                 If PrimaryKey.Length = 0 Then
@@ -713,7 +711,7 @@ Module mdlTransferData_SQLite
     End Function
 
     Public Function CreateDB_SQLite(ByRef cnn As ADODB.Connection, ByVal dbName As String,
-            ByVal NewDNSName As String) As Boolean
+            ByVal NewDSNName As String) As Boolean
         Dim cci2 = CType(frmDBConverter.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
         Dim Ret As Boolean = False
         Try
@@ -760,7 +758,7 @@ Module mdlTransferData_SQLite
 
             Dim cmdString As String = Chr(34) & HOMEPath & IO.Path.DirectorySeparatorChar & "bin" & IO.Path.DirectorySeparatorChar &
                 "sqlite3.exe" & Chr(34) & " " & Chr(34) & dbName & Chr(34) & " < " & Chr(34) & fileName & Chr(34)
-            Dim sw = New System.IO.StreamWriter(CType(fileStream, System.IO.Stream))
+            Dim sw = New System.IO.StreamWriter(fileStream)
             sw.WriteLine(cmdString)
             sw.Flush()
             sw.Close()
@@ -817,25 +815,25 @@ Module mdlTransferData_SQLite
         Dim dtTable As System.Data.DataTable
         Dim dtRow As System.Data.DataRow
         Dim dtColumn As System.Data.DataColumn
-        Dim TimestampFormat As String = String.Empty
-        Dim TimestampFormat1 As String = String.Empty
-        Dim DateFormat As String = String.Empty
-        Dim DateTimeFormat As String = String.Empty
-        Dim DateTimeFormat1 As String = String.Empty
-        Dim DateTimeFormat2 As String = String.Empty
-        Dim DateTimeFormat3 As String = String.Empty
-        Dim DateTimeFormat4 As String = String.Empty
-        Dim Flag As Object = False
+        Dim dtFmt_7_121 As String = String.Empty
+        Dim dtFmt_122_135 As String = String.Empty
+        Dim dtFmt_123 As String = String.Empty
+        Dim dtFmt_125 As String = String.Empty
+        Dim sourceCulture As String = String.Empty
+        Dim sourceDTfmt As String = String.Empty
+        Dim targetCulture As String = String.Empty
+        Dim targetDTfmt As String = String.Empty
+        Dim bolInsertMultiple As Object = False
         Dim SourceInfo As String = String.Empty
         Dim DestInfo As String = String.Empty
         Dim MappingMatchWork As String = String.Empty
-        Dim TempDateDest As String = String.Empty
+        Dim MappingColumnDest As String = String.Empty
         Dim TempStr2 As String = String.Empty
 
         Try
             'Deterine Sourcedatabase Type
-            SourceInfo = "" & frmDBConverter.cmbSrcDBtype.Text
-            DestInfo = "" & frmDBConverter.cmbDestDBtype.Text
+            SourceInfo = frmDBConverter.cmbSrcDBtype.Text
+            DestInfo = frmDBConverter.cmbDestDBtype.Text
             If frmDBConverter.cmbSrcDBtype.Text = "MS Access" Then
                 SourceInfo = "Access"
             ElseIf frmDBConverter.cmbDestDBtype.Text = "MS Access" Then
@@ -847,8 +845,8 @@ Module mdlTransferData_SQLite
             End If
 
             DetermineDateTimeFormat("DateTimeFormat_" & SourceInfo, "DateTimeFormat_" & DestInfo,
-                TimestampFormat, TimestampFormat1, DateFormat, DateTimeFormat, DateTimeFormat1,
-                DateTimeFormat2, DateTimeFormat3, DateTimeFormat4)
+                dtFmt_7_121, dtFmt_122_135, dtFmt_123, dtFmt_125, sourceCulture,
+                sourceDTfmt, targetCulture, targetDTfmt)
 
             j = 0 'make sure to complete timestamp-fields
             SQLString3 = " ("
@@ -857,8 +855,8 @@ Module mdlTransferData_SQLite
             Dim MappingAttrib As Boolean = False
             Dim MappingvalueUsed As Boolean = False
             Dim SignalCount As Int16 = 0
-            Dim MappingArray(400) As String
-            Dim MappingArray1(400) As String
+            Dim MappingArray(MaxNoOfAttr) As String
+            Dim MappingArray1(MaxNoOfAttr) As String
             Dim MappingMatchSource As String = String.Empty
             Dim MappingMatchDest As String = String.Empty
             Call InitMappingVariables(MappingArray, MappingArray1, MappingMatchSource, MappingMatchDest,
@@ -870,7 +868,7 @@ Module mdlTransferData_SQLite
             dtTable = frmDBConverter.gridData.DataSource
 
             If MappingMatchSource <> MappingMatchDest And MappingMatchDest <> "" Then
-                Flag = True
+                bolInsertMultiple = True
                 MappingAttrib = True
                 MappingMatchWork = MappingMatchDest
 
@@ -882,21 +880,21 @@ Module mdlTransferData_SQLite
                 dtColumn = dtTable.Columns(i)
                 Temp = dtRow(dtColumn, DataRowVersion.Current).ToString
 
-                If Flag Then
-                    TempDateDest = MappingMatchWork
+                If bolInsertMultiple Then
+                    MappingColumnDest = MappingMatchWork
                     TempStr2 = MappingMatchWork
                     j = -1
-                    Do Until InStr(TempDateDest, "XXX") = 0 And TempStr2 <> MappingMatchDest
+                    Do Until InStr(MappingColumnDest, "XXX") = 0 And TempStr2 <> MappingMatchDest
                         If InStr(TempStr2, ",") > 0 Then
-                            TempDateDest = Left(TempStr2, InStr(TempStr2, ",") - 1)
+                            MappingColumnDest = Left(TempStr2, InStr(TempStr2, ",") - 1)
                             TempStr2 = Mid(TempStr2, InStr(TempStr2, ",") + 1)
                         Else
-                            TempDateDest = TempStr2
+                            MappingColumnDest = TempStr2
                             TempStr2 = String.Empty
-                            Flag = False
+                            bolInsertMultiple = False
                         End If
                         j = j + 1
-                        MappingMatchWork = Replace(MappingMatchWork, TempDateDest, "XXX")
+                        MappingMatchWork = Replace(MappingMatchWork, MappingColumnDest, "XXX")
                     Loop
                 End If
 
@@ -911,7 +909,7 @@ Module mdlTransferData_SQLite
                         If Temp <> "" Then
                             Temp = Replace(Temp, "'", "''")
                             Temp = Replace(Temp, Chr(18), " ")
-                            Temp = Replace(Temp, Chr(0), "")
+                            Temp = Replace(Temp, vbNullChar, "")
                             If Not TypeOf dtRow(dtColumn, DataRowVersion.Current) Is String Then Temp = Replace(Temp, ",", ".")
                         End If
                         j = j + 1
@@ -930,30 +928,30 @@ Module mdlTransferData_SQLite
                             End If
                         End If
 
-                        Temp = ConvDateFromSource2Targetformat(Temp, TypeAccess(j), DateTimeFormat1,
-                            DateTimeFormat2, DateTimeFormat3, DateTimeFormat4)
+                        Temp = ConvDateFromSource2Targetformat(Temp, TypeAccess(j), sourceCulture,
+                            sourceDTfmt, targetCulture, targetDTfmt)
 
                         If Len(Temp) > 0 And InStr(Temp, " ") = 0 Then
                             If TypeAccess(j) = 7 Or TypeAccess(j) = 121 Then
                                 Temp = Replace(Temp, "/", ".")
                                 Temp = DateRemoveGarbage(Temp)
-                                Temp = Format(CDate(Temp), TimestampFormat)
+                                Temp = Format(CDate(Temp), dtFmt_7_121)
                             ElseIf TypeAccess(j) = 122 Or TypeAccess(j) = 135 Then
                                 Temp = Replace(Temp, "/", ".")
                                 Temp = DateRemoveGarbage(Temp)
-                                Temp = Format(CDate(Temp), TimestampFormat1)
+                                Temp = Format(CDate(Temp), dtFmt_122_135)
                             ElseIf TypeAccess(j) = 123 Then
                                 Temp = Replace(Temp, "/", ".")
                                 Temp = DateRemoveGarbage(Temp)
-                                Temp = Format(CDate(Temp), DateFormat)
+                                Temp = Format(CDate(Temp), dtFmt_123)
                             ElseIf TypeAccess(j) = 124 Then
                                 Temp = Replace(Temp, "/", ".")
                                 Temp = DateRemoveGarbage(Temp)
-                                Temp = Format(CDate(Temp), TimestampFormat)
+                                Temp = Format(CDate(Temp), dtFmt_7_121)
                             ElseIf TypeAccess(j) = 125 Then
                                 Temp = Replace(Temp, "/", ".")
                                 Temp = DateRemoveGarbage(Temp)
-                                Temp = Format(CDate(Temp), DateTimeFormat)
+                                Temp = Format(CDate(Temp), dtFmt_125)
                             End If
 
                         End If
@@ -971,7 +969,7 @@ Module mdlTransferData_SQLite
                                 If InStr(MappingArray(UAttrib), ",") > 0 Then
                                     Dim TempStr1 As String = MappingArray(UAttrib)
                                     If SignalCount = 0 Then
-                                        While InStr(TempStr1, ",") <> vbFalse
+                                        While InStr(TempStr1, ",") <> 0
                                             TempStr1 = Mid(TempStr1, InStr(TempStr1, ",") + 1)
                                             SignalCount += 1
                                             If InStr(TempStr1, ",") = 0 Then
@@ -995,9 +993,9 @@ Module mdlTransferData_SQLite
                     'Only process if Attribute is not in Mapping-Array or at number of comma-separated attribute
                     If MappingAttrib Then
                         If MappingvalueUsed = False Or SignalCount > 1 And MappingvalueUsed Then
-                            If TempDateDest <> "" Then
+                            If MappingColumnDest <> "" Then
                                 SQLString3 &= SQLiteName(AllowSpecialChars, AllowSpaces,
-                                    TempDateDest)
+                                    MappingColumnDest)
                             Else
                                 SQLString3 &= SQLiteName(AllowSpecialChars, AllowSpaces,
                                     dtTable.Columns(i).ColumnName)
