@@ -1005,7 +1005,7 @@ InsertRow:
                                 data = Replace(data, Chr(18), " ")
                                 data = Replace(data, vbNullChar, "")
                                 ' Set comma in numbers to point
-                                If Not TypeOf dr.Item(dc, DataRowVersion.Current) Is String Then data = Replace(data, ",", ".")
+                                If TypeAccess(j + 1) = DataTypeEnum.adSingle Or TypeAccess(j + 1) = DataTypeEnum.adDouble Or TypeAccess(j + 1) = DataTypeEnum.adCurrency Or TypeAccess(j + 1) = DataTypeEnum.adNumeric Then data = Replace(data, ",", ".")
                             End If
 
                             j = j + 1

@@ -979,7 +979,7 @@ ExitSub:
                                 strADO1 = Replace(strADO1, "'", "''")
                                 strADO1 = Replace(strADO1, Chr(18), " ")
                                 strADO1 = Replace(strADO1, vbNullChar, "")
-                                If Not TypeOf dr(dc, DataRowVersion.Current) Is String Then strADO1 = Replace(strADO1, ",", ".")
+                                If TypeAccess(i + 1) = ADODB.DataTypeEnum.adSingle Or TypeAccess(i + 1) = ADODB.DataTypeEnum.adDouble Or TypeAccess(i + 1) = ADODB.DataTypeEnum.adCurrency Or TypeAccess(i + 1) = ADODB.DataTypeEnum.adNumeric Then strADO1 = Replace(strADO1, ",", ".")
                             End If
 
                             If InStr(strADO1, "\", CompareMethod.Binary) > 0 Then

@@ -772,7 +772,7 @@ SubReturn:
                                 RowData = Replace(RowData, "'", "''")
                                 RowData = Replace(RowData, Chr(18), " ")
                                 RowData = Replace(RowData, vbNullChar, "")
-                                If Not TypeOf Dr(Dc, DataRowVersion.Current) Is String Then RowData = Replace(RowData, ",", ".") 'str="(4,5)" ok=Replace(str,",",".")
+                                If TypeAccess(count1 + 1) = DataTypeEnum.adSingle Or TypeAccess(count1 + 1) = DataTypeEnum.adDouble Or TypeAccess(count1 + 1) = DataTypeEnum.adCurrency Or TypeAccess(count1 + 1) = DataTypeEnum.adNumeric Then RowData = Replace(RowData, ",", ".") 'str="(4,5)" ok=Replace(str,",",".")
                             End If
                             If InStr(RowData, "\") > 0 Then
                                 RowData = Replace(RowData, "\", "\\")

@@ -1262,7 +1262,7 @@ Module mdlTransferData_Oracle
                                 value0 = Replace(value0, "'", "''")
                                 value0 = Replace(value0, Chr(18), " ")
                                 value0 = Replace(value0, vbNullChar, "")
-                                If Not TypeOf dRow(dColumn, DataRowVersion.Current) Is String Then value0 = Replace(value0, ",", ".")
+                                If TypeAccess(i + 1) = ADODB.DataTypeEnum.adSingle Or TypeAccess(i + 1) = ADODB.DataTypeEnum.adDouble Or TypeAccess(i + 1) = ADODB.DataTypeEnum.adCurrency Or TypeAccess(i + 1) = ADODB.DataTypeEnum.adNumeric Then value0 = Replace(value0, ",", ".")
                             End If
                             i = i + 1
                             ' The column keeps its own type: a value taken as a date below is converted as one.

@@ -950,7 +950,7 @@ Module mdlTransferData_PostgreSQL
                                 objCol = Replace(objCol, Chr(39), "''")
                                 objCol = Replace(objCol, Chr(18), " ")
                                 objCol = Replace(objCol, vbNullChar, "")
-                                If Not TypeOf dr.Item(col, DataRowVersion.Current) Is String Then objCol = Replace(objCol, ",", ".")
+                                If TypeAccess(i + 1) = DataTypeEnum.adSingle Or TypeAccess(i + 1) = DataTypeEnum.adDouble Or TypeAccess(i + 1) = DataTypeEnum.adCurrency Or TypeAccess(i + 1) = DataTypeEnum.adNumeric Then objCol = Replace(objCol, ",", ".")
                             End If
 
                             i = i + 1

@@ -1067,7 +1067,7 @@ isnull:
                                 Temp = Replace(Temp, "'", "''")
                                 Temp = Replace(Temp, ChrW(18), " ")
                                 Temp = Replace(Temp, vbNullChar, "")
-                                If Not TypeOf dr.Item(dataColumns, DataRowVersion.Current) Is String Then Temp = Replace(Temp, ",", ".")
+                                If TypeAccess(FieldIndex + 1) = DataTypeEnum.adSingle Or TypeAccess(FieldIndex + 1) = DataTypeEnum.adDouble Or TypeAccess(FieldIndex + 1) = DataTypeEnum.adCurrency Or TypeAccess(FieldIndex + 1) = DataTypeEnum.adNumeric Then Temp = Replace(Temp, ",", ".")
                             End If
                             FieldIndex = FieldIndex + 1
                             ' The column keeps its own type: a value taken as a date below is converted as one.

@@ -910,7 +910,7 @@ Module mdlTransferData_SQLite
                             Temp = Replace(Temp, "'", "''")
                             Temp = Replace(Temp, Chr(18), " ")
                             Temp = Replace(Temp, vbNullChar, "")
-                            If Not TypeOf dtRow(dtColumn, DataRowVersion.Current) Is String Then Temp = Replace(Temp, ",", ".")
+                            If TypeAccess(j + 1) = ADODB.DataTypeEnum.adSingle Or TypeAccess(j + 1) = ADODB.DataTypeEnum.adDouble Or TypeAccess(j + 1) = ADODB.DataTypeEnum.adCurrency Or TypeAccess(j + 1) = ADODB.DataTypeEnum.adNumeric Then Temp = Replace(Temp, ",", ".")
                         End If
                         j = j + 1
                         ' The column keeps its own type: a value taken as a date below is converted as one.

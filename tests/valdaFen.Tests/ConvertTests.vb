@@ -94,8 +94,9 @@ Public Class ConvertTests
     End Sub
 
     ''' <summary>
-    ''' Copying a table, then its second row shown in the grid: NULLs arrive as NULL, whatever the
-    ''' column's type, and text with a comma, an apostrophe and a backslash arrives as it is.
+    ''' Copying a table, then its second row shown in the grid, where numbers are written with a
+    ''' decimal comma (de-DE): NULLs arrive as NULL, whatever the column's type, a decimal number
+    ''' arrives as its value, and text with a comma, an apostrophe and a backslash arrives as it is.
     ''' </summary>
     <Theory>
     <InlineData("PostgreSQL", PostgreSQLDsn, "MariaDB", MariaDBDsn)>
@@ -104,14 +105,21 @@ Public Class ConvertTests
     <InlineData("PostgreSQL", PostgreSQLDsn, "MS Access", "valdaFen_SQLite_new")>
     <InlineData("SQLite", SQLiteDsn, "PostgreSQL", PostgreSQLDsn)>
     Public Sub CopyTableThenARow_NullsStayNull_AndTextArrivesAsItIs(ByVal srcType As String, ByVal srcDsn As String, ByVal destType As String, ByVal destDsn As String)
-        ExecuteOn(srcDsn, "DROP TABLE IF EXISTS conv_text", "CREATE TABLE conv_text (id INTEGER, price DECIMAL(10,2), ok BOOLEAN, note VARCHAR(40), memo VARCHAR(40))",
-                  "INSERT INTO conv_text VALUES (1, NULL, NULL, NULL, 'a, O''Neil C:\x')", "INSERT INTO conv_text VALUES (2, NULL, NULL, NULL, 'b, Bonn''s C:\y')")
-        Dim frm As frmDBConverter = StartWithTable(srcType, srcDsn, destType, destDsn, "conv_text")
+        ExecuteOn(srcDsn, "DROP TABLE IF EXISTS conv_text", "CREATE TABLE conv_text (id INTEGER, price DECIMAL(10,2), ok BOOLEAN, note VARCHAR(40), memo VARCHAR(40), amount DECIMAL(10,2))",
+                  "INSERT INTO conv_text VALUES (1, NULL, NULL, NULL, 'a, O''Neil C:\x', 2.75)", "INSERT INTO conv_text VALUES (2, NULL, NULL, NULL, 'b, Bonn''s C:\y', 2.75)")
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim frm As frmDBConverter = StartWithTable(srcType, srcDsn, destType, destDsn, "conv_text")
 
-        Start(frm, frm.rdoDbAction_0)
-        CopyTheSecondRow(frm)
+            Start(frm, frm.rdoDbAction_0)
+            CopyTheSecondRow(frm)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
         Assert.Equal({"1|a, O'Neil C:\x", "2|b, Bonn's C:\y"}, RowsOf(destDsn, "SELECT id, memo FROM conv_text ORDER BY id"))
         Assert.Equal({"2"}, RowsOf(destDsn, "SELECT COUNT(*) FROM conv_text WHERE price IS NULL AND ok IS NULL AND note IS NULL"))
+        Assert.Equal({"2"}, RowsOf(destDsn, "SELECT COUNT(*) FROM conv_text WHERE amount = '2.75'"))
     End Sub
 
     ''' <summary>
